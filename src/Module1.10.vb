@@ -6,7 +6,6 @@ Imports System.Xml.Serialization
 
 Partial Public Module Module1
 
-    Friend WrongCert As Boolean
 
     Friend Function GetFileByIP(ByVal InputFile As String, ByVal OutputFile As String, Optional ByVal Silent As Boolean = False) As Boolean
 

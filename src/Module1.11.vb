@@ -22,12 +22,6 @@ Partial Public Module Module1
 #Region "Global Variables"
 
 
-    Friend BMessage As String
-    Friend LMessage As String
-    Friend LockoutStart As String
-    Friend LockoutEnd As String
-    Friend MyIP As String
-    Friend ActiveServer As String
 
     REM SSL Enabled - Rev169
 

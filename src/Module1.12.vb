@@ -26,7 +26,6 @@ Imports System.Windows.Forms.Calendar
 
 Partial Public Module Module1
 
-    Friend CancelExcel As Boolean
 
 #Region "CACHE SERVER"
 

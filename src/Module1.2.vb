@@ -3,7 +3,6 @@ Partial Public Module Module1
 
 #End Region
 
-    Friend IEditMode As Boolean
 
 #Region "CALENDAR LIST GLOBALS"
 

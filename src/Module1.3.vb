@@ -8,21 +8,11 @@ Imports System.Data.SqlClient
 
 Partial Module Module1
 
-    Friend KillThread As Boolean
-    Friend GlobalLockout As Boolean  'True means not allowed to log on
-    Friend NotSetup As Boolean
-    Friend Lockout As Boolean        'True means logged off DB
 
-    Friend QuitOk As Boolean
-    Friend BumpNewForm As Boolean
 
-    Friend InNewForm As Boolean
 
-    Friend InEditForm As Boolean
 
-    Friend Shutdown As Boolean
 
-    Friend InWriteLog As Boolean
 
     ''' <summary>
     ''' Empty or Nothing input returns False without calling CBool.

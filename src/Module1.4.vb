@@ -717,18 +717,4 @@ Partial Public Module Module1
         End Try
     End Sub
 
-    Friend LoadByIP As Boolean
-    Friend ComputerName As String
-    Friend PrimaryPTServerList As String
-    Friend IsAdmin As Boolean
-    Friend IsReserveAdmin As Boolean
-    Friend IOInProgress As Boolean
-    Friend ReCache As Boolean
-    Friend ReCaching As Boolean
-    Friend ConvertHTMLCount As Integer
-    Friend PublicIPAddress As String
-    Friend PublicZipCode As String
-    Friend BumpEditForm As Boolean
-    Friend BumpMyForm As Boolean
-    Friend PMPath As String
 End Module

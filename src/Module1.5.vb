@@ -10,8 +10,6 @@ Imports System.Runtime.Serialization.Formatters.Binary
 Imports Microsoft.Office.Interop
 
 Partial Module Module1
-    Friend Rooms As String
-    Friend DoNotUseOutlook As Boolean
 
     Friend Sub SetTask(ByVal DueDate As String, ByVal Subject As String, ByVal Message As String, ByVal Reminder As String, ByVal Recipient As String, ByVal TaskID As String)
         If Recipient.Contains(Chr(3)) Then

@@ -7,16 +7,9 @@ Imports System.Net.Mail
 Imports System.Threading.Thread
 
 Partial Public Module Module1
-    Friend DPIMode As String
-    Friend DPIScaleType As System.Windows.Forms.AutoScaleMode
-    Friend WeatherServer As String
-    Friend WeatherZip As String
-    Friend SavedUsername As String
-    Friend ShowLogon As Boolean
 
 
 
-    Friend IPSave As Boolean
 
     ''' <summary>
     ''' Builds the time from NewNow, not the clock, so the caller must set NewNow first. Minutes are

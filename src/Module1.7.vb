@@ -16,17 +16,6 @@ Imports System.Security.Cryptography.X509Certificates
 Imports System.Security.Authentication
 Partial Public Module Module1
 
-	Friend IsEng As Boolean
-	Friend IsSales As Boolean
-	Friend IsPurch As Boolean
-	Friend IsProd As Boolean
-	Friend IsMktg As Boolean
-	Friend IsOther As Boolean
-	Friend IsPricing As Boolean
-	Friend IsQuality As Boolean
-	Friend IsSysAdmin As Boolean
-	Friend IsProductManager As Boolean
-	Friend IsECOAdmin As Boolean
 
 	Friend Sub SaveLocalSettings()
 		On Error Resume Next

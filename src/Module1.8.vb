@@ -23,7 +23,6 @@ Partial Public Module Module1
 
     'Module Variables For Project Data Retrieval
 
-    Friend DoStep As Boolean                            'Thread Step
 
     Friend Function ConfirmCRC(ByVal VerifyType As String, ByVal CompareCRC As String) As Boolean
 

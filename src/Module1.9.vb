@@ -11,19 +11,11 @@ Imports System.Threading
 ''' SavedRemoteIPFailover as backup.
 ''' </summary>
 Public Module Module1
-    Friend UserName As String
-    Friend CacheServerList, CacheServerPrimary As String
-    Friend LoadBySSL As Boolean
-    Friend SavedLocalIP, SavedRemoteIP, SavedRemoteIPFailover As String
     ''' <summary>
     ''' This flag stays set between calls. Once the primary address fails, every later TLS request
     ''' goes straight to the failover address until the failover also fails.
     ''' </summary>
-    Friend RemoteIPFailure As Boolean
     Friend SavedToken As String
-    Friend CrLf As String
-    Friend IsOutside As String
-    Friend OutsideGroupList As String
 
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Friend Function GetDataGeneral(Command As String, Optional TimeoutSeconds As Integer = 30) As String

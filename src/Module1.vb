@@ -43,59 +43,15 @@ Partial Public Module Module1
     Friend AllowedToEndMeeting As Boolean, ShowHiddenProjectsInMeeting, PreviewModeRequested As Boolean
     Friend ActiveCRC, PendingCRC, RejectedCRC, HoldCRC, CompletedCRC As String
     Friend MailServer, EmailDomain, PassRecipList As String
-    Structure Users_Type
-        Dim No As Integer
-        Dim Info() As UserInfoStructure
-    End Structure
     Structure UserInfoStructure
         Dim UserName, Designation, Bradley, Onsite As String
-    End Structure
-    Structure Meeting_Type
-        Dim Action() As MeetingActionStructure
-        Dim Subject As String
-        Dim Handled As Boolean
-        Dim EndTime As String
     End Structure
     Structure MeetingActionStructure
         Dim PN, ActionItem, IsMilestone As String
     End Structure
-    Structure FilterStructure
-        Dim InitiativeFilter() As String
-        Dim ProgramFilter() As String
-        Dim EnteredByFilter() As String
-        Dim AssignedToFilter() As String
-        Dim StatusFilter() As String
-        Dim PriorityFilter() As String
-        Dim AgeFrom As Integer
-        Dim AgeTo As Integer
-        Dim AgeFromNC As Integer
-        Dim AgeToNC As Integer
-        Dim EnteredDateFilterFrom As String
-        Dim EnteredDateFilterTo As String
-    End Structure
     Friend Filter As FilterStructure
-    Structure ProtoStatusStructure
-        Dim PStatus As String
-        Dim PCode As Integer
-        Dim PStatusDesc As String
-    End Structure
     Friend ProtoStatus() As ProtoStatusStructure
-    Structure SecureProjectStructure
-        Dim PN As Integer
-        Dim LockoutUser As String
-        Dim LockoutComputer As String
-        Dim LockoutTime As DateTime
-        Dim LockoutExists As Boolean
-    End Structure
     Friend SecureProject As SecureProjectStructure
-    Structure SendObjectType
-        Dim Project() As ProjectType
-        Dim ProjectString As String
-        Dim Message As String
-        Dim Response As String
-        Dim FilterInfo As String '(this element is populated and used when needed)
-        Dim CategoryInUse As String '(This element is populated and used when needed, similar to FilterInfo)
-    End Structure
     Friend SendObject As SendObjectType
     Friend LastCheckTime As DateTime, CachedActive1() As ProjectType, CachedActiveQty1 As Integer, CachedActive2() As ProjectType, CachedActiveQty2 As Integer, CachedPointer As Integer
     Friend Users As Users_Type
