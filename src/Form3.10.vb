@@ -312,7 +312,7 @@ Partial Public Class Form3
             ' three are empty, the prompt asks for manual selection.
             If DataGridView1.Rows.Count > 0 Then
                 DataGridView1.Rows(0).Selected = True
-                MeetingPrompt = "The meeting will start with Active Tier " & WillBeShowing & "Projects, with Project " & Project.Item(PCurrent).Number & " first."
+                MeetingPrompt = "The meeting will start with Active Tier " & WillBeShowing & "Projects, with Project " & Project(PCurrent).Number & " first."
             Else
                 If Not String.IsNullOrEmpty(WillBeShowing) Then
                     WillBeShowing = "There are no active Tier " & WillBeShowing & "projects.  "
@@ -346,7 +346,7 @@ Partial Public Class Form3
 
                 If DataGridView1.Rows.Count > 0 Then
                     DataGridView1.Rows(0).Selected = True
-                    MeetingPrompt = WillBeShowing & "The meeting will start with Proposed Tier " & ThisMeetingTier2 & "Projects, with Project " & Project.Item(PCurrent).Number & " first."
+                    MeetingPrompt = WillBeShowing & "The meeting will start with Proposed Tier " & ThisMeetingTier2 & "Projects, with Project " & Project(PCurrent).Number & " first."
                 Else
                     If Not String.IsNullOrEmpty(ThisMeetingTier2) Then
                         ThisMeetingTier2 = "There are no proposed Tier " & ThisMeetingTier2 & "projects.  "
@@ -379,7 +379,7 @@ Partial Public Class Form3
 
                     If DataGridView1.Rows.Count > 0 Then
                         DataGridView1.Rows(0).Selected = True
-                        MeetingPrompt = WillBeShowing & "The meeting will start with Held Tier " & ThisMeetingTier3 & "Projects, with Project " & Project.Item(PCurrent).Number & " first."
+                        MeetingPrompt = WillBeShowing & "The meeting will start with Held Tier " & ThisMeetingTier3 & "Projects, with Project " & Project(PCurrent).Number & " first."
                     Else
                         If Not String.IsNullOrEmpty(ThisMeetingTier3) Then
                             ThisMeetingTier3 = "There are no held Tier " & ThisMeetingTier3 & "projects.  "

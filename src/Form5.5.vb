@@ -36,7 +36,7 @@ Partial Public Class Form5
                 Else
                     Dim primaryPTServer = ""
                     Dim secondaryPTSErver = ""
-                    Dim strArray() As String = PrimaryPTServerList.Split("\"c, StringSplitOptions.RemoveEmptyEntries)
+                    Dim strArray() As String = PrimaryPTServerList.Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
                     For Each Node As String In strArray
                         If String.IsNullOrEmpty(primaryPTServer) Then
                             primaryPTServer = Node
@@ -82,7 +82,7 @@ Partial Public Class Form5
                     Else
                         Dim primaryPTServer = ""
                         Dim secondaryPTSErver = ""
-                        Dim strArray() As String = PrimaryPTServerList.Split("\"c, StringSplitOptions.RemoveEmptyEntries)
+                        Dim strArray() As String = PrimaryPTServerList.Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
                         For Each Node As String In strArray
                             If String.IsNullOrEmpty(primaryPTServer) Then
                                 primaryPTServer = Node
@@ -317,7 +317,7 @@ Partial Public Class Form5
                 Else
                     Dim primaryPTServer = ""
                     Dim secondaryPTSErver = ""
-                    Dim strArray() As String = PrimaryPTServerList.Split("\"c, StringSplitOptions.RemoveEmptyEntries)
+                    Dim strArray() As String = PrimaryPTServerList.Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
                     For Each Node As String In strArray
                         If String.IsNullOrEmpty(primaryPTServer) Then
                             primaryPTServer = Node

@@ -265,11 +265,11 @@ Partial Public Class Form6
         ListBox19.Items.Clear()
         ListBox16.Items.Clear()
         'Settings tab, user permission tab
-        For Each Item In Users.All.Split("\", StringSplitOptions.RemoveEmptyEntries)
+        For Each Item In Users.All.Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
             ListBox10.Items.Add(Item)
         Next
         'Settings tab, populate items
-        For Each Item In ProductFamilies.Split("\", StringSplitOptions.RemoveEmptyEntries)
+        For Each Item In ProductFamilies.Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
             ComboBox3.Items.Add(Item)
             'Settings tab, project type tab
             ListBox13.Items.Add(Item)
@@ -282,7 +282,7 @@ Partial Public Class Form6
         EnableUserEdit(True)
 
         'settings tab, meeting room tab
-        For Each Item In Rooms.Split("\", StringSplitOptions.RemoveEmptyEntries)
+        For Each Item In Rooms.Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
             ListBox14.Items.Add(Item)
         Next
 

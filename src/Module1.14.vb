@@ -348,6 +348,8 @@ Partial Public Module Module1
         Public Resource As String
         Public ItemType As Integer
         Public ID As String
+        Public UserID As String
+        Public NoUserID As Boolean
         Public Rule As String
     End Structure
 

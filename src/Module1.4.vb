@@ -109,12 +109,12 @@ Partial Public Module Module1
         Dim Hold As Integer
         ' In builds whose product name contains DEV, only DEVADMIN may enter Setup, and even that
         ' user is asked to confirm.
-        If Application.ProductName.touPPER.CONTAINS("DEV") = True And UserName <> "DEVADMIN" Then
+        If System.Windows.Forms.Application.ProductName.touPPER.CONTAINS("DEV") = True And UserName <> "DEVADMIN" Then
             MsgBox("Setup is not available in the test version.")
             Exit Sub
         End If
 
-        If Application.ProductName.touPPER.CONTAINS("DEV") = True Then
+        If System.Windows.Forms.Application.ProductName.touPPER.CONTAINS("DEV") = True Then
             Hold = MsgBox("Are you sure you want to access Setup?", MsgBoxStyle.YesNo)
             If Hold = MsgBoxResult.No Then Exit Sub
         End If
@@ -325,7 +325,7 @@ Partial Public Module Module1
                 STemp2 = ""
                 ' The first two entries of PrimaryPTServerList are the two servers passed to
                 ' SendCommand, and an empty list passes empty strings.
-                PrimaryPTServerListArr = Module1.PrimaryPTServerList.Split("\", StringSplitOptions.RemoveEmptyEntries)
+                PrimaryPTServerListArr = Module1.PrimaryPTServerList.Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
                 For Each TTemp As String In PrimaryPTServerListArr
                     If String.IsNullOrEmpty(STemp) Then
                         STemp = TTemp
@@ -412,7 +412,7 @@ Partial Public Module Module1
                     Dim PrimaryPTServerListArr() As String
                     STemp = ""
                     STemp2 = ""
-                    PrimaryPTServerListArr = StringSafe(PrimaryPTServerList).Split("\", StringSplitOptions.RemoveEmptyEntries)
+                    PrimaryPTServerListArr = StringSafe(PrimaryPTServerList).Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
                     For Each TTemp As String In PrimaryPTServerListArr
                         If String.IsNullOrEmpty(STemp) Then
                             STemp = TTemp
