@@ -221,7 +221,7 @@ Partial Public Class Form17
         End If
     End Sub
 
-    Private Sub TabControl1_GotFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TabControl1_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TabControl1.GotFocus
         ' SelectedIndex is -1 when no page is selected. Focus is forwarded only when a page
         ' exists.
         If TabControl1.SelectedIndex > -1 Then TabControl1.TabPages(TabControl1.SelectedIndex).Focus()

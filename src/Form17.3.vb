@@ -261,29 +261,29 @@ Partial Public Class Form17
         If (KCode >= 48 And KCode <= 57) Or KCode = 8 Or KCode = 44 Or KCode = 32 Then Return (False)
         Return (True)
     End Function
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' One-shot timer that Button11 starts. Focus moves to the end of TextBox3 only after the
         ' tab switch has been handled.
         Timer1.Enabled = False
         TextBox3.SelectionStart = TextBox3.Text.Length
         TextBox3.Focus()
     End Sub
-    Private Sub Button10_Click(sender As Object, e As EventArgs)
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         TabControl1.SelectedIndex = 0
     End Sub
-    Private Sub Button11_Click(sender As Object, e As EventArgs)
+    Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         TabControl1.SelectedIndex = 2
         Timer1.Enabled = True
     End Sub
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         Form3.Timer13.Enabled = True
         ForceExit = True
         Me.Close()
     End Sub
-    Private Sub Button13_Click(sender As Object, e As EventArgs)
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         Me.Close() 'close this window
     End Sub
-    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged
         ' During startup only calls with a Nothing sender run, which lets code force the layout
         ' once.
         If Startup And sender IsNot Nothing Then Exit Sub
@@ -321,7 +321,7 @@ Partial Public Class Form17
         Label13.Visible = Not DoTask
         Label12.Visible = Not DoTask
     End Sub
-    Private Sub Button14_Click(sender As Object, e As EventArgs)
+    Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
         Dim MyDialog As New ColorDialog
         ' Only the fixed basic palette can be chosen, so the picked color can map back to a name.
         MyDialog.AnyColor = False
@@ -334,10 +334,10 @@ Partial Public Class Form17
             End If
         End Using
     End Sub
-    Private Sub Button18_Click(sender As Object, e As EventArgs)
+    Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
         Me.Close() 'close this window
     End Sub
-    Private Sub Button17_Click(sender As Object, e As EventArgs)
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         ' Button17's role follows the caption set by ComboBox2_SelectedIndexChanged, "Cancel" for
         ' non-Task types. Renaming that caption changes this behavior.
         If Button17.Text = "Cancel" Then

@@ -1,7 +1,7 @@
 Partial Class Form17
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button16_Click(sender As Object, e As EventArgs)
+    Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
 
         Dim CloseAfterSave As Boolean = False
 
@@ -210,19 +210,19 @@ Partial Class Form17
         Me.Close()
     End Sub
 
-    Private Sub Button20_Click(sender As Object, e As EventArgs)
+    Private Sub Button20_Click(sender As Object, e As EventArgs) Handles Button20.Click
         If ListBox4.SelectedItem Is Nothing Then Exit Sub
         ListBox1.Items.Add(ListBox4.SelectedItem)
         ListBox4.Items.Remove(ListBox4.SelectedItem)
     End Sub
 
-    Private Sub Button19_Click(sender As Object, e As EventArgs)
+    Private Sub Button19_Click(sender As Object, e As EventArgs) Handles Button19.Click
         If ListBox1.SelectedItem Is Nothing Then Exit Sub
         ListBox4.Items.Add(ListBox1.SelectedItem)
         ListBox1.Items.Remove(ListBox1.SelectedItem)
     End Sub
 
-    Private Sub ListBox4_MouseDoubleClick(sender As Object, e As MouseEventArgs)
+    Private Sub ListBox4_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles ListBox4.MouseDoubleClick
         Button20_Click(Nothing, Nothing)
     End Sub
 
@@ -381,7 +381,7 @@ Partial Class Form17
         End Try
     End Sub
 
-    Private Sub DateTimePicker1_4_CloseUp(sender As Object, e As EventArgs)
+    Private Sub DateTimePicker1_4_CloseUp(sender As Object, e As EventArgs) Handles DateTimePicker1.CloseUp, DateTimePicker4.CloseUp
         If Startup Then Return
         If sender Is DateTimePicker1 Then
 
@@ -392,15 +392,15 @@ Partial Class Form17
         End If
     End Sub
 
-    Private Sub DateTimePicker1_4_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub DateTimePicker1_4_ValueChanged(sender As Object, e As EventArgs) Handles DateTimePicker1.ValueChanged, DateTimePicker4.ValueChanged
 
     End Sub
 
-    Private Sub DateTimePicker1_4_LostFocus(sender As Object, e As EventArgs)
+    Private Sub DateTimePicker1_4_LostFocus(sender As Object, e As EventArgs) Handles DateTimePicker1.LostFocus, DateTimePicker4.LostFocus
         DateTimePicker1_4_CloseUp(sender, Nothing)
     End Sub
 
-    Private Sub DateTimePicker1_4_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub DateTimePicker1_4_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DateTimePicker1.KeyPress, DateTimePicker4.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then DateTimePicker1_4_CloseUp(sender, Nothing)
 
     End Sub
@@ -416,7 +416,7 @@ Partial Class Form17
 
     End Sub
 
-    Private Sub DateTimePicker2_3_CloseUp(sender As Object, e As EventArgs)
+    Private Sub DateTimePicker2_3_CloseUp(sender As Object, e As EventArgs) Handles DateTimePicker2.CloseUp, DateTimePicker3.CloseUp
 
         If Startup Then Return
         If sender Is DateTimePicker2 Then
@@ -427,15 +427,15 @@ Partial Class Form17
         End If
     End Sub
 
-    Private Sub DateTimePicker2_3_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub DateTimePicker2_3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DateTimePicker2.KeyPress, DateTimePicker3.KeyPress
         If e.KeyChar = Convert.ToChar(Keys.Enter) Then DateTimePicker2_3_CloseUp(sender, Nothing)
     End Sub
 
-    Private Sub DateTimePicker2_3_LostFocus(sender As Object, e As EventArgs)
+    Private Sub DateTimePicker2_3_LostFocus(sender As Object, e As EventArgs) Handles DateTimePicker2.LostFocus, DateTimePicker3.LostFocus
         DateTimePicker2_3_CloseUp(sender, Nothing)
     End Sub
 
-    Private Sub DateTimePicker2_3_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub DateTimePicker2_3_ValueChanged(sender As Object, e As EventArgs) Handles DateTimePicker2.ValueChanged, DateTimePicker3.ValueChanged
 
     End Sub
 End Class

@@ -15,7 +15,7 @@ Partial Public Class Form17
         DateTimePicker3.Value = AddBusinessDaysToDate(DateTimePicker2.Value, CCInt(TextBox8.Text), Nothing, StringSafe(ComboBox4.Text))
     End Sub
 
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         Exit Sub
     End Sub
 
@@ -74,7 +74,7 @@ Partial Public Class Form17
         End If
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
         If Not CheckBox3.Checked And Not CheckBox4.Checked And Not CheckBox5.Checked And Not CheckBox6.Checked And Not CheckBox7.Checked And Not CheckBox8.Checked And Not CheckBox9.Checked Then
             MsgBox("Nothing has been marked as changed, so nothing can be updated.")
             Exit Sub

@@ -76,7 +76,7 @@ Partial Public Class Form17
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
 
-    Private Sub Form17_Load(sender As Object, e As EventArgs)
+    Private Sub Form17_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         TrackWhatChangedTLItem = ""
         RowValue = ""
         Try
@@ -306,28 +306,28 @@ Partial Public Class Form17
     End Sub
 
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If ListBox2.SelectedItem Is Nothing Then Exit Sub
         ListBox3.Items.Add(ListBox2.SelectedItem)
         ListBox2.Items.Remove(ListBox2.SelectedItem)
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         If ListBox3.SelectedItem Is Nothing Then Exit Sub
         ListBox2.Items.Add(ListBox3.SelectedItem)
         ListBox3.Items.Remove(ListBox3.SelectedItem)
     End Sub
 
-    Private Sub ListBox2_MouseDoubleClick(sender As Object, e As MouseEventArgs)
+    Private Sub ListBox2_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles ListBox2.MouseDoubleClick
         Button1_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Close()
     End Sub
 
     'ASSIGN THE TASK TAB 1
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         If ComboBox3.SelectedItem Is Nothing Then
             MsgBox("Please select a task recipient before continuing.")
             Exit Sub
@@ -365,7 +365,7 @@ Partial Public Class Form17
 
     End Sub
 
-    Private Sub Form17_Closing(sender As Object, e As CancelEventArgs)
+    Private Sub Form17_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         Form17Top = Top
         Form17Left = Left
         If ForceExit Then
@@ -422,16 +422,16 @@ Partial Public Class Form17
         End If
     End Sub
 
-    Private Sub Form17_Closed(sender As Object, e As EventArgs)
+    Private Sub Form17_Closed(sender As Object, e As EventArgs) Handles Me.Closed
         InTimelineEdit = False
         Dispose()
     End Sub
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs)
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         Close()
     End Sub
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs)
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         TabControl1.SelectedIndex = 0
     End Sub
 

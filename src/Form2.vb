@@ -730,17 +730,17 @@ Partial Public Class Form2
 
     End Sub
 
-    Private Sub RadioButton1_Click(sender As Object, e As System.EventArgs)
+    Private Sub RadioButton1_Click(sender As Object, e As System.EventArgs) Handles RadioButton1.Click
         RadioButton2.Checked = False
         RadioButton3.Checked = False
     End Sub
 
-    Private Sub RadioButton2_Click(sender As Object, e As System.EventArgs)
+    Private Sub RadioButton2_Click(sender As Object, e As System.EventArgs) Handles RadioButton2.Click
         RadioButton1.Checked = False
         RadioButton3.Checked = False
     End Sub
 
-    Private Sub RadioButton3_Click(sender As Object, e As System.EventArgs)
+    Private Sub RadioButton3_Click(sender As Object, e As System.EventArgs) Handles RadioButton3.Click
         RadioButton1.Checked = False
         RadioButton2.Checked = False
     End Sub

@@ -5,7 +5,7 @@ Partial Public Class Form3
     ''' Filled from the role entries in Button13_Click, where every entry is checked. Admins are
     ''' added only if they are not already listed under a role.
     ''' </summary>
-    Friend CLB1 As CLB2
+    Friend CLB1 As New CLB2
     ''' <summary>
     ''' Set only when a role entry changes, not when location or group access changes. It is cleared
     ''' only after the notice is sent, so a failed save leaves it set for the next successful one.
