@@ -67,9 +67,9 @@ Partial Class Form3
                 components.Dispose()
             End If
             CLB1.Dispose()
-            myFont3.Dispose()
-            myFont2.Dispose()
-            myFont.Dispose()
+            myFont3?.Dispose()
+            myFont2?.Dispose()
+            myFont?.Dispose()
             myFontDefault.Dispose()
             myFontDefault2.Dispose()
         Finally

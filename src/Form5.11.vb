@@ -290,4 +290,16 @@ Partial Public Class Form5
         Next
     End Sub
 
+    ' The search report's criteria (Button18_Click): development locations, product types, program
+    ' types and initiatives from the shared settings, all checked, and the journal areas it searches
+    ' by their first three letters.
+    Private Sub FillReportCriteria()
+        For Each Pair As Object() In {New Object() {CLB1, DevLoc}, New Object() {CLB12, ProductFamilies}, New Object() {CLB14, ProgramTypes}, New Object() {CLB15, Initiatives}}
+            For Each Item As String In StringSafe(Pair(1)).Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
+                DirectCast(Pair(0), CLB2).Items.Add(Item, True)
+            Next
+        Next
+        CLB13.Items.AddRange({"Engineering", "Purchasing", "Production", "Marketing", "Quality", "Sales", "Events Log", "Parts Affected", "Administrative"})
+    End Sub
+
 End Class

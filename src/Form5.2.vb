@@ -254,6 +254,7 @@ Partial Public Class Form5
         CLB13.ItemHeight = CLB13.ItemHeight * DPIScale
         CheckedListBox3.Visible = False
         CLB13.Visible = True
+        FillReportCriteria()
 
 
         ' DoubleBuffered is protected on DataGridView, so it can only be set through reflection
