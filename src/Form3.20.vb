@@ -222,7 +222,7 @@ Partial Public Class Form3
 
     End Sub
 
-    Private Sub TextBox19_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox19_TextChanged(sender As Object, e As EventArgs) Handles TextBox19.TextChanged
 
     End Sub
 
@@ -312,7 +312,7 @@ Partial Public Class Form3
     ''' Only the row at e.RowIndex is styled, not the rest of a multi-row batch. Any error is
     ''' swallowed.
     ''' </summary>
-    Private Sub DataGridView1_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs)
+    Private Sub DataGridView1_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
 
         Dim ms As String
         Try

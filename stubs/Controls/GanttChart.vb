@@ -94,6 +94,9 @@ Namespace GanttChart
             End Get
         End Property
 
+        ' The date under the mouse, for telling which of a bar's stars it is near.
+        Public ReadOnly Property MouseOverColumnDate As Date
+
         Public ReadOnly Property MouseOverRowValue As Object
             Get
                 Return If(HoverBar Is Nothing, Nothing, HoverBar.Value)
@@ -296,6 +299,7 @@ Namespace GanttChart
                 End With
                 Invalidate()
             End If
+            _MouseOverColumnDate = FromDate.AddDays((e.X - LabelWidth()) / PixelsPerDay(LabelWidth()))
             Dim Over As BarInformation = BarAt(e.Location)
             If Over IsNot HoverBar Then HoverBar = Over : Invalidate()
             MyBase.OnMouseMove(e)

@@ -1,0 +1,37 @@
+''' <summary>
+''' Hold reminder date for Project(PCurrent). OK writes HoldReminderDate ("M/d/yyyy", or "" when
+''' the box is unticked); Cancel leaves it unchanged, which the callers read as no change.
+''' </summary>
+Public Class Dialog2
+
+    Private Sub Dialog2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+        DateTimePicker1.Value = CCDate(Project(PCurrent).HoldReminderDate)
+        DateTimePicker1.Checked = Not String.IsNullOrEmpty(Project(PCurrent).HoldReminderDate)
+
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+
+        If DateTimePicker1.Checked Then
+            Project(PCurrent).HoldReminderDate = DateTimePicker1.Value.Month & "/" & DateTimePicker1.Value.Day & "/" & DateTimePicker1.Value.Year
+        Else
+            Project(PCurrent).HoldReminderDate = ""
+        End If
+        Close()
+
+    End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+
+        Close()
+
+    End Sub
+
+    Private Sub Dialog2_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+
+        ' Each showing starts from the project's current date.
+        MyBase.Dispose()
+
+    End Sub
+End Class
