@@ -1,3 +1,5 @@
+Imports System.Deployment.Application
+
 Partial Module Module1
 
     ''' <summary>
@@ -146,6 +148,19 @@ Partial Module Module1
             End If
         End With
         Return False
+    End Function
+
+    ' The ClickOnce version when the program was deployed that way (Log_On, Log_Off), else Ver. Kept
+    ' apart so that a runtime without ClickOnce fails here, inside the callers' Try.
+    Friend Function DeployedVersion(Ver As String) As String
+        Dim TVer As Version
+        If ApplicationDeployment.IsNetworkDeployed Then
+            TVer = ApplicationDeployment.CurrentDeployment.CurrentVersion
+            Ver = "V" & TVer.Major & "." & TVer.Minor & "." & TVer.Build & "." & TVer.Revision
+            TVer = Nothing
+        Else
+        End If
+        Return Ver
     End Function
 
 End Module

@@ -262,12 +262,7 @@ Partial Public Module Module1
         Ver = "Unknown"
         Try
             Ver = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString
-            If ApplicationDeployment.IsNetworkDeployed Then
-                TVer = ApplicationDeployment.CurrentDeployment.CurrentVersion
-                Ver = "V" & TVer.Major & "." & TVer.Minor & "." & TVer.Build & "." & TVer.Revision
-                TVer = Nothing
-            Else
-            End If
+            Ver = DeployedVersion(Ver)
         Catch ex As Exception
 
         End Try
@@ -295,12 +290,7 @@ Partial Public Module Module1
 
         Try
             Ver = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString
-            If ApplicationDeployment.IsNetworkDeployed Then
-                TVer = ApplicationDeployment.CurrentDeployment.CurrentVersion
-                Ver = "V" & TVer.Major & "." & TVer.Minor & "." & TVer.Build & "." & TVer.Revision
-                TVer = Nothing
-            Else
-            End If
+            Ver = DeployedVersion(Ver)
         Catch ex As Exception
 
         End Try
