@@ -54,13 +54,13 @@ Public Class Form1
             End If
         End If
 
-        ' Outside SSL mode the shared folder is used while it holds the settings, the cache servers
-        ' otherwise.
-        LoadByIP = Not LoadBySSL AndAlso Not File.Exists(PMPath & "\MasterSettings.dat")
+        ' Outside SSL mode the cache servers serve the program; the shared settings name them, so
+        ' they are chosen once those are loaded.
+        LoadByIP = Not LoadBySSL
         SetUpProject()
+        LoadSettings()
         SelectBestCacheServer()
         EnumerateServers()
-        LoadSettings()
         SetPermissions()
 
         GetAdminLockout()
@@ -234,11 +234,7 @@ Public Class Form1
         Timer2.Enabled = False
         ' Form5 raises one notice at a time and waits until it is cleared here.
         If Not String.IsNullOrEmpty(OutMessage) Then
-            If OutMessage = BMessage Or OutMessage = LMessage Then
-                Dim Notice As New PopUpMessage("Project Tracker", OutMessage, 60, True, Color.LightBlue, Color.White, Color.MidnightBlue, Color.LightBlue, Color.Black)
-            Else
-                NotifyIcon1.ShowBalloonTip(30000, "Project Tracker", OutMessage, ToolTipIcon.Info)
-            End If
+            Dim Notice As New PopUpMessage("Project Tracker", OutMessage, 60, True, Color.LightBlue, Color.White, Color.MidnightBlue, Color.LightBlue, Color.Black)
             OutMessage = ""
         End If
         If BumpMainForm Then
@@ -303,9 +299,12 @@ Public Class Form1
         ShowViewEditForm()
     End Sub
 
-    ' The notices ask the user to click them to see their items.
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click, MyItemsToolStripMenuItem.Click, NotifyIcon1.BalloonTipClicked
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click, MyItemsToolStripMenuItem.Click
         ShowMyItemsForm()
+    End Sub
+
+    Private Sub DashboardToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DashboardToolStripMenuItem.Click
+        If InDashboardForm Then BumpDashboardForm = True Else Form16.Show()
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click, SetupToolStripMenuItem.Click

@@ -37,7 +37,7 @@ Public Class ProjectServer
         ' as the server and the user who starts the program as administrator.
         If Not File.Exists(Resolve("MasterSettings.dat")) Then
             If String.IsNullOrEmpty(adminUser) Then adminUser = Environment.UserName
-            WriteLines(Resolve("MasterSettings.dat"), {"ADMN " & adminUser.ToUpper, "PRJN 0", "MTGS W A010 P111 H111", "ROOM \\", "PRJC \\", "SRVR \127.0.0.1\"})
+            WriteLines(Resolve("MasterSettings.dat"), {"ADMN " & adminUser.ToUpper, "PRJN 0", "MTGS W A010 P111 H111", "ROOM \\", "PRJC \\", "SRVR \127.0.0.1\localhost\"})
         End If
         If Not File.Exists(Resolve("MasterSettings2.dat")) Then WriteLines(Resolve("MasterSettings2.dat"), {"PRJN 0"})
     End Sub
