@@ -54,13 +54,14 @@ Public Class Form1
             End If
         End If
 
-        ' Outside SSL mode the cache servers serve the program; the shared settings name them, so
-        ' they are chosen once those are loaded.
+        ' Outside SSL mode the cache servers serve the program. The shared settings name them, so
+        ' they are chosen once those are loaded; until then the local server (SavedLocalIP) serves.
         LoadByIP = Not LoadBySSL
-        SetUpProject()
+        CacheServerPrimary = SavedLocalIP
         LoadSettings()
         SelectBestCacheServer()
         EnumerateServers()
+        SetUpProject()
         SetPermissions()
 
         GetAdminLockout()
