@@ -478,6 +478,7 @@ Partial Public Class Form3
     ''' prototype and actual cost. Editable unlocks the amounts.
     ''' </summary>
     Private Sub DisplayCosting(ByVal PrjIndex As Integer, ByVal Editable As Boolean)
+        If PrjIndex = PCurrent Then Button103_Click(Nothing, Nothing) ' the pricing tab shows the project's prices
         If DataGridView3.IsDisposed Then Exit Sub ' the costing page is removed at load (Form3_Load)
         Dim Headers() As String = {"Cost Area", "Budget", "Prototype", "Actual"}
         For c As Integer = DataGridView3.ColumnCount To Headers.Length - 1
