@@ -1343,7 +1343,7 @@ Partial Class Form2
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button7)
-        Me.MaximumSize = New System.Drawing.Size(876, 679)
+        Me.MaximumSize = New System.Drawing.Size(960, 760)
         Me.Name = "Form2"
         Me.Text = "New Project Request"
         Me.TabControl1.ResumeLayout(False)
