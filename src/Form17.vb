@@ -14,14 +14,14 @@ Partial Public Class Form17
     Private SavedTaskDefinition As String 'used to determine if the task definition changed
     Private SavedRequestedDate As String
     Private TaskID As String
-    Private Startup As Boolean
+    Private Startup As Boolean = True
     Private Dependency As String
     Private RowID As String
     Private SavedStartDate As String
     Private SavedHours As String
     Private RowValue As String
     Private SavedTaskPhase As String
-    Private SavedStatus As String
+    Private SavedStatus As String = ""
     Private SavedTitle As String
     Private SavedRowList As String
     Private SavedHoursEst As String

@@ -44,7 +44,7 @@ Partial Public Class Form2
                     Dim bFormatter As New BinaryFormatter
                     'setup item for serialization
                     'create two-way binary serialization of the data, and write the actual file
-                    Project(PCurrent).DataVersion = 27
+                    TProject.DataVersion = 27
                     bFormatter.Serialize(fstream, TProject)
                     fstream.Flush(True)
 

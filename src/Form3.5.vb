@@ -117,8 +117,9 @@ Partial Public Class Form3
 
         Button11.Enabled = True
         TextBox5.Enabled = True
-        ' These two stay disabled here while the buttons around them are enabled.
-        Button27.Enabled = False
+        ' Button43 stays disabled here while the buttons around them are enabled; the Filter
+        ' button stays usable, as this runs after every project load.
+        Button27.Enabled = True
         Button43.Enabled = False
         Button33.Enabled = True
 

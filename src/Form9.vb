@@ -134,7 +134,7 @@ Public Class Form9
                 End Try
 
                 Dim done As Boolean = False
-                If ((Not LoadBySSL) And stream.CanWrite And stream.CanRead) Or ((LoadBySSL) And sslStream.CanWrite And sslStream.CanRead) Then
+                If ((Not LoadBySSL) AndAlso stream.CanWrite And stream.CanRead) OrElse ((LoadBySSL) AndAlso sslStream.CanWrite And sslStream.CanRead) Then
 
                     ' Translate the passed message into UTF-8 and store it as a Byte array.
                     Dim data As [Byte]() = System.Text.Encoding.UTF8.GetBytes("REQUEST_STATUS" & CrLf)

@@ -232,8 +232,8 @@ Partial Module Module1
             '_ = No data
             Dim MidnightRef As String = Start.Split(" ")(0) & " 12:00 AM"
             Dim Value As String = ""
-            Dim LowerLimit As Integer = CCDate(Start).Subtract(CCDate(MidnightRef)).TotalMinutes / 5
-            Dim UpperLimit As Integer = ((CCDate(Finish).Subtract(CCDate(MidnightRef)).TotalMinutes - 1) / 5) - LowerLimit
+            Dim LowerLimit As Integer = Convert.ToDateTime(Start).Subtract(CCDate(MidnightRef)).TotalMinutes / 5
+            Dim UpperLimit As Integer = ((Convert.ToDateTime(Finish).Subtract(CCDate(MidnightRef)).TotalMinutes - 1) / 5) - LowerLimit
             Dim UsageMarkers As String
             Dim ComparisonText As String = ""
             For Each Recipient As Outlook.Recipient In NewMeeting.Recipients
