@@ -43,15 +43,11 @@ Partial Public Class Form3
         Dim ThisName As String = ""
         If MsgBoxResult.Yes <> MsgBox(MsgString1, MsgBoxStyle.YesNo, "Rebuild Attachment List") Then Exit Sub
         Dim Foundnode As Boolean
-        Dim EEE As Integer
         For Each FoundFile As String In My.Computer.FileSystem.GetFiles(FS, FileIO.SearchOption.SearchTopLevelOnly)
             Foundnode = False
             For Each F As TreeNode In TreeView1.Nodes.Find("", True)
-                EEE = InStrRev(FoundFile, "\")
-                ' InStrRev is 1-based and Substring is 0-based, so this starts just past the last
-                ' backslash. For example, "C:\A\b.pdf" gives EEE = 5 and Substring(5, 5) =
-                ' "b.pdf".
-                ThisName = FoundFile.Substring(EEE, FoundFile.Length - EEE)
+                ' The file name alone, whichever separator the system puts in the path.
+                ThisName = IO.Path.GetFileName(FoundFile)
                 ' A file counts as already listed when its name appears anywhere in an attachment
                 ' node's text, ignoring case. Only nodes with SelectedImageIndex 1 are treated as
                 ' attachments.
@@ -63,8 +59,7 @@ Partial Public Class Form3
             ' With no nodes the inner loop never runs, so the file name is taken here. Without
             ' this, ThisName would stay empty for the first file.
             If TreeView1.Nodes.Count = 0 Then
-                EEE = InStrRev(FoundFile, "\")
-                ThisName = FoundFile.Substring(EEE, FoundFile.Length - EEE)
+                ThisName = IO.Path.GetFileName(FoundFile)
             End If
             If Not Foundnode Then
                 ' New nodes go at the root with image index 1, which marks them as attachments for
@@ -162,6 +157,8 @@ Partial Public Class Form3
             If REt.StartsWith("OK") Then
                 'Worked
                 InitialDescription = CleanInput(Editor1.BodyHtml)
+                Project(PCurrent).Description = CleanInput(Editor1.BodyText)
+                Project(PCurrent).DescriptionFormatted = InitialDescription
                 Button87.Enabled = False
                 Button109.Enabled = False
                 DescriptionChanged = False

@@ -576,13 +576,10 @@ Partial Public Class Form3
         DataGridView1.Rows.Clear()
         If Project Is Nothing OrElse Status = "" Then Exit Sub
         Dim Closed As Boolean = Status = "REJECTED" Or Status = "COMPLETED"
-        ' The meeting list holds, per line (Active, Pending, Hold), the numbers left out.
+        ' The meeting list holds the numbers left out, "\12\305\" per line (Active, Pending, Hold, an
+        ' unedited line empty); a number is one project's, so the lines need not be told apart.
         Dim MeetingLeftOut As String = ""
-        If InMeeting AndAlso Not ShowHiddenProjectsInMeeting AndAlso Not String.IsNullOrEmpty(MeetingFilterList) Then
-            Dim Lines() As String = MeetingFilterList.Split(New String() {"\\"}, StringSplitOptions.None)
-            Dim Line As Integer = Array.IndexOf({"ACTIVE", "PENDING", "HOLD"}, Status)
-            If Line >= 0 AndAlso Line < Lines.Length Then MeetingLeftOut = Lines(Line) & "\"
-        End If
+        If InMeeting AndAlso Not ShowHiddenProjectsInMeeting Then MeetingLeftOut = StringSafe(MeetingFilterList)
         Dim Passes = Function(P As ProjectType) As Boolean
                          With P
                              If Filter.ByTitle AndAlso InStr("\" & UCase(.Title), UCase(Filter.Title)) = 0 Then Return False
