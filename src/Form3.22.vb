@@ -454,10 +454,11 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' Money and number fields take no letters.
+    ''' Money and number fields take digits and one '.' (read with Val, which stops at any other
+    ''' character); control keys such as Backspace pass.
     ''' </summary>
     Private Sub Number_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox94.KeyPress, TextBox96.KeyPress, TextBox97.KeyPress, TextBox99.KeyPress, TextBox100.KeyPress, TextBox102.KeyPress, TextBox103.KeyPress, TextBox105.KeyPress, TextBox106.KeyPress, TextBox107.KeyPress, TextBox128.KeyPress
-        If Char.IsLetter(e.KeyChar) Then e.Handled = True
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or (e.KeyChar = "."c And Not CType(sender, TextBox).Text.Contains(".")))
     End Sub
 
     ''' <summary>

@@ -46,6 +46,8 @@ Partial Public Class Form6
                 AdminLock = True
             End If
             SaveMe = False
+            ' The close publishes this edit, so it must not reload the server's settings over it first.
+            TriggerLoadSettings = False
         End If
         If AdminLock Then WriteSettingsFile()
 

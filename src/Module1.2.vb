@@ -604,7 +604,7 @@ Partial Public Module Module1
         End If
 
         If CalendarList Is Nothing OrElse CalendarList.Count < 1 Then
-            CalendarList = DetermineRelevantCalendarItems(StartDate.AddDays(-10), StartDate.AddDays(10 + (2 * NumDays)))
+            CalendarList = DetermineRelevantCalendarItems(StartDate.AddDays(-10 - (2 * Math.Abs(NumDays))), StartDate.AddDays(10 + (2 * Math.Abs(NumDays))))
         End If
 
         Do While DayCount < Math.Abs(NumDays) + 1

@@ -82,7 +82,7 @@ Partial Public Module Module1
         'need to only get the calendar items for that user within that same range
         Dim RCI As List(Of CalendarItemStructure) = DetermineRelevantCalendarItems(ODate.AddDays(-10), ODate.AddDays(10))
         Dim CalendarItems As List(Of CalendarItemStructure) = RCI.FindAll(Function(x) x.UserID.Split(",").Contains(Resource) AndAlso x.StartDate <= ODate AndAlso x.EndDate > ODate)
-        Dim BlockOut As List(Of CalendarItemStructure) = RCI.FindAll(Function(x) x.NoUserID)
+        Dim BlockOut As List(Of CalendarItemStructure) = RCI.FindAll(Function(x) x.NoUserID AndAlso x.StartDate <= ODate AndAlso x.EndDate > ODate)
 
         If CalendarItems IsNot Nothing AndAlso CalendarItems.Count > 0 Then Return True
         If ODate.DayOfWeek = DayOfWeek.Saturday Or ODate.DayOfWeek = DayOfWeek.Sunday Then Return False
@@ -106,7 +106,7 @@ Partial Public Module Module1
             For Each dayN As Date In Enumerable.Range(0, (Day1 - Day2).Days).Select(Function(n) Day2.AddDays(n))
                 'need to only get the calendar items for that user within that same range
                 Dim CalendarItems As List(Of CalendarItemStructure) = RelevantCalendarItems.FindAll(Function(x) x.UserID.Split(",").Contains(Resource) AndAlso x.StartDate <= dayN AndAlso x.EndDate > dayN)
-                Dim BlockOut As List(Of CalendarItemStructure) = RelevantCalendarItems.FindAll(Function(x) x.NoUserID)
+                Dim BlockOut As List(Of CalendarItemStructure) = RelevantCalendarItems.FindAll(Function(x) x.NoUserID AndAlso x.StartDate <= dayN AndAlso x.EndDate > dayN)
 
                 If CalendarItems IsNot Nothing AndAlso CalendarItems.Count > 0 Then
                     counter += 1
