@@ -163,6 +163,7 @@ Partial Public Module Module1
 			IsECOAdmin = True
 			If Permission > 0 Then
 				IsReserveAdmin = True
+				IsAdmin = False
 			Else
 				IsAdmin = True
 				IsReserveAdmin = False
@@ -170,6 +171,7 @@ Partial Public Module Module1
 		Else
 			IsECOAdmin = False
 			IsAdmin = False
+			IsReserveAdmin = False
 		End If
 
 		If InStr(Users.Admin, "\" & UserName & "\") > 0 Then
