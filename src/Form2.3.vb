@@ -397,13 +397,13 @@ Partial Public Class Form2
     ''' <summary>
     ''' Number boxes show "1,234.5" and are edited without the separators.
     ''' </summary>
-    Private Sub Number_GotFocus(sender As Object, e As EventArgs) Handles TextBox17.GotFocus, TextBox20.GotFocus, TextBox30.GotFocus, TextBox32.GotFocus, TextBox34.GotFocus
+    Private Sub Number_GotFocus(sender As Object, e As EventArgs) Handles TextBox17.GotFocus, TextBox20.GotFocus, TextBox30.GotFocus, TextBox32.GotFocus, TextBox33.GotFocus, TextBox34.GotFocus
         Dim Box As TextBox = CType(sender, TextBox)
         Box.Text = Box.Text.Replace(",", "").Trim
         Box.SelectAll()
     End Sub
 
-    Private Sub Number_LostFocus(sender As Object, e As EventArgs) Handles TextBox17.LostFocus, TextBox20.LostFocus, TextBox30.LostFocus, TextBox32.LostFocus, TextBox34.LostFocus
+    Private Sub Number_LostFocus(sender As Object, e As EventArgs) Handles TextBox17.LostFocus, TextBox20.LostFocus, TextBox30.LostFocus, TextBox32.LostFocus, TextBox33.LostFocus, TextBox34.LostFocus
         Dim Box As TextBox = CType(sender, TextBox)
         If Not String.IsNullOrWhiteSpace(Box.Text) Then Box.Text = Format(CCDbl(Box.Text.Replace(",", "")), "#,##0.##")
     End Sub
@@ -411,7 +411,7 @@ Partial Public Class Form2
     ''' <summary>
     ''' Digits, backspace and one '.'.
     ''' </summary>
-    Private Sub Number_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox17.KeyPress, TextBox20.KeyPress, TextBox30.KeyPress, TextBox33.KeyPress, TextBox34.KeyPress
+    Private Sub Number_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox17.KeyPress, TextBox20.KeyPress, TextBox30.KeyPress, TextBox32.KeyPress, TextBox33.KeyPress, TextBox34.KeyPress
         Dim Box As TextBox = CType(sender, TextBox)
         e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or (e.KeyChar = "."c And Not Box.Text.Contains(".")))
     End Sub
