@@ -27,13 +27,6 @@ Public Class ProgramFixture
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' The program's forms close and its thread's message loop ends before the test process does.
-        UI.Run(Sub()
-                   For Each Open As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList
-                       Open.Hide()
-                   Next
-                   System.Windows.Forms.Application.ExitThread()
-               End Sub)
         Server.Stop()
     End Sub
 End Class
