@@ -130,7 +130,7 @@ Partial Public Class Form2
             e.Cancel = False
             InNewForm = False
             OKToExit = True
-            MyBase.Dispose()
+            If Not Modal Then MyBase.Dispose() ' a dialog (read-only view, update) is disposed by its caller; Mono never ends a dialog disposed while closing
 
         Else
             e.Cancel = True

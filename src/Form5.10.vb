@@ -108,7 +108,7 @@ Partial Public Class Form5
             Dim K As Integer = DataGridView2.Rows(e.RowIndex).Cells(0).Value
             Dim i As Integer
             ' If no project number matches, PCurrent keeps whatever value it already had.
-            For i = 1 To PTotal - 1
+            For i = 0 To PTotal - 1
                 If AProject(i).Number = K.ToString() Then
                     PCurrent = i
                     Exit For
@@ -159,7 +159,7 @@ Partial Public Class Form5
         If Not DataGridView2.CurrentCell Is Nothing Then
             Dim K As Integer = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(0).Value
             Dim i As Integer
-            For i = 1 To PTotal - 1
+            For i = 0 To PTotal - 1
                 If AProject(i).Number = K.ToString() Then
                     PCurrent = i
                     Exit For

@@ -1115,7 +1115,7 @@ Partial Class Form5
         Me.CheckBox11.Name = "CheckBox11"
         Me.CheckBox11.Size = New System.Drawing.Size(64, 17)
         Me.CheckBox11.TabIndex = 13
-        Me.CheckBox11.Text = "On time"
+        Me.CheckBox11.Text = "Overdue"
         '
         'CheckBox12
         '
@@ -1124,7 +1124,7 @@ Partial Class Form5
         Me.CheckBox12.Name = "CheckBox12"
         Me.CheckBox12.Size = New System.Drawing.Size(64, 17)
         Me.CheckBox12.TabIndex = 14
-        Me.CheckBox12.Text = "Overdue"
+        Me.CheckBox12.Text = "On time"
         '
         'CheckBox13
         '

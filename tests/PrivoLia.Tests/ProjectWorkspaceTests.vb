@@ -26,8 +26,7 @@ Public Class ProjectWorkspaceTests
         Return Day.Month & "/" & Day.Day & "/" & Day.Year
     End Function
 
-    ' Job 10: status lists and tier boxes choose the list, a selected row loads into the tabs, a project is found by
-    ' number (OutLocation/GoToProject), the window size is kept.
+    ' Job 10: lists and tiers choose what is listed; a selected row loads; go to a project by number; window size kept.
     <Fact>
     Public Sub ListsTiersSelectionGoToAndWindowSize()
         Dim P As String = SubmitProject("Lists pump", 1), Q As String = SubmitProject("Lists gauge", 3), Width As Integer
@@ -65,7 +64,7 @@ Public Class ProjectWorkspaceTests
         CloseWorkspace()
     End Sub
 
-    ' Job 25: Form8's Apply filters the list, Save Permanent also saves it locally, Cancel keeps it, Clear empties the form.
+    ' Job 25: Form8's Apply filters the list, Save Permanent also saves it locally, Cancel keeps it, Clear empties it.
     <Fact>
     Public Sub FilterAppliesSavesCancelsAndClears()
         Dim R As String = SubmitProject("Filter zinc", 1), S As String = SubmitProject("Filter tin", 1)
@@ -93,8 +92,7 @@ Public Class ProjectWorkspaceTests
         Assert.Equal("False", GetSetting("PrivoLia", "Default Settings", "FilterByTitle", ""))
     End Sub
 
-    ' Job 11: approve, hold with a reminder (Dialog2), change it, resume, complete, reactivate and return to Pending (the
-    ' developer's buttons), reject: the server moves the file and the team is mailed.
+    ' Job 11: approve, hold (Dialog2), change the reminder, resume, complete, reactivate, return to Pending, reject.
     <Fact>
     Public Sub StatusWorkflowMovesTheProjectAndMailsTheTeam()
         Dim A As String = SubmitProject("Workflow pump", 1), B As String = SubmitProject("Workflow valve", 2), User As String = UserName
@@ -164,8 +162,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 12: an ad-hoc meeting (Button21) saved (Button23), one cancelled (Button108), the notes edited (Button33); a
-    ' meeting sent to Outlook after the free/busy check (Button61, Dialog1, Dialog10), which then refuses the booked slot.
+    ' Job 12: meetings held (Button21/23), cancelled (108), edited (33); one sent after free/busy (61, Dialog1, Dialog10).
     <Fact>
     Public Sub ProjectMeetingsAreHeldEditedAndScheduled()
         Dim M As String = SubmitProject("Meeting press", 1), Day As Date = Today.AddDays(3)
@@ -234,9 +231,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Jobs 12, 19, 27: the meeting list is edited in Form11 (Dialog6), the meeting on the saved list leaves the unticked
-    ' project out, Form4 keeps notes per project and the attendees, and the end logs the notes in the project, saves the
-    ' minutes in Meetings\ and mails them.
+    ' Jobs 12, 19, 27: the list kept in Form11 (Dialog6), notes and attendees in Form4, minutes logged, saved and mailed.
     <Fact>
     Public Sub RecurringMeetingUsesTheListKeepsNotesAndSavesMinutes()
         Dim K As String = SubmitProject("Meeting crane", 2), L As String = SubmitProject("Meeting hoist", 2)
@@ -287,8 +282,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Jobs 13, 14, 35: a folder (Button86) and a file in it (Button17, Dialog4's progress) are added, a file put on the share
-    ' is taken into the list (Button47), an attachment is named the external scope of work (Button57, Dialog7).
+    ' Jobs 13, 14, 35: folder and file added (Button86/17, Dialog4), list rebuilt (47), scope of work named (57, Dialog7).
     <Fact>
     Public Sub AttachmentsAreAddedRebuiltAndNamedScopeOfWork()
         Dim A As String = SubmitProject("Attached bracket", 1), Progress As String = ""
@@ -331,9 +325,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 13: a note to the checked team members (Button34, Dialog5); the sample, prototype and feedback requests
-    ' (Button58/59/60) to purchasing, production and sales; a final approval (Button5) and a rejection (Button15); the
-    ' prototype order status from the server (REQUEST_PROTO_PR).
+    ' Job 13: note to the team (Button34), sample/prototype/feedback requests (58/59/60), approve (5), reject (15), orders.
     <Fact>
     Public Sub NotesRequestsApprovalsAndPrototypeOrders()
         Dim N As String = SubmitProject("Requests winch", 1, Deliveries:=True)
@@ -384,9 +376,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 15: assignments saved (Button12, the team mailed) and reverted (Button13); the description saved (Button87),
-    ' an edit cancelled (Button109); type and priority saved (Button104), reverted (Button105); the requested date changed
-    ' (">End" row, Button79, Dialog8, Dialog5); the validation plan saved, a results edit cancelled (Button50).
+    ' Job 15: assignments (12/13), description (87/109), type and priority (104/105), requested date (79, Dialog8), validation.
     <Fact>
     Public Sub DefinitionAssignmentsDateAndValidationAreEdited()
         Dim D As String = SubmitProject("Definition lever", 1), NewDate As Date = Today.AddDays(90)
@@ -455,9 +445,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 16: each department journal, the affected parts, the product journal and both memos are saved by their own
-    ' button, a memo edit is cancelled to the saved text, a pricing user's pricing is saved (its rationale added to the
-    ' product journal) and cancelled, and a click on a journal page moves to its end.
+    ' Job 16: every journal and memo saved by its button, a memo edit cancelled, pricing saved and cancelled, page click.
     <Fact>
     Public Sub JournalsMemosAndPricingAreSavedAndCancelled()
         Dim J As String = SubmitProject("Journal hinge", 1)
@@ -506,9 +494,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 28: Form12 reserves one type's priority list (START_EDIT_PRIORITY), saves the order a drag gives
-    ' (FINISH_EDIT_PRIORITY, PriorityList-<TYPE>.txt), which then orders Form3's filtered list, cancels without saving,
-    ' and refuses a list another user edits.
+    ' Job 28: Form12 reserves a type's list, saves a dragged order (used by Form3's sort), cancels, refuses a list in use.
     <Fact>
     Public Sub PriorityListIsReservedReorderedSavedAndCancelled()
         ProjectType("CRANES", True)
@@ -562,8 +548,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Form3.7/3.8): who may approve (Button3), hold (Button7) or reject (Button4) a request of each tier; approval
-    ' also needs a validation plan and notes, and a Tier 3 request asks about an external scope of work.
+    ' Rule (Form3.7/3.8): who may approve, hold or reject each tier; approval needs a validation plan and notes.
     <Fact>
     Public Sub StatusButtonsFollowTheTierRules()
         Dim Numbers() As String = {SubmitProject("Rule tier one", 1), SubmitProject("Rule tier two", 2), SubmitProject("Rule tier three", 3)}
@@ -604,8 +589,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Form3.22/3.20): money and hours boxes take digits, Backspace and one '.', refusing letters, '$', ',', '-' and
-    ' blanks; TextBox125 takes digits only, also from pasted text.
+    ' Rule (Form3.22/3.20): money and hours boxes take digits, Backspace and one '.'; TextBox125 digits only.
     <Fact>
     Public Sub NumberBoxesTakeOnlyWhatValReads()
         Dim P As String = SubmitProject("Rule keys", 1)
@@ -633,9 +617,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Form3.12/3.21/3.22): a journal cancel asks first and restores only its own box from the snapshot, which a save
-    ' renews; the affected-parts cancel restores both boxes; SkipNext lets one change pass unmarked; while an edit is
-    ' pending the list is covered (Label218) and the status buttons refuse to act.
+    ' Rule (Form3.12/3.21/3.22): a journal cancel restores its box from the snapshot a save renews; pending edits block.
     <Fact>
     Public Sub JournalEditsFollowTheSnapshot()
         Dim P As String = SubmitProject("Rule journals", 1)
@@ -681,14 +663,13 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Form3.vb/3.3/3.5): an administrator gets the meeting, priority and assignment controls and sees pricing but may
-    ' not edit it; an engineer who is no administrator gets none of these, sees pricing masked, writes only the engineering
-    ' journal, keeps full rights on his own pending request and is limited on a held project.
+    ' Rule (Form3.vb/3.3/3.5): what an administrator and an engineer may see and change, on his request and once active.
     <Fact>
     Public Sub Form3EnablesControlsByRole()
-        Dim P As String = SubmitProject("Rule access", 1), H As String = SubmitProject("Rule access held", 1)
+        Dim P As String = SubmitProject("Rule access", 1), H As String = SubmitProject("Rule access active", 1)
         OpenWorkspace()
         Try
+            ApproveProject(H)
             ShowProject(2, P)
             UI.Run(Sub()
                        Assert.True(F3.Button20.Visible And F3.Button70.Visible And Shown(F3.Button12) And F3.ComboBox26.Enabled)
@@ -696,12 +677,6 @@ Public Class ProjectWorkspaceTests
                        Assert.True(F3.TextBox78.PasswordChar = ChrW(0) And F3.TextBox78.ReadOnly)
                        Assert.False(F3.TextBox7.ReadOnly Or F3.TextBox14.ReadOnly Or F3.TextBox18.ReadOnly Or F3.Editor1.ReadOnly)
                    End Sub)
-            ShowProject(2, H)
-            OnDialog(Sub(F)
-                         DirectCast(F, Dialog2).Button2.PerformClick()
-                         AddRecipient("")
-                     End Sub)
-            Decide(Function() F3.Button7, "Parked")
             CloseWorkspace()
             UI.Run(Sub()
                        IsAdmin = False : IsReserveAdmin = False : IsSysAdmin = False : IsECOAdmin = False : IsPricing = False
@@ -715,7 +690,7 @@ Public Class ProjectWorkspaceTests
                        Assert.False(F3.TextBox7.ReadOnly Or F3.LimitedPermissions)
                        Assert.True(F3.TextBox14.ReadOnly And F3.TextBox18.ReadOnly And F3.Editor1.ReadOnly)
                    End Sub)
-            ShowProject(5, H)
+            ShowProject(1, H)
             UI.Run(Sub()
                        Assert.True(F3.LimitedPermissions)
                        Click(F3.Button21)
@@ -727,9 +702,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Module1.5 SendEmail): without Outlook the mail goes to the server (SEND_EMAIL) from the user, each recipient
-    ' completed by EmailDomain unless it has an address, display names after "|" and empty entries dropped, Chr(3) taken
-    ' as a separator, the reply shown; with Outlook the names go to Outlook as they are.
+    ' Rule (Module1.5 SendEmail): the addresses sent to the server (EmailDomain, '|', Chr(3)), or the names to Outlook.
     <Fact>
     Public Sub SendEmailBuildsTheRecipientAddresses()
         Dim Before As (Outlook As Boolean, Domain As String, Server As String)

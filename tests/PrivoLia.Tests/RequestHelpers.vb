@@ -4,6 +4,7 @@ Imports System.Runtime.Serialization.Formatters.Binary
 Imports PrivoLia.My
 
 Namespace Requests
+
 ''' <summary>
 ''' Shared steps of the request and My Items tests: projects submitted through Form2 or stored as
 ''' Form2 stores them, the lists reloaded as the program reloads them, the settings changed as
@@ -58,7 +59,7 @@ Public MustInherit Class RequestTestBase
 
     ''' <summary>Stores a project file as Form2 writes one, under the next free number.</summary>
     Friend Function Store(Folder As String, Item As ProjectType) As Integer
-        Dim Number As Integer = 900
+        Dim Number As Integer = 1
         Do While {"Active", "Pending", "Hold", "Completed", "Rejected"}.Any(Function(F) File.Exists(Path.Combine(Program.Data, F, "P" & Number & ".DAT")))
             Number += 1
         Loop
@@ -78,16 +79,25 @@ Public MustInherit Class RequestTestBase
             .EnteredDate = DateIze(Today.AddDays(-30)), .ApprovedToProceedDate = DateIze(Today.AddDays(-20)), .RequestedDate = DateIze(Today.AddDays(Days))}
     End Function
 
-    ''' <summary>Gives a project one open task for Person, due in Days days.</summary>
+    ''' <summary>Adds an open task for Person, due in Days days (task arrays sized TaskTotal + 1).</summary>
     Friend Shared Sub AddTask(ByRef Item As ProjectType, Person As String, Days As Integer, Optional Hours As Double = 0)
-        Item.TaskTotal = 1
-        Item.TaskDescription = {"Check the drawing" & vbCrLf & "and the notes", Nothing}
-        Item.TaskAssignedTo = {Person, Nothing}
-        Item.TaskAssignedBy = {"ANN", Nothing}
-        Item.TaskAssignedOn = {DateIze(Today.AddDays(-10)), Nothing}
-        Item.TaskRequestFinish = {DateIze(Today.AddDays(Days)), Nothing}
-        Item.TaskActualFinish = {"", Nothing}
-        Item.TaskHours = {Hours, 0}
+        Dim N As Integer = Item.TaskTotal
+        Item.TaskTotal = N + 1
+        Put(Item.TaskDescription, N, "Check the drawing" & vbCrLf & "and the notes")
+        Put(Item.TaskAssignedTo, N, Person)
+        Put(Item.TaskAssignedBy, N, "ANN")
+        Put(Item.TaskAssignedOn, N, DateIze(Today.AddDays(-10)))
+        Put(Item.TaskRequestFinish, N, DateIze(Today.AddDays(Days)))
+        Put(Item.TaskActualFinish, N, "")
+        Put(Item.TaskHours, N, Hours)
+        Put(Item.TaskNote, N, "")
+        Put(Item.TaskTimePhase, N, "")
+        Put(Item.TaskID, N, "")
+    End Sub
+
+    Private Shared Sub Put(Of T)(ByRef Values() As T, Index As Integer, Value As T)
+        ReDim Preserve Values(Index + 1)
+        Values(Index) = Value
     End Sub
 
     ''' <summary>Makes the program reload its project lists (Form7's recache) and waits for it.</summary>
@@ -136,12 +146,16 @@ Public MustInherit Class RequestTestBase
         Return Item
     End Function
 
+    ''' <summary>Raises a control's event as the control does, through its protected On... method.</summary>
+    Protected Shared Sub Raise(Item As Control, Method As String, Args As EventArgs)
+        Item.GetType.GetMethod(Method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {Args.GetType}, Nothing).Invoke(Item, {Args})
+    End Sub
+
     ''' <summary>Types Keys into a text box: each key goes through its KeyPress handlers first.</summary>
     Protected Shared Sub Type(Box As TextBox, Keys As String)
-        Dim Raise As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         For Each Key As Char In Keys
             Dim Args As New KeyPressEventArgs(Key)
-            Raise.Invoke(Box, {Args})
+            Raise(Box, "OnKeyPress", Args)
             If Not Args.Handled Then Box.SelectedText = Key
         Next
     End Sub
@@ -173,6 +187,28 @@ Public MustInherit Class RequestTestBase
         UI.DialogHandler = Handler
     End Sub
 
+    ''' <summary>Answers the next save dialog with FileName (Save).</summary>
+    Protected Shared Sub SaveAs(FileName As String)
+        OnDialog(Of Form)(Sub(D)
+                              D.Controls.OfType(Of ComboBox).First(Function(C) C.DropDownStyle <> ComboBoxStyle.DropDownList).Text = FileName
+                              D.Controls.OfType(Of Button).First(Function(B) B.Text = "Save").PerformClick()
+                          End Sub)
+    End Sub
+
+    ''' <summary>Answers the next Dialog5 with one recipient typed in (OK).</summary>
+    Protected Shared Sub Recipient(Name As String)
+        OnDialog(Of Dialog5)(Sub(D)
+                                 D.TextBox1.Text = Name
+                                 D.Button3.PerformClick()
+                                 D.Button4.PerformClick()
+                             End Sub)
+    End Sub
+
+    ''' <summary>The rows of a grid, each as its cell values joined by "|".</summary>
+    Protected Shared Function Rows(Grid As DataGridView) As List(Of String)
+        Return Grid.Rows.Cast(Of DataGridViewRow).Where(Function(R) Not R.IsNewRow).Select(Function(R) String.Join("|", R.Cells.Cast(Of DataGridViewCell).Select(Function(C) Stringize(C.Value).Trim))).ToList
+    End Function
+
     ''' <summary>The text of the mail items written after Since, by Outlook or by the server.</summary>
     Protected Function Mail(Since As Date) As String
         Dim Outlook As String = Environment.GetEnvironmentVariable("PRIVOLIA_OUTBOX")
@@ -181,5 +217,4 @@ Public MustInherit Class RequestTestBase
         Return String.Join(vbLf, Files.Where(Function(F) File.GetLastWriteTime(F) >= Since).Select(AddressOf File.ReadAllText))
     End Function
 End Class
-
 End Namespace
