@@ -376,7 +376,7 @@ Partial Public Class Form3
 
     End Sub
 
-    Private Sub Button61_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button61.Click
+    Private Sub Button61_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button61.Click, Button22.Click
         Dim m1, m3 As Integer, t1, t2, start_time, end_time As String
         m1 = DateTimePicker3.Value.Minute
 
@@ -428,7 +428,7 @@ Partial Public Class Form3
         Application.DoEvents()
 
         Dim s As String
-        s = SetMeeting(Trim(TextBox10.Text), TextBox11.Text, ComboBox7.Text, end_time, start_time, TextBox9.Text, True)
+        s = SetMeeting(Trim(TextBox10.Text), TextBox11.Text, ComboBox7.Text, end_time, start_time, TextBox9.Text, sender IsNot Button22) ' Button22 sends the invitation, Button61 checks availability first
 
         If s <> "OK" Then
             Dialog1.Close()

@@ -226,6 +226,53 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
+    ''' Save Results: stores the validation results being edited (Button50), as Button52 stores the plan.
+    ''' </summary>
+    Private Sub Button48_Click(sender As Object, e As EventArgs) Handles Button48.Click
+        If DoNotSave Then MsgBox("Project Tracker must be updated.") : Exit Sub
+        If ValidationUpdate <> 2 Then Exit Sub
+        If String.IsNullOrWhiteSpace(TextBox109.Text) Then MsgBox("The validation results cannot be empty.  Please enter the validation results before saving.") : Exit Sub
+        If MsgBoxResult.Yes <> MsgBox("Are you finished entering the validation results and ready to save?", MsgBoxStyle.YesNo, "Save Validation Results") Then Exit Sub
+        TextBox109.Text = CleanInput(TextBox109.Text)
+        SendValidation("RESULT", TextBox109.Text.Trim, UserName & " updated the validation results on " & NewNow & " as follows:" & CrLf & Trim(TextBox109.Text) & CrLf)
+        Project(PCurrent).ValidationResult = TextBox109.Text
+        Button50_Click(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Mark Complete: dates the validation as completed, which Complete (Button9) requires.
+    ''' </summary>
+    Private Sub Button49_Click(sender As Object, e As EventArgs) Handles Button49.Click
+        If PCurrent < 0 Then Exit Sub
+        If DoNotSave Then MsgBox("Project Tracker must be updated.") : Exit Sub
+        If RadioButton3.Checked Or RadioButton4.Checked Then MsgBox("This funciton is not permitted on closed projects.") : Exit Sub
+        If LimitedPermissions Then MsgBox("This function is not permitted at your permissions level.") : Exit Sub
+        If ValidationUpdate <> 0 Then MsgBox("Please finish updating the validation plan or results first.") : Exit Sub
+        If Not String.IsNullOrEmpty(Project(PCurrent).ValidationCompletionDate) Then MsgBox("Validation was completed on " & Project(PCurrent).ValidationCompletionDate & ".") : Exit Sub
+        If String.IsNullOrWhiteSpace(Project(PCurrent).ValidationResult) Then MsgBox("Please enter and save the validation results before marking the validation complete.") : Exit Sub
+        If MsgBoxResult.Yes <> MsgBox("Mark the validation of this project as completed?", MsgBoxStyle.YesNo, "Validation Complete") Then Exit Sub
+        Dim Completed As String = DateToString(NewNow)
+        SendValidation("COMPLETE", Completed, UserName & " marked the validation completed on " & NewNow & "." & CrLf)
+        Project(PCurrent).ValidationCompletionDate = Completed
+    End Sub
+
+    ''' <summary>
+    ''' Sends one validation item (UPDATE_VALIDATION, as Button52 sends the plan) and logs it locally.
+    ''' </summary>
+    Private Sub SendValidation(Item As String, Value As String, LogString As String)
+        If IEditMode Then
+            Dim Ret As String
+            Try
+                Ret = GetDataGeneral("UPDATE_VALIDATION " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & Item & Chr(3) & Value.Replace(Chr(13), "").Replace(Chr(10), Chr(4)) & Chr(3) & LogString.Replace(Chr(13), "").Replace(Chr(10), Chr(4)), 30)
+            Catch ex As Exception
+                Ret = ex.Message
+            End Try
+            If Not Ret.StartsWith("OK") Then MsgBox("Error -S14436:  Unable to update validation." & CrLf & Ret)
+        End If
+        Project(PCurrent).Log &= LogString
+    End Sub
+
+    ''' <summary>
     ''' Cancels a project meeting being held or edited (Button21/Button33): the notes are dropped
     ''' and the scheduling controls come back.
     ''' </summary>

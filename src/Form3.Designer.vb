@@ -3750,7 +3750,7 @@ Partial Class Form3
         Me.Button48.Name = "Button48"
         Me.Button48.Size = New System.Drawing.Size(100, 23)
         Me.Button48.TabIndex = 10
-        Me.Button48.Text = "Mark Complete"
+        Me.Button48.Text = "Save Results"
         '
         'Button49
         '
@@ -3759,7 +3759,7 @@ Partial Class Form3
         Me.Button49.Name = "Button49"
         Me.Button49.Size = New System.Drawing.Size(100, 23)
         Me.Button49.TabIndex = 11
-        Me.Button49.Text = "Reopen"
+        Me.Button49.Text = "Mark Complete"
         '
         'TabControl2
         '

@@ -53,8 +53,12 @@ Partial Public Class ProjectServer
                         Return "ERROR: Unknown parameter " & F(2)
                 End Select
             Case "UPDATE_VALIDATION"
-                If F(2) <> "PLAN" Then Return "ERROR: Unknown validation item " & F(2)
-                Item.ValidationPlan = Unescape(F(3))
+                Select Case F(2)
+                    Case "PLAN" : Item.ValidationPlan = Unescape(F(3))
+                    Case "RESULT" : Item.ValidationResult = Unescape(F(3))
+                    Case "COMPLETE" : Item.ValidationCompletionDate = F(3)
+                    Case Else : Return "ERROR: Unknown validation item " & F(2)
+                End Select
             Case "UPDATE_SOW"
                 Item.ExternalScopeOfWork = True
                 Item.ExternalScopeOfWorkDocument = Glued

@@ -133,14 +133,15 @@ Public Class ProjectWorkspaceTests
             Decide(Function() F3.Button8, "Funds back", "LEE")
             Assert.Equal("", Saved("Active", A).HoldDate)
             Assert.Contains("Release From Hold", Mail("To: LEE@"))
-            ' Completing needs a finished validation or the type the user is limited admin of (an admin has none), so the
-            ' type is cleared first.
+            ' Completing needs the validation results saved and marked complete (Button50, 48, 49).
             ReloadLists()
             ShowProject(1, A)
-            UI.Run(Sub()
-                       F3.ComboBox26.Text = ""
-                       Click(F3.Button104)
-                   End Sub)
+            Act("Yes,Yes", Sub()
+                               Click(F3.Button50)
+                               F3.TextBox109.Text = "Samples approved"
+                               Click(F3.Button48)
+                               Click(F3.Button49)
+                           End Sub)
             Decide(Function() F3.Button9, "All done", "MAX")
             Assert.Equal("DEVUSER", Saved("Completed", A).FinishBy)
             Assert.Contains("Completion/Closure", Mail("To: MAX@"))
@@ -226,6 +227,13 @@ Public Class ProjectWorkspaceTests
             Assert.Equal(Color.Red, Slot)
             Assert.Contains("Appointment could not be sent", UI.Messages.Last)
             Assert.Single(Invites())
+            UI.Run(Sub()
+                       F3.DateTimePicker2.Value = Day.AddHours(14)
+                       F3.DateTimePicker3.Value = Day.AddHours(15)
+                       Click(F3.Button22)
+                   End Sub)
+            Assert.Equal(2, Invites().Count)
+            Assert.Contains(Invites(), Function(T) T.Contains("Start: " & Day.AddHours(14).ToString("yyyy-MM-dd'T'HH:mm")))
         Finally
             CloseWorkspace()
         End Try
@@ -438,8 +446,18 @@ Public Class ProjectWorkspaceTests
                                F3.TextBox109.Text = "Passed"
                                Click(F3.Button50)
                                Assert.True(F3.TextBox109.Text = "" And F3.TextBox109.ReadOnly And F3.ValidationUpdate = 0)
+                               Click(F3.Button49)
+                               Assert.Contains("save the validation results", UI.Messages.Last)
                            End Sub)
             Assert.Equal("Bench test", Saved("Pending", D).ValidationPlan)
+            Act("Yes,Yes", Sub()
+                               Click(F3.Button50)
+                               F3.TextBox109.Text = "Passed"
+                               Click(F3.Button48)
+                               Assert.True(F3.TextBox109.ReadOnly And F3.ValidationUpdate = 0)
+                               Click(F3.Button49)
+                           End Sub)
+            Assert.Equal({"Passed", DateToString(Now).Split(" "c)(0)}, {Saved("Pending", D).ValidationResult, Saved("Pending", D).ValidationCompletionDate.Split(" "c)(0)})
         Finally
             CloseWorkspace()
         End Try
