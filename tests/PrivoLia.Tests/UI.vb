@@ -48,17 +48,23 @@ Public NotInheritable Class UI
         Next
     End Sub
 
-    ''' <summary>Runs Work on the program's thread and rethrows what it throws.</summary>
+    ''' <summary>Runs Work on the program's thread and rethrows what it throws; after two minutes the windows
+    ''' left open (a job that never finishes) are closed and the test fails.</summary>
     Public Shared Sub Run(Work As Action)
         If Host Is Nothing Then Start()
         Dim Failure As Exception = Nothing
-        Host.Invoke(Sub()
-                        Try
-                            Work()
-                        Catch ex As Exception
-                            Failure = ex
-                        End Try
-                    End Sub)
+        Dim Running As IAsyncResult = Host.BeginInvoke(Sub()
+                                                           Try
+                                                               Work()
+                                                           Catch ex As Exception
+                                                               Failure = ex
+                                                           End Try
+                                                       End Sub)
+        If Not Running.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(2)) Then
+            Host.BeginInvoke(Sub() Application.OpenForms.Cast(Of Form).Where(Function(F) F.Modal).ToList.ForEach(Sub(F) F.Close()))
+            Throw New TimeoutException("The program's thread is still busy after two minutes.")
+        End If
+        Host.EndInvoke(Running)
         If Failure IsNot Nothing Then Throw New Exception(Failure.ToString, Failure)
     End Sub
 
