@@ -24,7 +24,6 @@ Partial Class Dialog10
     Private Sub InitializeComponent()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -56,15 +55,7 @@ Partial Class Dialog10
         Me.Label1.TabIndex = 1
         Me.Label1.Text = "Green: free during the meeting.  Red: busy during the meeting.  Salmon: busy.  Gray: no information."
         '
-        'Button1
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.Location = New System.Drawing.Point(716, 261)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(115, 23)
-        Me.Button1.TabIndex = 2
-        Me.Button1.Text = "Send Invitation"
-        Me.Button1.UseVisualStyleBackColor = True
         '
         'Button2
         '
@@ -73,7 +64,7 @@ Partial Class Dialog10
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(75, 23)
         Me.Button2.TabIndex = 3
-        Me.Button2.Text = "Cancel"
+        Me.Button2.Text = "Close"
         Me.Button2.UseVisualStyleBackColor = True
         '
         'Dialog10
@@ -83,7 +74,6 @@ Partial Class Dialog10
         Me.CancelButton = Me.Button2
         Me.ClientSize = New System.Drawing.Size(924, 296)
         Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.DataGridView1)
         Me.MinimizeBox = False
@@ -99,6 +89,5 @@ Partial Class Dialog10
 
     Friend WithEvents DataGridView1 As DataGridView
     Friend WithEvents Label1 As Label
-    Friend WithEvents Button1 As Button
     Friend WithEvents Button2 As Button
 End Class

@@ -1,17 +1,15 @@
 ''' <summary>
 ''' Free/busy of the invitees of the meeting set up in Form3 (PassRecipList, filled by
-''' SetMeeting with RecipCheckOnly), in half-hour columns, and sending of the invitation.
+''' SetMeeting with RecipCheckOnly), in half-hour columns; Form3's Button22 then sends the invitation.
 ''' </summary>
 Public Class Dialog10
-
-    Dim MeetingStart, MeetingEnd As Date
 
     Private Sub Dialog10_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Form3 takes the day from DateTimePicker1, the start from DateTimePicker2 and the end from
         ' DateTimePicker3.
-        MeetingStart = Form3.DateTimePicker1.Value.Date.Add(Form3.DateTimePicker2.Value.TimeOfDay)
-        MeetingEnd = Form3.DateTimePicker1.Value.Date.Add(Form3.DateTimePicker3.Value.TimeOfDay)
+        Dim MeetingStart As Date = Form3.DateTimePicker1.Value.Date.Add(Form3.DateTimePicker2.Value.TimeOfDay)
+        Dim MeetingEnd As Date = Form3.DateTimePicker1.Value.Date.Add(Form3.DateTimePicker3.Value.TimeOfDay)
         ' Half-hour slots, at least 7:00 to 19:00, widened to take in the meeting.
         Dim FirstSlot As Integer = Math.Min(14, MeetingStart.Hour * 2)
         Dim LastSlot As Integer = Math.Min(47, Math.Max(37, MeetingEnd.Hour * 2 + 1))
@@ -38,14 +36,6 @@ Public Class Dialog10
                 End If
             Next
         Next
-
-    End Sub
-
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-
-        Dim MeetingDay As String = MeetingStart.Month & "/" & MeetingStart.Day & "/" & MeetingStart.Year & " "
-        ' SetMeeting returns "" once the invitation is sent and reports every failure itself.
-        If SetMeeting(Trim(Form3.TextBox10.Text), Form3.TextBox11.Text, Form3.ComboBox7.Text, MeetingDay & MeetingStart.ToString("H:mm") & ":00", MeetingDay & MeetingEnd.ToString("H:mm") & ":00", Form3.TextBox9.Text) = "" Then Close()
 
     End Sub
 

@@ -14,7 +14,7 @@ Public Class Dialog2
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         If DateTimePicker1.Checked Then
-            Project(PCurrent).HoldReminderDate = DateTimePicker1.Value.Month & "/" & DateTimePicker1.Value.Day & "/" & DateTimePicker1.Value.Year
+            Project(PCurrent).HoldReminderDate = DateIze(DateTimePicker1.Value)
         Else
             Project(PCurrent).HoldReminderDate = ""
         End If

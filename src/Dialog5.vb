@@ -8,9 +8,7 @@ Public Class Dialog5
     Private Sub Dialog5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Text = EmailRecipientSubject
-        For Each User As String In StringSafe(Users.All).Split("\"c)
-            If Not String.IsNullOrWhiteSpace(User) AndAlso Not ListBox1.Items.Contains(User) Then ListBox1.Items.Add(User)
-        Next
+        ListBox1.Items.AddRange(Form1.SplitList(Users.All))
         For Each Recipient As String In StringSafe(SelectedEmailRecipientList).Split(","c)
             If Not String.IsNullOrWhiteSpace(Recipient) AndAlso Not ListBox2.Items.Contains(Recipient.Trim) Then ListBox2.Items.Add(Recipient.Trim)
         Next

@@ -20,7 +20,7 @@ Public Class Dialog8
             MsgBox("Please select a reason category and enter an explanation before continuing.")
             Exit Sub
         End If
-        PassMessage = CleanInput(TextBox1.Text).Trim & Chr(2) & ComboBox1.Text & Chr(2) & DateTimePicker1.Value.Month & "/" & DateTimePicker1.Value.Day & "/" & DateTimePicker1.Value.Year
+        PassMessage = CleanInput(TextBox1.Text).Trim & Chr(2) & ComboBox1.Text & Chr(2) & DateIze(DateTimePicker1.Value)
         Close()
 
     End Sub

@@ -242,15 +242,6 @@ Public Class Form1
             BumpMainForm = False
             ShowMainForm()
         End If
-        If BumpNewForm Then
-            BumpNewForm = False
-            If InNewForm Then Form2.Activate()
-        End If
-        If BumpMyForm Then
-            BumpMyForm = False
-            Form5.WindowState = FormWindowState.Normal
-            Form5.Activate()
-        End If
         ' The listener's GOTOPROJECT: Form3 opens and goes to GoToProject.
         If Form3Ready Then
             Form3Ready = False

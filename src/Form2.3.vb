@@ -31,9 +31,7 @@ Partial Public Class Form2
     ''' </summary>
     Private Sub AddRequestorList()
         ComboBox1.Items.Clear()
-        For Each User As String In StringSafe(Users.All).Split("\"c)
-            If Not String.IsNullOrWhiteSpace(User) Then ComboBox1.Items.Add(User)
-        Next
+        ComboBox1.Items.AddRange(Form1.SplitList(Users.All))
         If Not UpdateForm Then ComboBox1.Text = UserName
     End Sub
 
@@ -125,7 +123,6 @@ Partial Public Class Form2
     ''' cleared. A project moved up by 3 tiers (4 to 6) keeps that offset.
     ''' </summary>
     Private Sub StoreProjectData()
-        Dim DateText = Function(Picker As DateTimePicker) Picker.Value.Month & "/" & Picker.Value.Day & "/" & Picker.Value.Year
         Dim Num = Function(Box As TextBox) CCDbl(Box.Text.Replace(",", "").Replace("$", ""))
         With TProject
             .Tier = If(RadioButton1.Checked, 1, If(RadioButton2.Checked, 2, If(RadioButton3.Checked, 3, 0))) + If(.Tier > 3, 3, 0)
@@ -135,24 +132,24 @@ Partial Public Class Form2
             .Title = CleanInput(TextBox1.Text)
             .Description = CleanInput(Editor1.BodyText)
             .DescriptionFormatted = CleanInput(Editor1.BodyHtml)
-            .RequestedDate = DateText(DateTimePicker1)
+            .RequestedDate = DateIze(DateTimePicker1.Value)
             .PrototypeNeeded = CheckBox1.Checked
             .PrototypeDescription = CleanInput(TextBox4.Text)
             .PrototypeQuantity = CInt(Num(TextBox12))
-            .PrototypeDate = If(CheckBox1.Checked, DateText(DateTimePicker2), "")
+            .PrototypeDate = If(CheckBox1.Checked, DateIze(DateTimePicker2.Value), "")
             .SampleNeeded = CheckBox2.Checked
             .SampleDescription = CleanInput(TextBox6.Text)
             .SampleQuantity = CInt(Num(TextBox13))
-            .SampleDate = If(CheckBox2.Checked, DateText(DateTimePicker3), "")
+            .SampleDate = If(CheckBox2.Checked, DateIze(DateTimePicker3.Value), "")
             .FeedbackNeeded = CheckBox3.Checked
             .FeedbackDescription = CleanInput(TextBox7.Text)
-            .FeedbackDate = If(CheckBox3.Checked, DateText(DateTimePicker4), "")
+            .FeedbackDate = If(CheckBox3.Checked, DateIze(DateTimePicker4.Value), "")
             .ReplacesNeeded = CheckBox4.Checked
             .ReplacesPart = CleanInput(TextBox8.Text)
             .TransitionPlan = CleanInput(TextBox11.Text)
             .MarketingRequired = CheckBox5.Checked.ToString
             .MarketingDescription = CleanInput(TextBox14.Text)
-            .MarketingDate = If(CheckBox5.Checked, DateText(DateTimePicker5), "")
+            .MarketingDate = If(CheckBox5.Checked, DateIze(DateTimePicker5.Value), "")
             .CatalogNeeded = CheckBox6.Checked
             .PhotoNeeded = CheckBox7.Checked
             .CostGoal = Num(TextBox9)
@@ -166,7 +163,7 @@ Partial Public Class Form2
             .DevLocation = CleanInput(ComboBox3.Text).Trim
             .FirstSOCommitment = CInt(Num(TextBox17))
             .ProjectLifetime = Num(TextBox20)
-            .EdrawingNeededDate = DateText(DateTimePicker6)
+            .EdrawingNeededDate = DateIze(DateTimePicker6.Value)
             .CustomerName = CleanInput(TextBox18.Text)
             .CustomerPhone = CleanInput(TextBox19.Text)
             .CustomerExt = CleanInput(TextBox21.Text)
@@ -177,7 +174,7 @@ Partial Public Class Form2
             .DecisionMakerFax = CleanInput(TextBox27.Text)
             .DecisionMakerEmail = CleanInput(TextBox28.Text)
             .MarketSize = CleanInput(TextBox31.Text)
-            .WorstCasePurchaseDate = DateText(DateTimePicker7)
+            .WorstCasePurchaseDate = DateIze(DateTimePicker7.Value)
             .OpportunityInSalesForce = CheckBox14.Checked
             .OpportunityName = CleanInput(TextBox23.Text)
             .SalesPipelineStage = CleanInput(ComboBox4.Text)
@@ -192,7 +189,6 @@ Partial Public Class Form2
             For Each Market As Object In CLB1.CheckedItems
                 .TargetMarkets &= Market.ToString & "/"
             Next
-            .DataVersion = 27
         End With
     End Sub
 
@@ -241,7 +237,7 @@ Partial Public Class Form2
             Dim DateRecord As String = ""
             If StringSafe(Old.RequestedDate) <> TProject.RequestedDate Then
                 LogText &= "** Old Requested Completion:  " & Old.RequestedDate & "  New Requested Completion:  " & TProject.RequestedDate & CrLf
-                DateRecord = Old.RequestedDate & Chr(2) & TProject.RequestedDate & Chr(2) & UserName & Chr(2) & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & Chr(2) & "Project definition update" & Chr(2) & Chr(3)
+                DateRecord = Old.RequestedDate & Chr(2) & TProject.RequestedDate & Chr(2) & UserName & Chr(2) & DateIze(NewNow) & Chr(2) & "Project definition update" & Chr(2) & Chr(3)
             End If
             Dim Slots As String = ""
             For i As Integer = 0 To Names.Length - 1
@@ -311,7 +307,8 @@ Partial Public Class Form2
         With TProject
             .Number = CStr(Number)
             .Status = "Pending"
-            .EnteredDate = NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year
+            .EnteredDate = DateIze(NewNow)
+            .DataVersion = 27
             .Log = UserName & " submitted this project on " & NewNow & "." & CrLf
         End With
         Try

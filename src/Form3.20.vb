@@ -312,7 +312,7 @@ Partial Public Class Form3
     ''' Only the row at e.RowIndex is styled, not the rest of a multi-row batch. Any error is
     ''' swallowed.
     ''' </summary>
-    Private Sub DataGridView1_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
+    Private Sub DataGridView1_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs)
 
         Dim ms As String
         Try

@@ -96,10 +96,12 @@ Partial Public Class Form3
     End Function
 
     ''' <summary>
-    ''' Cancels a department journal edit: the box gets its saved text back. Called with Nothing
+    ''' Cancels a journal edit (departments, affected parts, product journal, memos): the box gets its
+    ''' saved text back. Called with Nothing
     ''' (EnableAccess), it reloads every journal and memo box from the snapshot.
     ''' </summary>
-    Private Sub Button95_101_Click(sender As Object, e As EventArgs) Handles Button95.Click, Button96.Click, Button97.Click, Button98.Click, Button99.Click, Button100.Click, Button101.Click
+    Private Sub Button95_101_Click(sender As Object, e As EventArgs) Handles Button95.Click, Button96.Click, Button97.Click, Button98.Click, Button99.Click, Button100.Click, Button101.Click,
+            Button107.Click, Button117.Click, Button119.Click, Button121.Click
         If sender IsNot Nothing AndAlso MsgBoxResult.No = MsgBox("Do you want to cancel your journal edit and lose the changes?", MsgBoxStyle.YesNo) Then Exit Sub
         Dim Boxes() As TextBox = {TextBox7, TextBox14, TextBox15, TextBox16, TextBox17, TextBox18, TextBox111, TextBox4, TextBox124, TextBox129, TextBox130, TextBox131}
         Dim Olds() As String = {JournalEngOld, JournalPurchOld, JournalProdOld, JournalMktgOld, JournalSalesOld, JournalAdminOld, JournalQualityOld,
@@ -116,9 +118,10 @@ Partial Public Class Form3
             End If
         Next
         InProjectUpdate = WasUpdating
-        If sender Is Nothing Then
-            JournalAffectedChanged = False : JournalProductChanged = False : MemoScopeChanged = False : MemoProductManagementChanged = False
-        End If
+        If sender Is Nothing OrElse sender Is Button107 Then JournalAffectedChanged = False
+        If sender Is Nothing OrElse sender Is Button117 Then JournalProductChanged = False
+        If sender Is Nothing OrElse sender Is Button119 Then MemoScopeChanged = False
+        If sender Is Nothing OrElse sender Is Button121 Then MemoProductManagementChanged = False
         If sender Is Nothing OrElse sender Is Button95 Then JournalEngChanged = False
         If sender Is Nothing OrElse sender Is Button96 Then JournalPurchChanged = False
         If sender Is Nothing OrElse sender Is Button97 Then JournalProdChanged = False
@@ -147,11 +150,9 @@ Partial Public Class Form3
     ''' </summary>
     Private Function CreateRecipients() As String
         Dim Team As New List(Of String)
-        With Project(PCurrent)
-            For Each Assignee As String In {.AssignedEngineer, .AssignedEngineer2, .AssignedMarketing, .AssignedPurchasing, .AssignedProduction, .AssignedSales, .AssignedSales2, .AssignedOther, .AssignedOther2, .AssignedOther3, .AssignedOther4, .AssignedProgramManager, .AssignedProjectManager, .AssignedMfgEngineer, .AssignedQuality, .AssignedTraining, .AssignedCS, .AssignedBizDev, .AssignedBizTech, .AssignedChannel, .AssignedEurope, .AssignedFinance, .AssignedMolding, .AssignedSalesAdmin, .AssignedValidation, .AssignedRMA, .AssignedEventCoordinator}
-                If Not String.IsNullOrWhiteSpace(Assignee) AndAlso Not Team.Contains(UCase(Trim(Assignee))) Then Team.Add(UCase(Trim(Assignee)))
-            Next
-        End With
+        For Each Assignee As String In RoleHolders(Project(PCurrent))
+            If Not String.IsNullOrWhiteSpace(Assignee) AndAlso Not Team.Contains(UCase(Trim(Assignee))) Then Team.Add(UCase(Trim(Assignee)))
+        Next
         Return String.Join(", ", Team)
     End Function
 
@@ -165,12 +166,10 @@ Partial Public Class Form3
             "Molding", "Sales Admin", "Validation", "RMA", "Event Coordinator"}
         Dim Body As String = "Project " & Project(PCurrent).Number & ":  " & Project(PCurrent).Title & CrLf & CrLf
         Body &= "The project assignments were updated by " & UserName & " on " & NewNow & ".  The project team is now:" & CrLf & CrLf
-        With Project(PCurrent)
-            Dim Names() As String = {.AssignedEngineer, .AssignedEngineer2, .AssignedMarketing, .AssignedPurchasing, .AssignedProduction, .AssignedSales, .AssignedSales2, .AssignedOther, .AssignedOther2, .AssignedOther3, .AssignedOther4, .AssignedProgramManager, .AssignedProjectManager, .AssignedMfgEngineer, .AssignedQuality, .AssignedTraining, .AssignedCS, .AssignedBizDev, .AssignedBizTech, .AssignedChannel, .AssignedEurope, .AssignedFinance, .AssignedMolding, .AssignedSalesAdmin, .AssignedValidation, .AssignedRMA, .AssignedEventCoordinator}
-            For i As Integer = 0 To Names.Length - 1
-                If Not String.IsNullOrWhiteSpace(Names(i)) Then Body &= Titles(i) & ":  " & Names(i) & CrLf
-            Next
-        End With
+        Dim Names() As String = RoleHolders(Project(PCurrent))
+        For i As Integer = 0 To Names.Length - 1
+            If Not String.IsNullOrWhiteSpace(Names(i)) Then Body &= Titles(i) & ":  " & Names(i) & CrLf
+        Next
         SendEmail("Notice of Project " & Project(PCurrent).Number & " Assignment Update", Body, "", CreateRecipients(), "", False)
     End Sub
 
@@ -234,7 +233,9 @@ Partial Public Class Form3
         If String.IsNullOrWhiteSpace(TextBox109.Text) Then MsgBox("The validation results cannot be empty.  Please enter the validation results before saving.") : Exit Sub
         If MsgBoxResult.Yes <> MsgBox("Are you finished entering the validation results and ready to save?", MsgBoxStyle.YesNo, "Save Validation Results") Then Exit Sub
         TextBox109.Text = CleanInput(TextBox109.Text)
-        SendValidation("RESULT", TextBox109.Text.Trim, UserName & " updated the validation results on " & NewNow & " as follows:" & CrLf & Trim(TextBox109.Text) & CrLf)
+        Dim LogString As String = UserName & " updated the validation results on " & NewNow & " as follows:" & CrLf & Trim(TextBox109.Text) & CrLf
+        SendProjectUpdate("UPDATE_VALIDATION", "RESULT", TextBox109.Text.Trim, LogString)
+        Project(PCurrent).Log &= LogString
         Project(PCurrent).ValidationResult = TextBox109.Text
         Button50_Click(Nothing, Nothing)
     End Sub
@@ -252,24 +253,10 @@ Partial Public Class Form3
         If String.IsNullOrWhiteSpace(Project(PCurrent).ValidationResult) Then MsgBox("Please enter and save the validation results before marking the validation complete.") : Exit Sub
         If MsgBoxResult.Yes <> MsgBox("Mark the validation of this project as completed?", MsgBoxStyle.YesNo, "Validation Complete") Then Exit Sub
         Dim Completed As String = DateToString(NewNow)
-        SendValidation("COMPLETE", Completed, UserName & " marked the validation completed on " & NewNow & "." & CrLf)
-        Project(PCurrent).ValidationCompletionDate = Completed
-    End Sub
-
-    ''' <summary>
-    ''' Sends one validation item (UPDATE_VALIDATION, as Button52 sends the plan) and logs it locally.
-    ''' </summary>
-    Private Sub SendValidation(Item As String, Value As String, LogString As String)
-        If IEditMode Then
-            Dim Ret As String
-            Try
-                Ret = GetDataGeneral("UPDATE_VALIDATION " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & Item & Chr(3) & Value.Replace(Chr(13), "").Replace(Chr(10), Chr(4)) & Chr(3) & LogString.Replace(Chr(13), "").Replace(Chr(10), Chr(4)), 30)
-            Catch ex As Exception
-                Ret = ex.Message
-            End Try
-            If Not Ret.StartsWith("OK") Then MsgBox("Error -S14436:  Unable to update validation." & CrLf & Ret)
-        End If
+        Dim LogString As String = UserName & " marked the validation completed on " & NewNow & "." & CrLf
+        SendProjectUpdate("UPDATE_VALIDATION", "COMPLETE", Completed, LogString)
         Project(PCurrent).Log &= LogString
+        Project(PCurrent).ValidationCompletionDate = Completed
     End Sub
 
     ''' <summary>
@@ -355,7 +342,7 @@ Partial Public Class Form3
             For Each P As ProjectType In AProject
                 If String.IsNullOrEmpty(P.Number) Then Continue For
                 With P
-                    If {.AssignedEngineer, .AssignedEngineer2, .AssignedMarketing, .AssignedPurchasing, .AssignedProduction, .AssignedSales, .AssignedSales2, .AssignedOther, .AssignedOther2, .AssignedOther3, .AssignedOther4, .AssignedProgramManager, .AssignedProjectManager, .AssignedMfgEngineer, .AssignedQuality, .AssignedTraining, .AssignedCS, .AssignedBizDev, .AssignedBizTech, .AssignedChannel, .AssignedEurope, .AssignedFinance, .AssignedMolding, .AssignedSalesAdmin, .AssignedValidation, .AssignedRMA, .AssignedEventCoordinator}.Any(Function(A) UCase(Trim(StringSafe(A))) = Member) Then
+                    If RoleHolders(P).Any(Function(A) UCase(Trim(StringSafe(A))) = Member) Then
                         ' Tiers 4 to 6 are requested tiers 1 to 3.
                         Dim Tier As Integer = If(.Tier > 3, .Tier - 3, .Tier)
                         If Tier >= 1 And Tier <= 3 Then Tiers(Tier) += 1
@@ -425,15 +412,7 @@ Partial Public Class Form3
         Dim NewList As String = String.Join("/", Entries)
         If NewList <> StringSafe(Project(PCurrent).Attachments) Then
             Dim LogText As String = UserName & " updated the attachment list on " & NewNow & "." & CrLf
-            If IEditMode Then
-                Dim Reply As String = ""
-                Try
-                    Reply = GetDataGeneral("UPDATE_PARAM " & Project(PCurrent).Number & ETX & GetUpdateType() & ETX & "ATTACH" & ETX & NewList & ETX & LogText.Replace(Chr(13), "").Replace(Chr(10), Chr(4)), 30)
-                Catch ex As Exception
-                    Reply = ex.Message
-                End Try
-                If Not Reply.StartsWith("OK") Then MsgBox("Error -S14455:  Unable to update the attachment list." & CrLf & Reply)
-            End If
+            SendProjectUpdate("UPDATE_PARAM", "ATTACH", NewList, LogText)
             Project(PCurrent).Attachments = NewList
             Project(PCurrent).Log &= LogText
         End If
@@ -521,87 +500,26 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' Shows the project's cost tracking in DataGridView3: one row per cost area with its budget,
-    ''' prototype and actual cost. Editable unlocks the amounts.
+    ''' Form3_Load always removes the costing page (TabPage16, with the cost table DataGridView3 and
+    ''' the transition plan DataGridView4), so of the costing calls (Form3.4.vb) only this one has
+    ''' work left: the pricing tab shows the project's prices. The others have no table to fill.
     ''' </summary>
     Private Sub DisplayCosting(ByVal PrjIndex As Integer, ByVal Editable As Boolean)
-        If PrjIndex = PCurrent Then Button103_Click(Nothing, Nothing) ' the pricing tab shows the project's prices
-        If DataGridView3.IsDisposed Then Exit Sub ' the costing page is removed at load (Form3_Load)
-        Dim Headers() As String = {"Cost Area", "Budget", "Prototype", "Actual"}
-        For c As Integer = DataGridView3.ColumnCount To Headers.Length - 1
-            DataGridView3.Columns.Add("Cost" & c, Headers(c))
-        Next
-        DataGridView3.Rows.Clear()
-        With Project(PrjIndex)
-            DataGridView3.Rows.Add("Internal Engineering", .CostIntEngBudget, .CostIntEngProto, .CostIntEngActual)
-            DataGridView3.Rows.Add("External Engineering", .CostExtEngBudget, .CostExtEngProto, .CostExtEngActual)
-            DataGridView3.Rows.Add("Internal Marketing", .CostIntMktgBudget, .CostIntMktgProto, .CostIntMktgActual)
-            DataGridView3.Rows.Add("External Marketing", .CostExtMktgBudget, .CostExtMktgProto, .CostExtMktgActual)
-            DataGridView3.Rows.Add("Administrative", .CostAdminBudget, .CostAdminProto, .CostAdminActual)
-            DataGridView3.Rows.Add("Tooling", .CostToolingBudget, .CostToolingProto, .CostToolingActual)
-            DataGridView3.Rows.Add("Material", .CostMaterialBudget, .CostMaterialProto, .CostMaterialActual)
-            DataGridView3.Rows.Add("Labor", .CostLaborBudget, .CostLaborProto, .CostLaborActual)
-        End With
-        DataGridView3.ReadOnly = Not Editable
+        If PrjIndex = PCurrent Then Button103_Click(Nothing, Nothing)
     End Sub
 
-    ''' <summary>
-    ''' Formats the costing table (amounts right-aligned with two decimals, areas fixed) and
-    ''' starts it with no pending change.
-    ''' </summary>
     Private Sub SetUpCosting()
-        If DataGridView3.IsDisposed Then Exit Sub
-        DataGridView3.AllowUserToAddRows = False
-        DataGridView3.AllowUserToDeleteRows = False
-        DataGridView3.RowHeadersVisible = False
-        DataGridView3.Columns(0).ReadOnly = True
-        For c As Integer = 1 To DataGridView3.ColumnCount - 1
-            DataGridView3.Columns(c).DefaultCellStyle.Format = "N2"
-            DataGridView3.Columns(c).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            DataGridView3.Columns(c).SortMode = DataGridViewColumnSortMode.NotSortable
-        Next
         CostChanged = False
     End Sub
 
-    ''' <summary>
-    ''' Adds up each costing column into the last, read-only "Total" row.
-    ''' </summary>
     Private Sub CalcCosts()
-        If DataGridView3.IsDisposed OrElse DataGridView3.ColumnCount < 4 Then Exit Sub
-        Dim Last As Integer = DataGridView3.Rows.Count - 1
-        If Last < 0 OrElse Stringize(DataGridView3.Rows(Last).Cells(0).Value) <> "Total" Then Last = DataGridView3.Rows.Add("Total")
-        For c As Integer = 1 To 3
-            Dim Sum As Double = 0
-            For r As Integer = 0 To Last - 1
-                Sum += CCDbl(Stringize(DataGridView3.Rows(r).Cells(c).Value))
-            Next
-            DataGridView3.Rows(Last).Cells(c).Value = Sum
-        Next
-        DataGridView3.Rows(Last).ReadOnly = True
     End Sub
 
-    ''' <summary>
-    ''' The transition plan in DataGridView4: one row per part this product replaces, with the
-    ''' plan text. The table is built again when Refresh is set or it shows another project.
-    ''' </summary>
     Private Sub BuildTransitionTable(ByVal Refresh As Boolean)
-        If DataGridView4.IsDisposed Then Exit Sub
-        If Not Refresh AndAlso Stringize(DataGridView4.Tag) = Project(PCurrent).Number Then Exit Sub
-        Dim Headers() As String = {"Replaced Part", "Replaced By", "Transition Plan"}
-        For c As Integer = DataGridView4.ColumnCount To Headers.Length - 1
-            DataGridView4.Columns.Add("Transition" & c, Headers(c))
-        Next
-        DataGridView4.AllowUserToAddRows = False
-        DataGridView4.Rows.Clear()
-        DataGridView4.Tag = Project(PCurrent).Number
-        If Not Project(PCurrent).ReplacesNeeded Then Exit Sub
-        For Each Part As String In StringSafe(Project(PCurrent).ReplacesPart).Split(New Char() {","c, ";"c, ChrW(13), ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
-            If Not String.IsNullOrWhiteSpace(Part) Then DataGridView4.Rows.Add(Part.Trim, "Project " & Project(PCurrent).Number, StringSafe(Project(PCurrent).TransitionPlan))
-        Next
     End Sub
 
     ''' <summary>
-    ''' Fills the project list (DataGridView1: number, tier, title, flag "R" past its requested
+    ''' Fills the project list (DataGridView1: number, title, tier, flag "R" past its requested
     ''' date and/or "M" mine) from the list the radio buttons choose, which becomes Project. Shown
     ''' are the projects of the ticked tiers that the user may see (Restricted families, outside
     ''' groups), that pass the Form8 filter (unless OverrideFilters) and, during a multi-project
@@ -693,8 +611,8 @@ Partial Public Class Form3
         For Each X As Integer In Shown
             Dim Flag As String = ""
             If Not Closed AndAlso Not String.IsNullOrEmpty(Project(X).RequestedDate) AndAlso NewNow.Subtract(CCDate(Project(X).RequestedDate)).Days > 0 Then Flag = "R"
-            If InProject(X, UserName) OrElse AssignedToProject(Project(X), True) Then Flag &= "M"
-            DataGridView1.Rows.Add(Project(X).Number, If(Project(X).Tier > 3, Project(X).Tier - 3, Project(X).Tier), Project(X).Title, Flag)
+            If InProject(X, UserName) Then Flag &= "M"
+            DataGridView1.Rows.Add(Project(X).Number, Project(X).Title, If(Project(X).Tier > 3, Project(X).Tier - 3, Project(X).Tier), Flag)
         Next
         Select Case Status
             Case "ACTIVE" : TotalA = Shown.Count
@@ -885,12 +803,12 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' In the Gantt view, Zoom In; in the table, Delete: removes the selected plan rows (not tasks
-    ''' or the ">End" row) after a confirmation (UPDATE_TIMELINE DELETE).
+    ''' In the Gantt view, Zoom In; in the table, and from Form17 (Timer13, sender Nothing) in either view,
+    ''' Delete: removes the selected plan rows (not tasks or the ">End" row) after a confirmation (UPDATE_TIMELINE DELETE).
     ''' </summary>
     Private Sub Button80_Click(sender As Object, e As EventArgs) Handles Button80.Click
         If PCurrent < 0 Then Exit Sub
-        If Panel4.Visible Then
+        If Panel4.Visible AndAlso sender IsNot Nothing Then
             GanttChart1.Width = CInt(GanttChart1.Width * 1.1)
             HScrollBar1_Scroll(Nothing, Nothing)
             Exit Sub

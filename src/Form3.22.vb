@@ -5,19 +5,12 @@ Partial Public Class Form3
 
 #Region "Timers and window"
     ''' <summary>
-    ''' Loads the project selected in DataGridView1 once the selection has settled. Listbox1_Update
-    ''' re-arms the timer itself while updates are blocked.
+    ''' Loads the project selected in DataGridView1 once the selection has settled (Timer6), and the
+    ''' first project after Form3_Load has selected row 0 (Timer8). Listbox1_Update re-arms Timer6
+    ''' itself while updates are blocked.
     ''' </summary>
-    Private Sub Timer6_Tick(sender As Object, e As EventArgs) Handles Timer6.Tick
-        Timer6.Enabled = False
-        Listbox1_Update()
-    End Sub
-
-    ''' <summary>
-    ''' Form3_Load selects row 0 and starts this timer, so the first project is loaded after Load.
-    ''' </summary>
-    Private Sub Timer8_Tick(sender As Object, e As EventArgs) Handles Timer8.Tick
-        Timer8.Enabled = False
+    Private Sub Timer6_8_Tick(sender As Object, e As EventArgs) Handles Timer6.Tick, Timer8.Tick
+        DirectCast(sender, Timer).Enabled = False
         Listbox1_Update()
     End Sub
 
@@ -81,17 +74,16 @@ Partial Public Class Form3
 
 #Region "Journals, memos and project type"
     ''' <summary>
-    ''' Sends changed project fields to the server: UPDATE_PARAM with "FIELDS", then pairs
-    ''' "Field" Chr(2) "value" joined by Chr(2), then the log line. Outside IEditMode nothing is sent.
-    ''' Returns False (after telling the user) when the server refused.
+    ''' Sends one change of the current project: Command, the number, the list, Item, Value and the
+    ''' log, Chr(3)-separated, line breaks as Chr(4) (e.g. UPDATE_PARAM FIELDS with pairs "Field" Chr(2)
+    ''' "value" joined by Chr(2)). Outside IEditMode nothing is sent. Returns False (after telling the
+    ''' user) when the server refused.
     ''' </summary>
-    Private Function SendProjectFields(ByVal Pairs As String, ByVal LogString As String) As Boolean
+    Private Function SendProjectUpdate(ByVal Command As String, ByVal Item As String, ByVal Value As String, ByVal LogString As String) As Boolean
         If Not IEditMode Then Return True
-        Dim SendString As String = "UPDATE_PARAM " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "FIELDS" & Chr(3)
-        SendString &= Pairs.Replace(Chr(13), "").Replace(Chr(10), Chr(4)) & Chr(3) & LogString.Replace(Chr(13), "").Replace(Chr(10), Chr(4))
-        Dim REt As String = ""
+        Dim REt As String
         Try
-            REt = GetDataGeneral(SendString, 30)
+            REt = GetDataGeneral(Command & " " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & Item & Chr(3) & (Value & Chr(3) & LogString).Replace(Chr(13), "").Replace(Chr(10), Chr(4)), 30)
         Catch ex As Exception
             REt = ex.Message
         End Try
@@ -120,7 +112,7 @@ Partial Public Class Form3
         Dim Pairs As String = Fields(i) & Chr(2) & NewText
         If i = 7 Then Pairs &= Chr(2) & "EngHoldParts" & Chr(2) & HoldParts
         Dim LogString As String = UserName & " updated the " & Titles(i) & " on " & NewNow & "." & CrLf
-        If Not SendProjectFields(Pairs, LogString) Then Exit Sub
+        If Not SendProjectUpdate("UPDATE_PARAM", "FIELDS", Pairs, LogString) Then Exit Sub
         Select Case i
             Case 0 : Project(PCurrent).EngineeringJournal = NewText : JournalEngOld = NewText : JournalEngChanged = False
             Case 1 : Project(PCurrent).PurchasingJournal = NewText : JournalPurchOld = NewText : JournalPurchChanged = False
@@ -142,20 +134,6 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' Cancels the affected parts, product journal and memo edits through the department journal
-    ''' cancel, which restores the box from its snapshot once the user confirms.
-    ''' </summary>
-    Private Sub Button107_117_119_121_Click(sender As Object, e As EventArgs) Handles Button107.Click, Button117.Click, Button119.Click, Button121.Click
-        Button95_101_Click(sender, e)
-        ' The button stays enabled when the user did not confirm.
-        If DirectCast(sender, Button).Enabled Then Exit Sub
-        If sender Is Button107 Then JournalAffectedChanged = False
-        If sender Is Button117 Then JournalProductChanged = False
-        If sender Is Button119 Then MemoScopeChanged = False
-        If sender Is Button121 Then MemoProductManagementChanged = False
-    End Sub
-
-    ''' <summary>
     ''' Saves the project type, program type, initiative and priority (GroupBox7). The history lines
     ''' UpdateProjectDefinitionDetails writes to the log are also the server's log text.
     ''' </summary>
@@ -169,7 +147,7 @@ Partial Public Class Form3
         Dim Pairs As String = "ProductFamily" & Chr(2) & P.ProductFamily & Chr(2) & "ProgramType" & Chr(2) & P.ProgramType & Chr(2) &
             "Initiative" & Chr(2) & P.Initiative & Chr(2) & "Priority" & Chr(2) & P.Priority
         ' UpdateProjectDefinitionDetails has already changed the project; a refused save undoes that.
-        If Not SendProjectFields(Pairs, LogString) Then Project(PCurrent) = Before
+        If Not SendProjectUpdate("UPDATE_PARAM", "FIELDS", Pairs, LogString) Then Project(PCurrent) = Before
     End Sub
 
     Private Sub Button105_Click(sender As Object, e As EventArgs) Handles Button105.Click
@@ -227,7 +205,7 @@ Partial Public Class Form3
                 Pairs.Add(Name & Chr(2) & If(TypeOf Value Is Double, CDbl(Value).ToString(CultureInfo.InvariantCulture), CleanInput(StringSafe(CStr(Value)))))
             Next
             If Entry <> "" Then Pairs.Add("ProductJournal" & Chr(2) & CleanInput(StringSafe(Project(PCurrent).ProductJournal) & Entry))
-            If Not SendProjectFields(String.Join(Chr(2), Pairs), LogString) Then
+            If Not SendProjectUpdate("UPDATE_PARAM", "FIELDS", String.Join(Chr(2), Pairs), LogString) Then
                 Project(PCurrent) = Before
                 Exit Sub
             End If
@@ -271,14 +249,6 @@ Partial Public Class Form3
 
 
 #Region "Samples, prototypes and feedback"
-    Private Sub Button5_14_24_Click(sender As Object, e As EventArgs) Handles Button5.Click, Button14.Click, Button24.Click
-        ApproveOrReject(DirectCast(sender, Button), True)
-    End Sub
-
-    Private Sub Button6_15_25_Click(sender As Object, e As EventArgs) Handles Button6.Click, Button15.Click, Button25.Click
-        ApproveOrReject(DirectCast(sender, Button), False)
-    End Sub
-
     ''' <summary>
     ''' Final approval (Button5/14/24) of delivered samples, prototypes or feedback by engineering,
     ''' or, when the caption reads "Show ... as Delivered", the department marking them delivered;
@@ -286,7 +256,10 @@ Partial Public Class Form3
     ''' notes box goes into the log and the email. Sent as UPDATE_PROTO_SAMPLE_FEEDBACK with the
     ''' request, delivered, approved date and approved by fields.
     ''' </summary>
-    Private Sub ApproveOrReject(ByVal Source As Button, ByVal Approve As Boolean)
+    Private Sub ApproveOrReject(sender As Object, e As EventArgs) Handles Button5.Click, Button14.Click, Button24.Click, Button6.Click, Button15.Click, Button25.Click
+        Dim Source As Button = sender
+        Dim Index As Integer = Array.IndexOf({Button5, Button14, Button24, Button6, Button15, Button25}, Source)
+        Dim Approve As Boolean = Index < 3
         If PCurrent < 0 Then Exit Sub
         If DoNotSave Then MsgBox("Project Tracker must be updated.") : Exit Sub
         TextBox1.Text = CleanInput(TextBox1.Text)
@@ -294,7 +267,7 @@ Partial Public Class Form3
         If LimitedPermissions Then MsgBox("This function is not permitted at your permissions level.") : Exit Sub
         If Approve And RadioButton1.Checked = False Then MsgBox("Project must be active in order to execute this function.") : Exit Sub
         If Not Approve And String.IsNullOrWhiteSpace(TextBox1.Text) Then MsgBox("Please enter the reason for the rejection in the notes box before proceeding.") : TextBox1.Focus() : Exit Sub
-        Dim Kind As Integer = Array.IndexOf({Button5, Button14, Button24, Button6, Button15, Button25}, Source) Mod 3
+        Dim Kind As Integer = Index Mod 3
         Dim Noun As String = {"samples", "prototypes", "feedback"}(Kind)
         Dim Delivering As Boolean = Approve AndAlso Source.Text.StartsWith("Show")
         Dim Req, ReqBy, Delivered, Approved, ApprovedBy, Department As String
@@ -305,7 +278,7 @@ Partial Public Class Form3
                 Case Else : Req = .FeedbackRequestedDate : ReqBy = .FeedbackRequestedBy : Delivered = .FeedbackDeliveredDate : Approved = .FeedbackActualDate : ApprovedBy = .FeedbackApproval : Department = .AssignedSales
             End Select
         End With
-        Dim Dated As String = NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year
+        Dim Dated As String = DateIze(NewNow)
         Dim Action As String, sTo As String = Department
         If Delivering Then
             If MsgBoxResult.No = MsgBox("Do you want to show the " & Noun & " as delivered?", MsgBoxStyle.YesNo, "Show as Delivered") Then Exit Sub
@@ -395,20 +368,10 @@ Partial Public Class Form3
         If MsgBoxResult.No = MsgBox("This will end the meeting and save the notes.  Do you wish to proceed?", MsgBoxStyle.YesNo, "End Meeting") Then Exit Sub
         Dim Index As Integer = ListBox3.SelectedIndex
         If Index < 0 Then Index = Project(PCurrent).MeetingTotal
-        Dim MeetingDate As String = NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year
+        Dim MeetingDate As String = DateIze(NewNow)
         If Index < Project(PCurrent).MeetingTotal AndAlso Not String.IsNullOrEmpty(Project(PCurrent).MeetingNotes(Index)) Then MeetingDate = Project(PCurrent).MeetingDates(Index)
         Dim LogString As String = SavedMeetingLog & UserName & " ended the meeting and saved the notes of meeting #" & Index + 1 & " on " & NewNow & "." & CrLf
-        If IEditMode Then
-            Dim SendString As String = "UPDATE_MEETING " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & Index & Chr(3) & MeetingDate & Chr(3)
-            SendString &= (TextBox10.Text & Chr(3) & TextBox13.Text & Chr(3) & TextBox12.Text & Chr(3) & LogString).Replace(Chr(13), "").Replace(Chr(10), Chr(4))
-            Dim REt As String = ""
-            Try
-                REt = GetDataGeneral(SendString, 30)
-            Catch ex As Exception
-                REt = ex.Message
-            End Try
-            If Not REt.StartsWith("OK") Then MsgBox("Error -S44437:  Unable to save the meeting notes." & CrLf & REt) : Exit Sub
-        End If
+        If Not SendProjectUpdate("UPDATE_MEETING", Index & Chr(3) & MeetingDate, TextBox10.Text & Chr(3) & TextBox13.Text & Chr(3) & TextBox12.Text, LogString) Then Exit Sub
         With Project(PCurrent)
             If Index = .MeetingTotal Then
                 .MeetingTotal += 1

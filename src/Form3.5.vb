@@ -117,7 +117,7 @@ Partial Public Class Form3
 
         Button11.Enabled = True
         TextBox5.Enabled = True
-        ' Button43 stays disabled here while the buttons around them are enabled; the Filter
+        ' Button43 stays disabled here while the buttons around it are enabled; the Filter
         ' button stays usable, as this runs after every project load.
         Button27.Enabled = True
         Button43.Enabled = False

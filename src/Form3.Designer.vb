@@ -3390,13 +3390,13 @@ Partial Class Form3
         '
         'Column23
         '
-        Me.Column23.HeaderText = "Description"
+        Me.Column23.HeaderText = "Phase"
         Me.Column23.Name = "Column23"
         Me.Column23.Width = 180
         '
         'Column30
         '
-        Me.Column30.HeaderText = "Phase"
+        Me.Column30.HeaderText = "Item"
         Me.Column30.Name = "Column30"
         Me.Column30.Width = 80
         '
@@ -3426,7 +3426,7 @@ Partial Class Form3
         '
         'Column28
         '
-        Me.Column28.HeaderText = "Dependency"
+        Me.Column28.HeaderText = "Resource"
         Me.Column28.Name = "Column28"
         Me.Column28.Width = 70
         '
@@ -3438,7 +3438,7 @@ Partial Class Form3
         '
         'Column31
         '
-        Me.Column31.HeaderText = "Notes"
+        Me.Column31.HeaderText = "Dependencies"
         Me.Column31.Name = "Column31"
         Me.Column31.Width = 100
         '
@@ -3450,13 +3450,13 @@ Partial Class Form3
         '
         'Column33
         '
-        Me.Column33.HeaderText = "Task #"
+        Me.Column33.HeaderText = "Duration"
         Me.Column33.Name = "Column33"
         Me.Column33.Width = 45
         '
         'Column34
         '
-        Me.Column34.HeaderText = "Title"
+        Me.Column34.HeaderText = "Status"
         Me.Column34.Name = "Column34"
         Me.Column34.Width = 100
         '

@@ -6,16 +6,14 @@
 ''' </summary>
 Public Class Form4
 
-    ' Project number -> {update type, title, notes RTF, notes text}, in the order first noted.
+    ' Project number -> {update type, title, notes RTF, notes text}.
     ReadOnly ProjectNotes As New Dictionary(Of String, String())
     ' The project the notes box shows; empty while none is, or while the box is refilled.
     Dim NotesNumber As String = "", NotesType As String, NotesTitle As String
 
     Private Sub Form4_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        For Each User As String In StringSafe(Users.All).Split("\"c)
-            If Not String.IsNullOrWhiteSpace(User) AndAlso Not ListBox1.Items.Contains(User) Then ListBox1.Items.Add(User)
-        Next
+        ListBox1.Items.AddRange(Form1.SplitList(Users.All))
         ' Form3 gets back OldWidth/OldHeight when the meeting ends; the console takes the right
         ' of Form3's screen.
         Dim Area As Rectangle = Screen.FromControl(Form3).WorkingArea
@@ -119,7 +117,7 @@ Public Class Form4
             Exit Sub
         End If
         Timer4.Enabled = False
-        wpfRTFbox_TextChanged(Button2, Nothing)
+        If DoNotSave Then MsgBox("Project Tracker must be updated.") : Exit Sub
 
         Dim MeetingTitle As String = MeetingSpec.Interval & " Meeting " & NewNow.ToString("yyyy-MM-dd HHmm")
         Dim Attendees As String = String.Join(", ", ListBox2.Items.Cast(Of String))

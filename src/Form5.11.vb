@@ -55,23 +55,22 @@ Partial Public Class Form5
     ''' with the message in TextBox8 (AdminMessage.txt: title line, then the text), or removes both.
     ''' </summary>
     Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
-        If Not IsAdmin And Not IsReserveAdmin Then Exit Sub
         Dim Names() As String = {"AdminLockout.txt", "AdminMessage.txt"}
         Dim Texts(1) As String
         If Not String.IsNullOrEmpty(LockoutStart) Then
             If MsgBoxResult.No = MsgBox("Do you wish to remove the Project Tracker lockout and the administrative message?", MsgBoxStyle.YesNo, "Disable Lockout") Then Exit Sub
-            ' Nothing deletes the file. The message file is deleted only if there is one.
+            ' A text left Nothing deletes its file; the message file only if there is one.
             If String.IsNullOrEmpty(BMessage) Then Names(1) = ""
         Else
             Dim StartDate As Date = If(CheckBox1.Checked, DateTimePicker2.Value, NewNow)
-            Dim StartText As String = StartDate.Month & "/" & StartDate.Day & "/" & StartDate.Year
+            Dim StartText As String = DateIze(StartDate)
             Dim EndText As String = "Forever"
             If CheckBox2.Checked Then
                 If DateTimePicker3.Value.Date <= StartDate.Date Then
                     MsgBox("The lockout must end after the day it starts.")
                     Exit Sub
                 End If
-                EndText = DateTimePicker3.Value.Month & "/" & DateTimePicker3.Value.Day & "/" & DateTimePicker3.Value.Year
+                EndText = DateIze(DateTimePicker3.Value)
             End If
             If MsgBoxResult.No = MsgBox("All users except administrators will be locked out of Project Tracker from " & StartText & " until " & EndText & ".  Do you wish to proceed?", MsgBoxStyle.YesNo, "Enable Lockout") Then Exit Sub
             Texts(0) = "Lockout set by " & UserName & " on " & NewNow & CrLf & StartText & CrLf & EndText & CrLf
@@ -175,9 +174,7 @@ Partial Public Class Form5
 
     Private Sub ListAllUsers()
         ListBox1.Items.Clear()
-        For Each User As String In StringSafe(Users.All).Split("\"c)
-            If Not String.IsNullOrWhiteSpace(User) Then ListBox1.Items.Add(User)
-        Next
+        ListBox1.Items.AddRange(Form1.SplitList(Users.All))
     End Sub
 
     ''' <summary>
@@ -295,7 +292,7 @@ Partial Public Class Form5
     ' by their first three letters.
     Private Sub FillReportCriteria()
         For Each Pair As Object() In {New Object() {CLB1, DevLoc}, New Object() {CLB12, ProductFamilies}, New Object() {CLB14, ProgramTypes}, New Object() {CLB15, Initiatives}}
-            For Each Item As String In StringSafe(Pair(1)).Split({"\"c}, StringSplitOptions.RemoveEmptyEntries)
+            For Each Item As String In Form1.SplitList(Pair(1))
                 DirectCast(Pair(0), CLB2).Items.Add(Item, True)
             Next
         Next

@@ -133,12 +133,21 @@ Partial Module Module1
     End Function
 
     ''' <summary>
+    ''' Who holds each of the project's 27 roles, in the order of the assignment titles (Form3).
+    ''' </summary>
+    Friend Function RoleHolders(ByVal Prj As ProjectType) As String()
+        With Prj
+            Return {.AssignedEngineer, .AssignedEngineer2, .AssignedMarketing, .AssignedPurchasing, .AssignedProduction, .AssignedSales, .AssignedSales2, .AssignedOther, .AssignedOther2, .AssignedOther3, .AssignedOther4, .AssignedProgramManager, .AssignedProjectManager, .AssignedMfgEngineer, .AssignedQuality, .AssignedTraining, .AssignedCS, .AssignedBizDev, .AssignedBizTech, .AssignedChannel, .AssignedEurope, .AssignedFinance, .AssignedMolding, .AssignedSalesAdmin, .AssignedValidation, .AssignedRMA, .AssignedEventCoordinator}
+        End With
+    End Function
+
+    ''' <summary>
     ''' True when the user holds any role on the project, or, with IncludeTasks, owns one of its
     ''' tasks (the owner is the part of TaskAssignedTo before Chr(3)).
     ''' </summary>
     Friend Function AssignedToProject(ByVal Prj As ProjectType, ByVal IncludeTasks As Boolean) As Boolean
         With Prj
-            For Each Assignee As String In {.AssignedEngineer, .AssignedEngineer2, .AssignedMarketing, .AssignedPurchasing, .AssignedProduction, .AssignedSales, .AssignedSales2, .AssignedOther, .AssignedOther2, .AssignedOther3, .AssignedOther4, .AssignedProgramManager, .AssignedProjectManager, .AssignedMfgEngineer, .AssignedQuality, .AssignedTraining, .AssignedCS, .AssignedBizDev, .AssignedBizTech, .AssignedChannel, .AssignedEurope, .AssignedFinance, .AssignedMolding, .AssignedSalesAdmin, .AssignedValidation, .AssignedRMA, .AssignedEventCoordinator}
+            For Each Assignee As String In RoleHolders(Prj)
                 If Not String.IsNullOrWhiteSpace(Assignee) AndAlso UCase(Trim(Assignee)) = UCase(UserName) Then Return True
             Next
             If IncludeTasks And .TaskAssignedTo IsNot Nothing Then

@@ -1,8 +1,6 @@
 Imports System.Net
 Imports System.Net.Dns
 Imports System.IO
-Imports System.Deployment
-Imports System.Deployment.Application
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 Partial Public Module Module1
@@ -257,7 +255,6 @@ Partial Public Module Module1
 
     Friend Sub Log_On()
         Dim Ver As String
-        Dim TVer As Version
         Dim HoldError As String
         Ver = "Unknown"
         Try
@@ -285,7 +282,6 @@ Partial Public Module Module1
         Dim HoldError As String
         Dim DoSaveFile As Boolean = False
         Dim Ver As String
-        Dim TVer As Version
         Ver = "Unknown"
 
         Try

@@ -299,7 +299,8 @@ Namespace GanttChart
                 End With
                 Invalidate()
             End If
-            _MouseOverColumnDate = FromDate.AddDays((e.X - LabelWidth()) / PixelsPerDay(LabelWidth()))
+            Dim Labels As Integer = LabelWidth(), Scale As Double = PixelsPerDay(Labels)
+            If Scale > 0 Then _MouseOverColumnDate = FromDate.AddDays((e.X - Labels) / Scale)
             Dim Over As BarInformation = BarAt(e.Location)
             If Over IsNot HoverBar Then HoverBar = Over : Invalidate()
             MyBase.OnMouseMove(e)

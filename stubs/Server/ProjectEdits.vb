@@ -6,20 +6,22 @@ Imports System.IO
 Imports System.Reflection
 
 Partial Public Class ProjectServer
-    Private Shared ReadOnly StatusWords() As String = {"ACTIVE", "PENDING", "HOLD", "COMPLETED", "REJECTED"}
     Private Shared ReadOnly Definition() As String = ("Tier Requestor Customer Title Description DescriptionFormatted PrototypeNeeded PrototypeDate " &
         "PrototypeDescription PrototypeQuantity SampleNeeded SampleDate SampleDescription SampleQuantity FeedbackNeeded FeedbackDate FeedbackDescription " &
         "ReplacesNeeded ReplacesPart TransitionPlan MarketingRequired MarketingDate MarketingDescription CatalogNeeded PhotoNeeded CostGoal ToolingBudget " &
-        "QtyGoal CustomerWillingPay ProductFamily ProgramType Initiative TargetMarkets").Split(" "c)
+        "QtyGoal CustomerWillingPay ProductFamily ProgramType Initiative TargetMarkets dh").Split(" "c)
+    Private Shared ReadOnly CustomerInformation() As String = ("CustomerName CustomerPhone CustomerExt DecisionMakerName DecisionMakerTitle DecisionMakerPhone " &
+        "DecisionMakerExt DecisionMakerFax DecisionMakerEmail MarketSize WorstCasePurchaseDate OpportunityInSalesForce OpportunityName SalesPipelineStage " &
+        "OpportunityOtherParts ExpectedBudget Funded CustomerPaysDevCosts CustomerPurchaseProto DevelopmentCost SellingCost FirstSOCommitment ProjectLifetime EdrawingNeededDate").Split(" "c)
     Private Shared ReadOnly Roles() As String = ("BizDev BizTech Channel CS Engineer Engineer2 Europe Finance Marketing MfgEngineer Molding Other Other2 " &
         "Other3 Other4 Production ProgramManager ProjectManager Purchasing Quality Sales Sales2 SalesAdmin Training Validation RMA EventCoordinator").Split(" "c)
 
     ' F(0) is the project number, F(1) the list the client shows it in; UPDATE_SOW and UPDATE_PRJDEF send
     ' their next field glued to that list name.
     Private Function EditProject(Command As String, F() As String) As String
-        Dim Word As String = If(StatusWords.FirstOrDefault(Function(W) F(1).ToUpper.StartsWith(W)), "")
+        Dim Word As String = If(Statuses.FirstOrDefault(Function(W) F(1).StartsWith(W, StringComparison.OrdinalIgnoreCase)), "")
         Dim Glued As String = F(1).Substring(Word.Length)
-        Dim FileName As String = {Word}.Concat(StatusWords).Where(Function(W) W <> "").Select(Function(W) Resolve(StatusName(W) & "\P" & F(0) & ".DAT")).FirstOrDefault(AddressOf File.Exists)
+        Dim FileName As String = {Word}.Concat(Statuses).Where(Function(W) W <> "").Select(Function(W) Resolve(W & "\P" & F(0) & ".DAT")).FirstOrDefault(AddressOf File.Exists)
         If FileName Is Nothing Then Return "ERROR: Project " & F(0) & " was not found on the server."
         Dim Item As ProjectType = LoadProject(FileName)
         Dim Reply As String = "OK", LogText As String = F(F.Length - 1)
@@ -68,7 +70,7 @@ Partial Public Class ProjectServer
                 Dim Names() As String = F(2).Split(ChrW(2))
                 Dim Boxed As ValueType = Item ' a ValueType variable keeps one box (an Object one is copied on each call)
                 For I As Integer = 0 To Roles.Length - 1
-                    GetType(ProjectType).GetField("Assigned" & Roles(I)).SetValue(Boxed, Names.ElementAtOrDefault(I))
+                    Assign(Boxed, "Assigned" & Roles(I), Names.ElementAtOrDefault(I))
                 Next
                 Item = Boxed
                 Item.DevLocation = F(4)
@@ -76,7 +78,8 @@ Partial Public Class ProjectServer
                 LogText = F(3)
             Case "UPDATE_PRJDEF"
                 ' [<new requested date>]Chr(1)<date change record, Chr(3) sent as Chr(5)>, then 39 slots (Chr(2) =
-                ' unchanged; Form2 sends the fields of Definition in the first 33), the log, Chr(2).
+                ' unchanged; Form2 sends the fields of Definition in the first 34, then the customer information
+                ' (Chr(5)-separated) and the development location), the log, Chr(2).
                 Dim Change() As String = Glued.Split(ChrW(1))
                 If Change(0) <> "" Then Item.RequestedDate = Change(0)
                 Item.FinishDateChange &= Change.ElementAtOrDefault(1).Replace(ChrW(5), ChrW(3))
@@ -84,6 +87,13 @@ Partial Public Class ProjectServer
                 For I As Integer = 0 To Definition.Length - 1
                     If F(2 + I) <> ChrW(2) Then Assign(Boxed, Definition(I), F(2 + I))
                 Next
+                If F(36) <> ChrW(2) Then
+                    Dim Values() As String = F(36).Split(ChrW(5))
+                    For I As Integer = 0 To CustomerInformation.Length - 1
+                        Assign(Boxed, CustomerInformation(I), Values.ElementAtOrDefault(I))
+                    Next
+                End If
+                If F(37) <> ChrW(2) Then Assign(Boxed, "DevLocation", F(37))
                 Item = Boxed
                 LogText = F(41)
             Case "UPDATE_PROTO_SAMPLE_FEEDBACK"
@@ -217,10 +227,13 @@ Partial Public Class ProjectServer
     ' next free number, and the answer carries the row back so the client takes it over.
     Private Function EditTimeline(ByRef Item As ProjectType, F() As String, ByRef Reply As String, ByRef LogText As String) As String
         Dim Rows As New List(Of String)(If(Item.Timeline, New String() {}))
-        Dim Last As Integer = Rows.Count
-        Do While Last > 0 AndAlso String.IsNullOrEmpty(Rows(Last - 1))
-            Last -= 1
-        Loop
+        Dim LastRow = Function()
+                          Dim Last As Integer = Rows.Count
+                          Do While Last > 0 AndAlso String.IsNullOrEmpty(Rows(Last - 1))
+                              Last -= 1
+                          Loop
+                          Return Last
+                      End Function
         Select Case F(2)
             Case "EDIT" ' index, old row, new row, log, row id
                 Dim At As Integer = If(F(7) = "", -1, Rows.FindIndex(Function(R) RowId(R) = F(7)))
@@ -235,9 +248,9 @@ Partial Public Class ProjectServer
                 Reply = "OK:" & ChrW(5) & Rows(At)
                 LogText = F(6)
             Case "ADD" ' row, log
+                Dim Last As Integer = LastRow()
                 Rows.Insert(Last, Numbered(F(3), Rows))
                 Reply = "OK:" & ChrW(5) & Rows(Last)
-                Last += 1
             Case "INSERT" ' RENUMBER|MOVE, after row id | "" (top) | "+" (end), rows Chr(8)-separated, log
                 Dim Pasted As List(Of String) = F(5).Split({ChrW(8)}, StringSplitOptions.RemoveEmptyEntries).ToList()
                 If F(3) = "MOVE" Then
@@ -247,10 +260,7 @@ Partial Public Class ProjectServer
                         Pasted(I) = Numbered(Pasted(I), Rows.Concat(Pasted.Take(I)))
                     Next
                 End If
-                Last = Rows.Count
-                Do While Last > 0 AndAlso String.IsNullOrEmpty(Rows(Last - 1))
-                    Last -= 1
-                Loop
+                Dim Last As Integer = LastRow()
                 Dim At As Integer = If(F(4) = "", 0, If(F(4) = "+", Last, Rows.FindIndex(Function(R) RowId(R) = F(4)) + 1))
                 Rows.InsertRange(If(At = 0 AndAlso F(4) <> "", Last, At), Pasted)
             Case "MULTI_UPDATE" ' "/id/id/", type, start, end, duration, hours, resource, text, log

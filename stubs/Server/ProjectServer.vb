@@ -195,7 +195,7 @@ Public Class ProjectServer
                 Dim FileName As String = Resolve(Argument)
                 If Not File.Exists(FileName) Then Return {}
                 Dim Item As ProjectType = LoadProject(FileName)
-                Return Serialize(New SecureProjectStructure With {.Project = Item, .ProjectCopy = Item, .Checksum = Crc32(Serialize(Item)), .OldLocation = Argument, .NewLocation = Relative(FileName)})
+                Return Serialize(New SecureProjectStructure With {.Project = Item, .ProjectCopy = Item})
             Case "REQUEST_PF"
                 Dim FileName As String = Resolve(Argument)
                 If Not File.Exists(FileName) Then Return {}
@@ -291,10 +291,10 @@ Public Class ProjectServer
                 Post("mail", {"From: " & F(2), "To: " & F(3).Replace(ChrW(3), ", "), "Subject: " & F(0), "Type: " & F(4), "Mail server: " & F(5), "", Unescape(F(1))})
                 Return Text("OK")
             Case "SEND_TASK"
-                ' due, due, subject, message glued to the recipient, "", from, task id, "1", N(ew) or U(pdate)
+                ' due, due, subject, message glued to the recipient, "", from, task id, "1", N(ew), U(pdate) or C(lose)
                 Dim F() As String = Argument.Split(ChrW(2))
                 Dim Cut As Integer = F(3).LastIndexOf(ChrW(4)) + 1
-                Post("task", {"From: " & F(5), "To: " & F(3).Substring(Cut), "Subject: " & F(2), "Due: " & F(0), "Task ID: " & F(6), "Kind: " & If(F(8) = "U", "Update", "New"), "", Unescape(F(3).Substring(0, Cut))})
+                Post("task", {"From: " & F(5), "To: " & F(3).Substring(Cut), "Subject: " & F(2), "Due: " & F(0), "Task ID: " & F(6), "Kind: " & If(F(8) = "U", "Update", If(F(8) = "C", "Close", "New")), "", Unescape(F(3).Substring(0, Cut))})
                 Return Text("OK")
             Case "UPDATE_SETTINGS"
                 Return Text(UpdateSettings(Argument))
@@ -406,14 +406,14 @@ Public Class ProjectServer
                 WriteLines(Store, Lines)
                 Return "OK"
             Case "REQUEST"
+                Dim Items = From L In Lines Let C = L.Split(ControlChars.Tab) Where C.Length >= 9
+                            Select New CalendarItemStructure With {.ID = C(0), .StartDate = ParseDate(C(1), Nothing), .EndDate = ParseDate(C(2), Nothing),
+                                .ItemType = CInt(Val(C(3))), .Resource = C(4), .UserID = C(5), .NoUserID = C(6).Equals("True", StringComparison.OrdinalIgnoreCase),
+                                .Rule = C(7), .Description = Unescape(C(8))}
+                Return Convert.ToBase64String(Serialize(Items.ToArray()))
             Case Else
                 Return "Error: unknown calendar request " & F(1)
         End Select
-        Dim Items = From L In Lines Let C = L.Split(ControlChars.Tab) Where C.Length >= 9
-                    Select New CalendarItemStructure With {.ID = C(0), .StartDate = ParseDate(C(1), Nothing), .EndDate = ParseDate(C(2), Nothing),
-                        .ItemType = CInt(Val(C(3))), .Resource = C(4), .UserID = C(5), .NoUserID = C(6).Equals("True", StringComparison.OrdinalIgnoreCase),
-                        .Rule = C(7), .Description = Unescape(C(8))}
-        Return Convert.ToBase64String(Serialize(Items.ToArray()))
     End Function
 
     ' REQUEST_TL_TEMPLATE REQUEST | ADD Chr(8)<name>Chr(8)<name>Chr(5)<rows> | DELETE Chr(8)<NAME>; the answer is

@@ -163,7 +163,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 12: meetings held (Button21/23), cancelled (108), edited (33); one sent after free/busy (61, Dialog1, Dialog10).
+    ' Job 12: meetings held (Button21/23), cancelled (108), edited (33); invitations sent (22) after free/busy (61, Dialog1, Dialog10) or straight away.
     <Fact>
     Public Sub ProjectMeetingsAreHeldEditedAndScheduled()
         Dim M As String = SubmitProject("Meeting press", 1), Day As Date = Today.AddDays(3)
@@ -179,6 +179,7 @@ Public Class ProjectWorkspaceTests
                                       F3.DateTimePicker2.Value = Day.AddHours(10)
                                       F3.DateTimePicker3.Value = Day.AddHours(11)
                                       Click(F3.Button61)
+                                      Click(F3.Button22)
                                   End Sub)
                        End Sub
         OpenWorkspace()
@@ -213,7 +214,7 @@ Public Class ProjectWorkspaceTests
             UI.Run(Sub() AddHandler MyProject.Forms.Dialog1.Shown, Sub(S, E) Wait = DirectCast(S, Dialog1).TextBox1.Text)
             Schedule(Sub(D)
                          Invitee = D.DataGridView1.Rows(0).Cells(0).Value
-                         D.Button1.PerformClick()
+                         D.Button2.PerformClick()
                      End Sub)
             Assert.Contains("availability information", Wait)
             Assert.Equal("JANE" & M, Invitee)
@@ -221,7 +222,6 @@ Public Class ProjectWorkspaceTests
             Assert.Contains("Meeting successfully scheduled.", UI.Messages.Last)
             Schedule(Sub(D)
                          Slot = D.DataGridView1.Rows(0).Cells(D.DataGridView1.Columns("S20").Index).Style.BackColor
-                         D.Button1.PerformClick()
                          D.Button2.PerformClick()
                      End Sub)
             Assert.Equal(Color.Red, Slot)
