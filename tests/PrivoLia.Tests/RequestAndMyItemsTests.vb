@@ -52,13 +52,15 @@ Public Class RequestTests
         OpenInForm3(2, Number)
         OnDialog(Of Form2)(Sub(D)
                                D.TextBox2.Text = "Acme West"
+                               D.TextBox5.Text = "DH-7"
+                               D.TextBox18.Text = "Jo Acme"
                                D.RadioButton3.Checked = True
                                D.Button2.PerformClick()
                            End Sub)
         Try
             UI.Run(Sub() Press(MyProject.Forms.Form3.Button16))
             Dim P As ProjectType = Fetch("Pending", Number)
-            Assert.Equal({"Acme West", "Hinge cover"}, {P.Customer, P.Title})
+            Assert.Equal({"Acme West", "Hinge cover", "DH-7", "Jo Acme"}, {P.Customer, P.Title, P.dh, P.CustomerName})
             Assert.Equal(3, P.Tier)
             Assert.Contains("Old Customer:  Acme  New Customer:  Acme West", P.Log)
             UI.Run(Sub() Assert.Equal("Acme West", Project(PCurrent).Customer))
