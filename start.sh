@@ -11,6 +11,11 @@ dotnet build src -nologo -v q
 mono stubs/Server/bin/Debug/net48/PrivoLiaServer.exe "$data" 7778 &
 server=$!
 trap 'kill $server' EXIT
+# The program starts once the server listens (or stops if the server has exited).
+until (exec 3<>/dev/tcp/127.0.0.1/7778) 2>/dev/null; do
+  kill -0 $server 2>/dev/null || { echo "The server did not start." >&2; exit 1; }
+  sleep 0.2
+done
 python3 - "$HOME/.mono/registry/CurrentUser/software/vb and vba program settings/privolia/default settings/values.xml" "$data" <<'PY'
 import os, sys, xml.etree.ElementTree as ET
 path, data = sys.argv[1], sys.argv[2]

@@ -28,10 +28,10 @@ Public Class Dialog2
 
     End Sub
 
-    Private Sub Dialog2_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-
-        ' Each showing starts from the project's current date.
-        MyBase.Dispose()
-
-    End Sub
+    ' Each showing starts from the project's current date: disposed once ShowDialog has returned
+    ' (under Mono, a modal dialog disposed while it closes, inside a DoEvents wait, leaves
+    ' ShowDialog waiting for good).
+    Public Shadows Function ShowDialog() As DialogResult
+        ShowDialog = MyBase.ShowDialog() : Dispose()
+    End Function
 End Class

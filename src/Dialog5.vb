@@ -53,10 +53,10 @@ Public Class Dialog5
 
     End Sub
 
-    Private Sub Dialog5_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-
-        ' Each showing starts from the caller's list.
-        MyBase.Dispose()
-
-    End Sub
+    ' Each showing starts from the caller's list: disposed once ShowDialog has returned (under
+    ' Mono, a modal dialog disposed while it closes, inside a DoEvents wait, leaves ShowDialog
+    ' waiting for good).
+    Public Shadows Function ShowDialog() As DialogResult
+        ShowDialog = MyBase.ShowDialog() : Dispose()
+    End Function
 End Class

@@ -18,9 +18,9 @@ Public Class Dialog6
 
     End Sub
 
-    Private Sub Dialog6_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-
-        MyBase.Dispose()
-
-    End Sub
+    ' Disposed once ShowDialog has returned (under Mono, a modal dialog disposed
+    ' while it closes, inside a DoEvents wait, leaves ShowDialog waiting for good).
+    Public Shadows Function ShowDialog() As DialogResult
+        ShowDialog = MyBase.ShowDialog() : Dispose()
+    End Function
 End Class

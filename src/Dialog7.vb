@@ -2,11 +2,11 @@ Public Class Dialog7
 
     Dim FormReadOnly As Boolean
 
-    Private Sub Dialog7_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-
-        MyBase.Dispose()
-
-    End Sub
+    ' Disposed once ShowDialog has returned (under Mono, a modal dialog disposed
+    ' while it closes, inside a DoEvents wait, leaves ShowDialog waiting for good).
+    Public Shadows Function ShowDialog() As DialogResult
+        ShowDialog = MyBase.ShowDialog() : Dispose()
+    End Function
 
     Private Sub Dialog7_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 

@@ -429,9 +429,11 @@ Public Class Form19
         End If
     End Sub
 
-    Private Sub Form19_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-        Dispose()
-    End Sub
+    ' Disposed once ShowDialog has returned (under Mono, a modal dialog disposed
+    ' while it closes, inside a DoEvents wait, leaves ShowDialog waiting for good).
+    Public Shadows Function ShowDialog() As DialogResult
+        ShowDialog = MyBase.ShowDialog() : Dispose()
+    End Function
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Close()

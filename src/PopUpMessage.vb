@@ -97,8 +97,10 @@ Public Class PopUpMessage
     Private Sub SetText_ThreadSafe(text As String)
 
         ' Controls belong to the UI thread. Calls from the countdown thread are marshalled with
-        ' Invoke, which waits until the UI thread has run them.
-        If Me.OK_Button.InvokeRequired Then
+        ' Invoke, which waits until the UI thread has run them. The form that Invoke runs on is the
+        ' one asked: under Mono, a notice closed while an Invoke was under way can get a new handle
+        ' on the countdown thread, and asking the button then made Invoke call back here forever.
+        If Me.InvokeRequired Then
             Dim d As New TextCallback_Delegate(AddressOf SetText_ThreadSafe)
             Me.Invoke(d, New Object() {text})
         Else

@@ -50,7 +50,9 @@ Public Class ProjectServer
     End Sub
 
     Public Sub [Stop]()
-        If Listener IsNot Nothing Then Listener.Stop()
+        Dim Own As TcpListener = Listener
+        Listener = Nothing
+        If Own IsNot Nothing Then Own.Stop()
     End Sub
 
     Private Sub AcceptLoop(state As Object)
@@ -59,7 +61,8 @@ Public Class ProjectServer
             Try
                 ThreadPool.QueueUserWorkItem(AddressOf Serve, Own.AcceptTcpClient())
             Catch ex As Exception
-                Exit Do
+                ' Only a stop ends the loop: an accept that fails (interrupted on a busy machine) does not.
+                If Own IsNot Listener Then Exit Do
             End Try
         Loop
     End Sub

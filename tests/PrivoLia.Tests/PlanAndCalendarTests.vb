@@ -392,7 +392,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Job 29: Form14 (shown as My Items' Gantt button shows it) charts the active projects;
+    ' Job 29: Form14, opened with My Items' Gantt button, charts the active projects;
     ' tooltip, zoom, legend, image.
     <Fact>
     Public Sub ActiveProjectsGanttChartZoomsAndSaves()
@@ -400,8 +400,12 @@ Public Class PlanTests
         Dim Image As String = Path.Combine(Program.Temp, "all-gantt.jpg")
         Dim Messages As Integer = UI.Messages.Count
         Act(Sub()
+            ' The pointer rests mid-screen under Xvfb; a chart not yet dated fails under it.
+            Cursor.Position = New Point(0, 0)
+            MyProject.Forms.Form1.Button3.PerformClick()
+            Press(MyProject.Forms.Form5.Button12)
+            MyProject.Forms.Form5.Close()
             With MyProject.Forms.Form14
-                .Show()
                 FindBar(.GanttChart1, "P" & Num)
                 Assert.Equal({"P" & Num, "From "}, {.GanttChart1.ToolTipTextTitle, .GanttChart1.ToolTipText(1)})
                 Dim Width As Integer = .GanttChart1.Width

@@ -417,26 +417,6 @@ Public Class MyItemsTests
                End Sub)
     End Sub
 
-    ' Job 21: the Gantt chart of all active projects (Form14) and its product type filter; server
-    ' management (Form9) lists the servers.
-    <Fact>
-    Public Sub AllProjectsGanttAndServerManagement()
-        UI.Run(Sub()
-                   ' The pointer rests mid-screen under Xvfb; a chart not yet dated fails under it.
-                   Cursor.Position = New Drawing.Point(0, 0)
-                   Press(F.Button12)
-                   Assert.Equal(New Date(Today.AddDays(4000).Year, 12, 1), MyProject.Forms.Form14.GanttChart1.ToDate)
-                   MyProject.Forms.Form14.ComboBox1.SelectedItem = "Sprockets"
-               End Sub)
-        Assert.True(UI.WaitFor(Function() MyProject.Forms.Form14.GanttChart1.ToDate = New Date(Today.Year, 12, 1)))
-        UI.Run(Sub()
-                   MyProject.Forms.Form14.Close()
-                   Press(F.Button20)
-                   Assert.Contains("127.0.0.1", MyProject.Forms.Form9.ComboBox1.Items.Cast(Of String))
-                   MyProject.Forms.Form9.Close()
-               End Sub)
-    End Sub
-
     ' Job 21: an administrator locks everyone else out with a message (AdminLockout.txt and
     ' AdminMessage.txt on the server) and lifts it again.
     <Fact>

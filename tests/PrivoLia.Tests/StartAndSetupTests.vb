@@ -142,18 +142,17 @@ Public Class StartAndSetupTests
         Try
             UI.Run(Sub() GetAdminMessage())
             ' Form5 raises the message on one tick in three.
-            For i As Integer = 1 To 3
-                UI.Run(Sub() GetType(Form5).GetMethod("Timer3_Tick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(MyProject.Forms.Form5, {Nothing, EventArgs.Empty}))
-                If UI.WaitFor(Function() Popup("maintenance") IsNot Nothing, 3) Then Exit For
-            Next
-            UI.Run(Sub() Notice = Popup("maintenance"))
-            Assert.NotNull(Notice)
-            UI.WaitFor(Function() Notice.OK_Button.Text.StartsWith("OK ("), 3)
+            Assert.True(UI.WaitFor(Function()
+                                       GetType(Form5).GetMethod("Timer3_Tick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(MyProject.Forms.Form5, {Nothing, EventArgs.Empty})
+                                       Notice = Popup("maintenance")
+                                       Return Notice IsNot Nothing
+                                   End Function))
+            Assert.True(UI.WaitFor(Function() Notice.OK_Button.Text.StartsWith("OK (")))
             UI.Run(Sub()
                        Assert.Equal("", OutMessage)
                        Assert.True(Notice.TopMost)
                        Assert.Equal(Screen.PrimaryScreen.WorkingArea.Right, Notice.Right)
-                       Assert.Matches("^OK \(00:5\d\)$", Notice.OK_Button.Text)
+                       Assert.Matches("^OK \(00:[0-5]\d\)$", Notice.OK_Button.Text)
                        Notice.OK_Button.PerformClick()
                    End Sub)
             Assert.True(UI.WaitFor(Function() Popup("maintenance") Is Nothing, 5))

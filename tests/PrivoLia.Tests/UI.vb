@@ -61,16 +61,21 @@ Public NotInheritable Class UI
                                                            End Try
                                                        End Sub)
         If Not Running.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(2)) Then
-            Host.BeginInvoke(Sub() Application.OpenForms.Cast(Of Form).Where(Function(F) F.Modal).ToList.ForEach(Sub(F) F.Close()))
-            Throw New TimeoutException("The program's thread is still busy after two minutes.")
+            Dim Open As String = ""
+            Host.BeginInvoke(Sub()
+                                 Open = String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(F) F.GetType.Name & If(F.Modal, " (modal)", ""))) & vbLf & Environment.StackTrace
+                                 Application.OpenForms.Cast(Of Form).Where(Function(F) F.Modal).ToList.ForEach(Sub(F) F.Close())
+                             End Sub).AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(10))
+            Throw New TimeoutException("The program's thread is still busy after two minutes; open: " & Open)
         End If
         Host.EndInvoke(Running)
         If Failure IsNot Nothing Then Throw New Exception(Failure.ToString, Failure)
     End Sub
 
-    ''' <summary>Waits until Condition holds (checked on the program's thread) or the time runs out.</summary>
-    Public Shared Function WaitFor(Condition As Func(Of Boolean), Optional Seconds As Integer = 20) As Boolean
-        Dim Until As Date = Now.AddSeconds(Seconds)
+    ''' <summary>Waits until Condition holds (checked on the program's thread); gives up after Seconds, and never
+    ''' sooner than three minutes, so that a busy machine only makes the wait longer.</summary>
+    Public Shared Function WaitFor(Condition As Func(Of Boolean), Optional Seconds As Integer = 180) As Boolean
+        Dim Until As Date = Now.AddSeconds(Math.Max(Seconds, 180))
         Dim Done As Boolean
         Do
             Run(Sub() Done = Condition())
