@@ -233,10 +233,25 @@ Public Class Form1
 
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
         Timer2.Enabled = False
-        ' Form5 raises one notice at a time and waits until it is cleared here.
+        ' Form5 raises one notice at a time and waits until it is cleared here. A click on the text of
+        ' a notice with a place (POutLocation "2 N": View/Edit on list N, as Form3 reads OutLocation;
+        ' "3 N": My Items on tab N) opens that place and closes the notice.
         If Not String.IsNullOrEmpty(OutMessage) Then
             Dim Notice As New PopUpMessage("Project Tracker", OutMessage, 60, True, Color.LightBlue, Color.White, Color.MidnightBlue, Color.LightBlue, Color.Black)
+            Dim Place() As String = POutLocation.Split(" "c)
+            AddHandler Notice.RichTextBox1.Click, Sub()
+                                                      If Place.Length < 2 Then Exit Sub
+                                                      Notice.Cancelled1 = True
+                                                      If Place(0) = "2" Then
+                                                          OutLocation = Place(1)
+                                                          ShowViewEditForm()
+                                                      Else
+                                                          ShowMyItemsForm()
+                                                          Form5.TabControl1.SelectedIndex = CCInt(Place(1))
+                                                      End If
+                                                  End Sub
             OutMessage = ""
+            POutLocation = ""
         End If
         If BumpMainForm Then
             BumpMainForm = False

@@ -134,7 +134,8 @@ Public Class StartAndSetupTests
     End Sub
 
     ' Jobs 3 and 36: an administrator's message becomes Form5's notice (OutMessage), which Form1's timer shows in a
-    ' PopUpMessage with a countdown in the corner; OK closes it.
+    ' PopUpMessage with a countdown in the corner; OK closes it. A click on a "click here" notice opens the place Form5
+    ' names (POutLocation): View/Edit on the Hold list, My Items on the Watch List tab.
     <Fact>
     Public Sub NoticesShowAsPopUps()
         File.WriteAllText(DataFile("AdminMessage.txt"), "NOTICE:  Message from the Project Tracker administrator" & vbCrLf & "Server maintenance tonight" & vbCrLf)
@@ -157,6 +158,21 @@ Public Class StartAndSetupTests
                        Notice.OK_Button.PerformClick()
                    End Sub)
             Assert.True(UI.WaitFor(Function() Popup("maintenance") Is Nothing, 5))
+            For Each Place As String In {"2 5", "3 3"}
+                UI.Run(Sub()
+                           POutLocation = Place
+                           OutMessage = "Please click here to see " & Place
+                       End Sub)
+                Assert.True(UI.WaitFor(Function() Popup(Place) IsNot Nothing, 5))
+                UI.Run(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Popup(Place).RichTextBox1, {EventArgs.Empty}))
+            Next
+            Assert.True(UI.WaitFor(Function() InEditForm AndAlso MyProject.Forms.Form3.RadioButton5.Checked AndAlso InMyForm AndAlso MyProject.Forms.Form5.Visible AndAlso
+                                       MyProject.Forms.Form5.TabControl1.SelectedIndex = 3 AndAlso Popup("click here") Is Nothing))
+            UI.Run(Sub()
+                       MyProject.Forms.Form3.Close()
+                       MyProject.Forms.Form5.Close()
+                   End Sub)
+            Assert.True(UI.WaitFor(Function() Not InEditForm AndAlso Not InMyForm))
         Finally
             File.Delete(DataFile("AdminMessage.txt"))
             UI.Run(Sub() GetAdminMessage())
