@@ -119,7 +119,12 @@ Public Class Form4
         Timer4.Enabled = False
         If DoNotSave Then MsgBox("Project Tracker must be updated.") : Exit Sub
 
-        Dim MeetingTitle As String = MeetingSpec.Interval & " Meeting " & NewNow.ToString("yyyy-MM-dd HHmm")
+        Dim Stamp As String = MeetingSpec.Interval & " Meeting " & NewNow.ToString("yyyy-MM-dd HHmm"), MeetingTitle As String = Stamp, Count As Integer = 1
+        ' The minutes of a meeting ended in the same minute stay: these take the next free number.
+        Do While If(LoadByIP, StringSafe(GetDataGeneral("VERIFY_FILE_EXISTS " & PMPath & "\Meetings\" & MeetingTitle & ".RTF", 30)).StartsWith("T"), IO.File.Exists(PMPath & "\Meetings\" & MeetingTitle & ".RTF"))
+            Count += 1
+            MeetingTitle = Stamp & " (" & Count & ")"
+        Loop
         Dim Attendees As String = String.Join(", ", ListBox2.Items.Cast(Of String))
         Using Minutes As New RichTextBox
             AppendHeading(Minutes, MeetingTitle)

@@ -239,7 +239,8 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Jobs 12, 19, 27: the list kept in Form11 (Dialog6), notes and attendees in Form4, minutes logged, saved and mailed.
+    ' Jobs 12, 19, 27: the list kept in Form11 (Dialog6), notes and attendees in Form4, minutes logged, saved and mailed;
+    ' the minutes of another meeting ended in the same minute (the clock held there) stay beside them.
     <Fact>
     Public Sub RecurringMeetingUsesTheListKeepsNotesAndSavesMinutes()
         Dim K As String = SubmitProject("Meeting crane", 2), L As String = SubmitProject("Meeting hoist", 2)
@@ -276,16 +277,24 @@ Public Class ProjectWorkspaceTests
                            Assert.Equal({"JANE"}, .ListBox2.Items.Cast(Of String))
                        End With
                    End Sub)
+            Dim Earlier As String = ""
+            UI.Run(Sub()
+                       MyProject.Forms.Form1.Timer1.Enabled = False
+                       Earlier = Path.Combine(Data, "Meetings", "Weekly Meeting " & NewNow.ToString("yyyy-MM-dd HHmm") & ".RTF")
+                   End Sub)
+            File.WriteAllText(Earlier, "{\rtf1 Earlier minutes\par}")
             UI.Answers.Enqueue("No")  ' no more recipients
             UI.Answers.Enqueue("Yes") ' end the meeting
             Meeting(Nothing)
             UI.Run(Sub() Assert.True(Not InMeeting And F3.Button20.Text.StartsWith("Start ")))
             Dim Minutes As String = Directory.GetFiles(Path.Combine(Data, "Meetings"), "Weekly Meeting *.RTF").Select(AddressOf File.ReadAllText).Single(Function(T) T.Contains("Crane frame ordered"))
             Assert.Contains("Attended by:  JANE", Minutes)
+            Assert.Equal("{\rtf1 Earlier minutes\par}", File.ReadAllText(Earlier))
             Assert.Contains("Crane frame ordered", Saved("Active", K).Log)
             Assert.Contains("To: JANE@", Mail("Subject: Weekly Meeting "))
             Assert.Contains("Meeting notes successfully emailed.", UI.Messages.Last)
         Finally
+            UI.Run(Sub() MyProject.Forms.Form1.Timer1.Enabled = True)
             CloseWorkspace()
         End Try
     End Sub
