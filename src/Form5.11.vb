@@ -129,7 +129,7 @@ Partial Public Class Form5
         Dim Temp As String = PTTempDir & "\PTtempSearch.RTF"
         Dim Target As String = PMPath & "\SearchLists\" & UserName & ".RTF"
         Try
-            RichTextBox2.SaveFile(Temp)
+            RichTextBox2.SaveFile(Temp, RichTextBoxStreamType.RichText)
             If LoadBySSL Then
                 If Not SendFileByIPSSL(Temp, Target, True) Then Throw New Exception("Transfer failed.")
             ElseIf Not LoadByIP OrElse Not SendFileByIP(Temp, Target, True) Then

@@ -400,17 +400,18 @@ Public Class MyItemsTests
                End Sub)
     End Sub
 
-    ' Job 21: the part watch list is saved when My Items closes, and parts found in active projects
-    ' are listed at the next refresh.
+    ' Job 21: the part watch list is saved when My Items closes and loads back line by line (as a
+    ' restart loads it), and parts found in active projects are listed at the next refresh.
     <Fact>
     Public Sub PartWatchListIsSavedAndSearched()
         UI.Run(Sub()
-                   Shown(F.RichTextBox2).Text = "pn-200" & vbLf & "XX-999"
+                   Shown(F.RichTextBox2).Text = "pn-200" & vbLf & "XX-999" & vbLf & "pn-100"
                    F.RichTextBox2.Modified = True
                    F.Close()
+                   F.RichTextBox2.Clear()
+                   F.RichTextBox2.LoadFile(Path.Combine(Program.Data, "SearchLists", UserName & ".RTF"))
                End Sub)
-        Assert.Contains("pn-200", File.ReadAllText(Path.Combine(Program.Data, "SearchLists", UserName & ".RTF")))
-        Assert.True(UI.WaitFor(Function() Fast() AndAlso F.ListBox6.Items.Contains("PN-200:  found in P" & A1), 60))
+        Assert.True(UI.WaitFor(Function() Fast() AndAlso F.ListBox6.Items.Contains("PN-200:  found in P" & A1) AndAlso F.ListBox6.Items.Contains("PN-100:  found in P" & A1), 60))
         UI.Run(Sub()
                    F.Timer3.Interval = 120000
                    Assert.Contains("XX-999", F.ListBox6.Items.Cast(Of String))
