@@ -4,11 +4,11 @@ Partial Module Module1
 
     ''' <summary>
     ''' Calendar codes 1, 3 and 20 to 22 are the entries Form18 draws. These two are the kinds the
-    ''' business-day arithmetic looks for: a company-wide override (a working day) and a day off
-    ''' for the one resource named in Description.
+    ''' business-day arithmetic looks for: a company-wide override (a working day, Form18's
+    ''' One-Time Work Day) and a day off for the one resource named in Description.
     ''' </summary>
     Friend Enum CalendarItemType As Integer
-        GeneralOverride = -1
+        GeneralOverride = 3
         ResourceSpecific = -2
     End Enum
 

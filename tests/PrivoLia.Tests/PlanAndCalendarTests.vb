@@ -476,12 +476,13 @@ Public Class PlanRuleTests
     End Sub
 
     ' March 2030: the 4th, 11th, 18th and 25th are Mondays. Saturday the 9th is a company working
-    ' day, BOB is off on Tuesday the 12th and ANN on Thursday the 14th, Wednesday the 20th is a day
-    ' off for everyone (a blockout), and BOB works Saturday the 9th.
+    ' day (a One-Time Work Day for everyone, as Form20 saves it), BOB is off on Tuesday the 12th
+    ' and ANN on Thursday the 14th, Wednesday the 20th is a day off for everyone (a blockout), and
+    ' BOB works Saturday the 9th.
     <Fact>
     Public Sub BusinessDaysFollowWeekendsAndTheCalendar()
         Dim M As Func(Of Integer, Date) = Function(D) New Date(2030, 3, D)
-        WithCalendar({Item(CalendarItemType.GeneralOverride, M(9), 0), Item(CalendarItemType.ResourceSpecific, M(12), 0, "BOB"),
+        WithCalendar({Item(3, M(9), 0, "Saturday shift", "", True), Item(CalendarItemType.ResourceSpecific, M(12), 0, "BOB"),
                       Item(CalendarItemType.ResourceSpecific, M(14), 0, "ANN"), Item(1, M(20), 1, "Shutdown", "", True), Item(3, M(9), 1, "", "BOB")},
             Sub()
                 Dim Added = Function(From As Date, Days As Integer, Who As String) AddBusinessDaysToDate(From, Days, Nothing, Who)
