@@ -3,7 +3,7 @@ Partial Public Class Form6
 
     ''' <summary>
     ''' AdminLock marks that this session holds the administrative settings (InSetup.stp under
-    ''' OrigPath). Nothing sets it while the legacy administration tab is removed at load.
+    ''' OrigPath).
     ''' </summary>
     Private AdminLock, CantQuit, DFWM, GMOH, GQuit, InCheckLoop, InitialStart, NewLoad, ScrewedUpSettings As Boolean
     Private EditUser, OrigPath, RemoveUser As String
