@@ -144,6 +144,8 @@ Partial Public Class Form3
     ''' Control characters are let through so that Backspace and the clipboard shortcuts still work.
     ''' </summary>
     Private Sub TextBox125_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox125.KeyPress
+        ' Enter goes to the project, as Go does.
+        If e.KeyChar = ControlChars.Cr Then Button2_Click(Button2, e)
         If Not Char.IsNumber(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
 
             ' Handle the keystroke event.
@@ -161,6 +163,22 @@ Partial Public Class Form3
         Dim regex As New Regex("[^\d]")
         TextBox125.Text = regex.Replace(TextBox125.Text, "")
 
+    End Sub
+
+    ''' <summary>
+    ''' Go: goes to the typed project in the list that holds it, as a go-to from another window does
+    ''' (GoToProject, OutLocation "6" to "9" and "0" for RadioButton1 to 5). A number no list holds is
+    ''' looked for in the list shown, which answers "Unable to go to Project"; a typed number is tried
+    ''' once, not five times.
+    ''' </summary>
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        If CCInt(TextBox125.Text) <= 0 Then Exit Sub
+        If InMeeting Or Editing Then MsgBox("Unable to go to project.  Please finish any meeting or editing before using this function.") : Exit Sub
+        GoToProject = CCInt(TextBox125.Text)
+        Dim i As Integer = Array.FindIndex({AProject, PProject, RProject, FProject, HProject}, Function(L) L IsNot Nothing AndAlso L.Any(Function(P) CCInt(P.Number) = GoToProject))
+        If i < 0 Then i = Array.FindIndex({RadioButton1, RadioButton2, RadioButton3, RadioButton4, RadioButton5}, Function(R) R.Checked)
+        RetryProjectGotoCount = 4
+        OutLocation = "67890".Substring(i, 1)
     End Sub
 
     'Cancel All edits

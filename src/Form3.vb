@@ -166,6 +166,10 @@ Partial Public Class Form3
             Dim MyFontSize As Single = CInt((8) / DPIScale)
             Dim MyFontSTD As Single = 8
             Dim myFont As New Font(ListBox1A.Font.Name, MyFontSTD, FontStyle.Regular)
+            ' The summary's heading, italic and bold spans (FixText2), from its font myFontDefault.
+            Me.myFont = New Font(myFontDefault.FontFamily, myFontDefault.Size + 4, FontStyle.Bold)
+            myFont2 = New Font(myFontDefault, FontStyle.Italic)
+            myFont3 = New Font(myFontDefault, FontStyle.Bold)
             Dim myFontNS As Single = 9
             Using myFontN As New Font(Label1.Font.Name.ToString, myFontNS, FontStyle.Regular)
                 Using myFontNB2 As New Font(Label1.Font.Name.ToString, myFontNS, FontStyle.Bold)

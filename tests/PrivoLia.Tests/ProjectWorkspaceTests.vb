@@ -26,7 +26,8 @@ Public Class ProjectWorkspaceTests
         Return Day.Month & "/" & Day.Day & "/" & Day.Year
     End Function
 
-    ' Job 10: lists and tiers choose what is listed; a selected row loads; go to a project by number; window size kept.
+    ' Job 10: lists and tiers choose what is listed; a selected row loads, its summary styled; go to a project by number (TextBox125 and
+    ' Go or Enter), one no list holds refused; window size kept.
     <Fact>
     Public Sub ListsTiersSelectionGoToAndWindowSize()
         Dim P As String = SubmitProject("Lists pump", 1), Q As String = SubmitProject("Lists gauge", 3), Width As Integer
@@ -43,15 +44,25 @@ Public Class ProjectWorkspaceTests
             UI.Run(Sub()
                        Assert.Equal("Project " & Q & " - Tier 3", F3.Label1.Text)
                        Assert.Contains("Lists gauge", F3.RichTextBox1.Text)
+                       Assert.DoesNotMatch("</?(H1|BB|II)>", F3.RichTextBox1.Text)
+                       For Each Span In {("Summary of Project " & Q, F3.myFont), ("Project Overview Section:", F3.myFont3), ("Description of Lists gauge", F3.myFont2)}
+                           F3.RichTextBox1.Select(F3.RichTextBox1.Text.IndexOf(Span.Item1), Span.Item1.Length)
+                           Assert.Equal(Span.Item2.Style & " " & Span.Item2.Size, F3.RichTextBox1.SelectionFont.Style & " " & F3.RichTextBox1.SelectionFont.Size)
+                       Next
                        Assert.Equal("Description of Lists gauge", F3.Editor1.BodyText)
                        Assert.Contains("ROOT submitted this project", F3.TextBox6.Text)
                        F3.RadioButton1.PerformClick()
-                       GoToProject = CInt(P)
-                       OutLocation = "7"
+                       F3.TextBox125.Text = P
+                       Click(F3.Button2)
                    End Sub)
             WaitShown(P)
             UI.Run(Sub()
                        Assert.True(F3.RadioButton2.Checked)
+                       F3.TextBox125.Text = "99999"
+                       Raise(F3.TextBox125, "OnKeyPress", New KeyPressEventArgs(ControlChars.Cr))
+                   End Sub)
+            Assert.True(UI.WaitFor(Function() UI.Messages.Any(Function(T) T.Contains("Unable to go to Project 99999."))))
+            UI.Run(Sub()
                        F3.Width += 37
                        Width = F3.Width
                    End Sub)
