@@ -400,7 +400,7 @@ Partial Public Class Form3
         start_time &= DateTimePicker3.Value.Hour & ":" & t1 & ":00"
 
         Dim ts2 As TimeSpan = CDate(start_time) - NewNow
-        Dim diff_sec As Integer = ts2.Minutes
+        Dim diff_sec As Integer = ts2.TotalMinutes
 
         If diff_sec < 0 Then
             MsgBox("The meeting cannot be scheduled in the past.  Please fix the date and time before proceeding.")
@@ -409,7 +409,7 @@ Partial Public Class Form3
         End If
 
         ts2 = DateTimePicker3.Value - DateTimePicker2.Value
-        diff_sec = ts2.Minutes
+        diff_sec = ts2.TotalMinutes
 
         If diff_sec < 0 Then
             MsgBox("The meeting cannot end before it begins.  Please fix the times before proceeding.")
@@ -432,7 +432,9 @@ Partial Public Class Form3
 
         If s <> "OK" Then
             Dialog1.Close()
-
+            ' A sent invitation (Button22, "") becomes the project's next meeting, scheduled: no notes yet.
+            If s = "" AndAlso PCurrent >= 0 AndAlso SaveMeeting(Project(PCurrent).MeetingTotal, DateIze(DateTimePicker1.Value), CleanInput(Trim(TextBox10.Text)), CleanInput(TextBox9.Text), "",
+                UserName & " sent the invitation to a meeting on " & DateIze(DateTimePicker1.Value) & " on " & NewNow & "." & CrLf) Then UpdateProject(PCurrent, True, True)
             Exit Sub
         Else
 

@@ -311,6 +311,16 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
+    ''' A click on a team member in ListBox4 adds him to the invitees (TextBox9, comma-separated as
+    ''' SetMeeting reads them) unless he is there already.
+    ''' </summary>
+    Private Sub ListBox4_Click(sender As Object, e As EventArgs) Handles ListBox4.Click
+        Dim Member As String = Stringize(ListBox4.SelectedItem)
+        If Member = "" OrElse TextBox9.Text.Split(","c).Any(Function(N) N.Trim.ToUpper = Member) Then Exit Sub
+        TextBox9.Text = If(TextBox9.Text.Trim = "", Member, TextBox9.Text.Trim.TrimEnd(","c) & ", " & Member)
+    End Sub
+
+    ''' <summary>
     ''' Keeps the plan view in step with the window: the Gantt panel lies over the plan table and
     ''' the window is not let narrower than the plan buttons need (InitialMinWidth).
     ''' </summary>

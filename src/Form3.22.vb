@@ -371,22 +371,31 @@ Partial Public Class Form3
         Dim MeetingDate As String = DateIze(NewNow)
         If Index < Project(PCurrent).MeetingTotal AndAlso Not String.IsNullOrEmpty(Project(PCurrent).MeetingNotes(Index)) Then MeetingDate = Project(PCurrent).MeetingDates(Index)
         Dim LogString As String = SavedMeetingLog & UserName & " ended the meeting and saved the notes of meeting #" & Index + 1 & " on " & NewNow & "." & CrLf
-        If Not SendProjectUpdate("UPDATE_MEETING", Index & Chr(3) & MeetingDate, TextBox10.Text & Chr(3) & TextBox13.Text & Chr(3) & TextBox12.Text, LogString) Then Exit Sub
+        If Not SaveMeeting(Index, MeetingDate, TextBox10.Text, TextBox13.Text, TextBox12.Text, LogString) Then Exit Sub
+        ' Ends the meeting edit as its cancel does, now that the notes are stored.
+        Button108_Click(Nothing, Nothing)
+        UpdateProject(PCurrent, True, True)
+    End Sub
+
+    ''' <summary>
+    ''' Stores meeting Index of the current project (MeetingTotal for a new one) with UPDATE_MEETING;
+    ''' a scheduled meeting has empty notes. False when the server refused it.
+    ''' </summary>
+    Private Function SaveMeeting(Index As Integer, MeetingDate As String, Subject As String, Attendees As String, Notes As String, LogString As String) As Boolean
+        If Not SendProjectUpdate("UPDATE_MEETING", Index & Chr(3) & MeetingDate, Subject & Chr(3) & Attendees & Chr(3) & Notes, LogString) Then Return False
         With Project(PCurrent)
             If Index = .MeetingTotal Then
                 .MeetingTotal += 1
                 ReDim Preserve .MeetingDates(.MeetingTotal - 1), .MeetingSubjects(.MeetingTotal - 1), .MeetingAttendees(.MeetingTotal - 1), .MeetingNotes(.MeetingTotal - 1)
             End If
             .MeetingDates(Index) = MeetingDate
-            .MeetingSubjects(Index) = TextBox10.Text
-            .MeetingAttendees(Index) = TextBox13.Text
-            .MeetingNotes(Index) = TextBox12.Text
+            .MeetingSubjects(Index) = Subject
+            .MeetingAttendees(Index) = Attendees
+            .MeetingNotes(Index) = Notes
             .Log &= LogString
         End With
-        ' Ends the meeting edit as its cancel does, now that the notes are stored.
-        Button108_Click(Nothing, Nothing)
-        UpdateProject(PCurrent, True, True)
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' Plan context menu: Form17 assigns a new task in the phase of the selected plan row.

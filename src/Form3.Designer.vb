@@ -1413,7 +1413,7 @@ Partial Class Form3
         Me.TextBox12.Multiline = True
         Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.TextBox12.Size = New System.Drawing.Size(254, 200)
+        Me.TextBox12.Size = New System.Drawing.Size(254, 176)
         Me.TextBox12.TabIndex = 2
         '
         'Button23
@@ -1487,11 +1487,11 @@ Partial Class Form3
         '
         Me.DateTimePicker3.CustomFormat = "h:mm tt"
         Me.DateTimePicker3.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DateTimePicker3.Location = New System.Drawing.Point(484, 142)
+        Me.DateTimePicker3.Location = New System.Drawing.Point(600, 142)
         Me.DateTimePicker3.Name = "DateTimePicker3"
         Me.DateTimePicker3.ShowUpDown = True
         Me.DateTimePicker3.Size = New System.Drawing.Size(90, 20)
-        Me.DateTimePicker3.TabIndex = 13
+        Me.DateTimePicker3.TabIndex = 15
         '
         'Label239
         '
@@ -1506,11 +1506,11 @@ Partial Class Form3
         '
         Me.DateTimePicker2.CustomFormat = "h:mm tt"
         Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DateTimePicker2.Location = New System.Drawing.Point(600, 142)
+        Me.DateTimePicker2.Location = New System.Drawing.Point(484, 142)
         Me.DateTimePicker2.Name = "DateTimePicker2"
         Me.DateTimePicker2.ShowUpDown = True
         Me.DateTimePicker2.Size = New System.Drawing.Size(90, 20)
-        Me.DateTimePicker2.TabIndex = 15
+        Me.DateTimePicker2.TabIndex = 13
         '
         'Label240
         '
@@ -1543,12 +1543,12 @@ Partial Class Form3
         Me.TextBox11.Multiline = True
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.TextBox11.Size = New System.Drawing.Size(254, 52)
+        Me.TextBox11.Size = New System.Drawing.Size(254, 30)
         Me.TextBox11.TabIndex = 19
         '
         'CheckBox4
         '
-        Me.CheckBox4.Location = New System.Drawing.Point(436, 263)
+        Me.CheckBox4.Location = New System.Drawing.Point(436, 241)
         Me.CheckBox4.Name = "CheckBox4"
         Me.CheckBox4.Size = New System.Drawing.Size(254, 17)
         Me.CheckBox4.TabIndex = 20
@@ -1556,7 +1556,7 @@ Partial Class Form3
         '
         'Button61
         '
-        Me.Button61.Location = New System.Drawing.Point(436, 284)
+        Me.Button61.Location = New System.Drawing.Point(436, 262)
         Me.Button61.Name = "Button61"
         Me.Button61.Size = New System.Drawing.Size(128, 23)
         Me.Button61.TabIndex = 21
@@ -1564,7 +1564,7 @@ Partial Class Form3
         '
         'Button22
         '
-        Me.Button22.Location = New System.Drawing.Point(568, 284)
+        Me.Button22.Location = New System.Drawing.Point(568, 262)
         Me.Button22.Name = "Button22"
         Me.Button22.Size = New System.Drawing.Size(122, 23)
         Me.Button22.TabIndex = 22

@@ -174,7 +174,8 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 12: meetings held (Button21/23), cancelled (108), edited (33); invitations sent (22) after free/busy (61, Dialog1, Dialog10) or straight away.
+    ' Job 12: meetings held (Button21/23), cancelled (108), edited (33); invitations to the team member clicked (ListBox4) sent (22) after
+    ' free/busy (61, Dialog1, Dialog10) or straight away, kept as scheduled meetings that 33 starts; the panel's buttons in reach at any size.
     <Fact>
     Public Sub ProjectMeetingsAreHeldEditedAndScheduled()
         Dim M As String = SubmitProject("Meeting press", 1), Day As Date = Today.AddDays(3)
@@ -184,7 +185,11 @@ Public Class ProjectWorkspaceTests
                            OnDialog(Sub(F) Answer(F))
                            UI.Run(Sub()
                                       F3.TextBox10.Text = "Review " & M
-                                      F3.TextBox9.Text = "JANE" & M
+                                      F3.TextBox9.Text = ""
+                                      F3.ListBox4.SelectedIndex = 0
+                                      Raise(F3.ListBox4, "OnClick", EventArgs.Empty)
+                                      Raise(F3.ListBox4, "OnClick", EventArgs.Empty)
+                                      Assert.Equal("JANE" & M, F3.TextBox9.Text)
                                       F3.ComboBox7.Text = "Room 1"
                                       F3.DateTimePicker1.Value = Day
                                       F3.DateTimePicker2.Value = Day.AddHours(10)
@@ -193,9 +198,34 @@ Public Class ProjectWorkspaceTests
                                       Click(F3.Button22)
                                   End Sub)
                        End Sub
+        Dim InReach = Sub() ' each button inside its parents and in front at its centre
+                          For Each B As Button In {F3.Button21, F3.Button33, F3.Button23, F3.Button108, F3.Button61, F3.Button22}
+                              Dim C As Control = B
+                              Assert.True(Shown(B), B.Name & " is not shown")
+                              Do Until C Is F3.TabPage5
+                                  Assert.True(C.Parent.ClientRectangle.Contains(C.Bounds) AndAlso C.Parent.GetChildAtPoint(C.Location + New Size(C.Width \ 2, C.Height \ 2)) Is C, B.Name & " is hidden")
+                                  C = C.Parent
+                              Loop
+                          Next
+                      End Sub
+        UI.Run(Sub() SaveSetting("PrivoLia", "Default Settings", "Width3", "")) ' Form3 opens at its default size
         OpenWorkspace()
         Try
             ShowProject(2, M)
+            UI.Run(Sub()
+                       InReach()
+                       F3.Width += 200
+                       F3.Height += 150
+                   End Sub)
+            UI.Run(Sub()
+                       InReach()
+                       F3.Width -= 200
+                       F3.Height -= 150
+                   End Sub)
+            Act("OK", Sub()
+                          F3.ComboBox1.Text = "JANE" & M
+                          Click(F3.Button12)
+                      End Sub)
             Act("Yes,Yes", Sub()
                                Click(F3.Button21)
                                F3.TextBox10.Text = "Kickoff"
@@ -231,6 +261,19 @@ Public Class ProjectWorkspaceTests
             Assert.Equal("JANE" & M, Invitee)
             Assert.Contains("Start: " & Day.AddHours(10).ToString("yyyy-MM-dd'T'HH:mm"), Invites().Single)
             Assert.Contains("Meeting successfully scheduled.", UI.Messages.Last)
+            With Saved("Pending", M)
+                Assert.Equal({"2", MDY(Day), "Review " & M, "JANE" & M, ""}, {CStr(.MeetingTotal), .MeetingDates(1), .MeetingSubjects(1), .MeetingAttendees(1), .MeetingNotes(1)})
+            End With
+            Act("Yes,Yes", Sub()
+                               Assert.EndsWith("(scheduled)", CStr(F3.ListBox3.Items(1)))
+                               F3.ListBox3.SelectedIndex = 1
+                               Click(F3.Button33)
+                               Assert.Equal("JANE" & M, F3.TextBox13.Text)
+                               F3.TextBox12.Text = "Dates agreed"
+                               Click(F3.Button23)
+                           End Sub)
+            WaitShown(M)
+            Assert.Equal({"2", MDY(Today), "Dates agreed"}, {CStr(Saved("Pending", M).MeetingTotal), Saved("Pending", M).MeetingDates(1), Saved("Pending", M).MeetingNotes(1)})
             Schedule(Sub(D)
                          Slot = D.DataGridView1.Rows(0).Cells(D.DataGridView1.Columns("S20").Index).Style.BackColor
                          D.Button2.PerformClick()
@@ -239,11 +282,16 @@ Public Class ProjectWorkspaceTests
             Assert.Contains("Appointment could not be sent", UI.Messages.Last)
             Assert.Single(Invites())
             UI.Run(Sub()
+                       F3.DateTimePicker2.Value = Day.AddHours(15)
+                       F3.DateTimePicker3.Value = Day.AddHours(14)
+                       Click(F3.Button22)
+                       Assert.Contains("The meeting cannot end before it begins.", UI.Messages.Last)
                        F3.DateTimePicker2.Value = Day.AddHours(14)
                        F3.DateTimePicker3.Value = Day.AddHours(15)
                        Click(F3.Button22)
                    End Sub)
             Assert.Equal(2, Invites().Count)
+            Assert.Equal(3, Saved("Pending", M).MeetingTotal)
             Assert.Contains(Invites(), Function(T) T.Contains("Start: " & Day.AddHours(14).ToString("yyyy-MM-dd'T'HH:mm")))
         Finally
             CloseWorkspace()
