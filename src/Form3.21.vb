@@ -234,7 +234,7 @@ Partial Public Class Form3
         If MsgBoxResult.Yes <> MsgBox("Are you finished entering the validation results and ready to save?", MsgBoxStyle.YesNo, "Save Validation Results") Then Exit Sub
         TextBox109.Text = CleanInput(TextBox109.Text)
         Dim LogString As String = UserName & " updated the validation results on " & NewNow & " as follows:" & CrLf & Trim(TextBox109.Text) & CrLf
-        SendProjectUpdate("UPDATE_VALIDATION", "RESULT", TextBox109.Text.Trim, LogString)
+        If Not SendProjectUpdate("UPDATE_VALIDATION", "RESULT", TextBox109.Text.Trim, LogString) Then Exit Sub
         Project(PCurrent).Log &= LogString
         Project(PCurrent).ValidationResult = TextBox109.Text
         Button50_Click(Nothing, Nothing)
@@ -254,7 +254,7 @@ Partial Public Class Form3
         If MsgBoxResult.Yes <> MsgBox("Mark the validation of this project as completed?", MsgBoxStyle.YesNo, "Validation Complete") Then Exit Sub
         Dim Completed As String = DateToString(NewNow)
         Dim LogString As String = UserName & " marked the validation completed on " & NewNow & "." & CrLf
-        SendProjectUpdate("UPDATE_VALIDATION", "COMPLETE", Completed, LogString)
+        If Not SendProjectUpdate("UPDATE_VALIDATION", "COMPLETE", Completed, LogString) Then Exit Sub
         Project(PCurrent).Log &= LogString
         Project(PCurrent).ValidationCompletionDate = Completed
     End Sub
@@ -422,7 +422,7 @@ Partial Public Class Form3
         Dim NewList As String = String.Join("/", Entries)
         If NewList <> StringSafe(Project(PCurrent).Attachments) Then
             Dim LogText As String = UserName & " updated the attachment list on " & NewNow & "." & CrLf
-            SendProjectUpdate("UPDATE_PARAM", "ATTACH", NewList, LogText)
+            If Not SendProjectUpdate("UPDATE_PARAM", "ATTACH", NewList, LogText) Then Exit Sub
             Project(PCurrent).Attachments = NewList
             Project(PCurrent).Log &= LogText
         End If

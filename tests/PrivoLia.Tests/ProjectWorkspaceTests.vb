@@ -443,7 +443,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 15: assignments (12/13), description (87/109), type and priority (104/105), requested date (79, Dialog8), validation.
+    ' Job 15: assignments (12/13), description (87/109), type and priority (104/105), requested date (79, Dialog8), validation (what the server refuses stays unsaved).
     <Fact>
     Public Sub DefinitionAssignmentsDateAndValidationAreEdited()
         Dim D As String = SubmitProject("Definition lever", 1), NewDate As Date = Today.AddDays(90)
@@ -509,13 +509,23 @@ Public Class ProjectWorkspaceTests
                                Assert.Contains("save the validation results", UI.Messages.Last)
                            End Sub)
             Assert.Equal("Bench test", Saved("Pending", D).ValidationPlan)
-            Act("Yes,Yes", Sub()
-                               Click(F3.Button50)
-                               F3.TextBox109.Text = "Passed"
-                               Click(F3.Button48)
-                               Assert.True(F3.TextBox109.ReadOnly And F3.ValidationUpdate = 0)
-                               Click(F3.Button49)
-                           End Sub)
+            Dim Away As String = ServerFile("Pending", D) & ".away" ' the server refuses to change a project it does not hold
+            Act("Yes,OK,Yes,Yes,OK,Yes", Sub()
+                                             Click(F3.Button50)
+                                             F3.TextBox109.Text = "Passed"
+                                             File.Move(ServerFile("Pending", D), Away)
+                                             Click(F3.Button48)
+                                             Assert.Contains("Unable to update the project", UI.Messages.Last)
+                                             Assert.True(Not F3.TextBox109.ReadOnly And StringSafe(Project(PCurrent).ValidationResult) = "")
+                                             File.Move(Away, ServerFile("Pending", D))
+                                             Click(F3.Button48)
+                                             Assert.True(F3.TextBox109.ReadOnly And F3.ValidationUpdate = 0)
+                                             File.Move(ServerFile("Pending", D), Away)
+                                             Click(F3.Button49)
+                                             Assert.Equal("", StringSafe(Project(PCurrent).ValidationCompletionDate))
+                                             File.Move(Away, ServerFile("Pending", D))
+                                             Click(F3.Button49)
+                                         End Sub)
             Assert.Equal({"Passed", DateToString(Now).Split(" "c)(0)}, {Saved("Pending", D).ValidationResult, Saved("Pending", D).ValidationCompletionDate.Split(" "c)(0)})
         Finally
             CloseWorkspace()
