@@ -234,7 +234,7 @@ Partial Public Class Form3
         If MsgBoxResult.Yes <> MsgBox("Are you finished entering the validation results and ready to save?", MsgBoxStyle.YesNo, "Save Validation Results") Then Exit Sub
         TextBox109.Text = CleanInput(TextBox109.Text)
         Dim LogString As String = UserName & " updated the validation results on " & NewNow & " as follows:" & CrLf & Trim(TextBox109.Text) & CrLf
-        SendProjectUpdate("UPDATE_VALIDATION", "RESULT", TextBox109.Text.Trim, LogString)
+        If Not SendProjectUpdate("UPDATE_VALIDATION", "RESULT", TextBox109.Text.Trim, LogString) Then Exit Sub
         Project(PCurrent).Log &= LogString
         Project(PCurrent).ValidationResult = TextBox109.Text
         Button50_Click(Nothing, Nothing)
@@ -254,7 +254,7 @@ Partial Public Class Form3
         If MsgBoxResult.Yes <> MsgBox("Mark the validation of this project as completed?", MsgBoxStyle.YesNo, "Validation Complete") Then Exit Sub
         Dim Completed As String = DateToString(NewNow)
         Dim LogString As String = UserName & " marked the validation completed on " & NewNow & "." & CrLf
-        SendProjectUpdate("UPDATE_VALIDATION", "COMPLETE", Completed, LogString)
+        If Not SendProjectUpdate("UPDATE_VALIDATION", "COMPLETE", Completed, LogString) Then Exit Sub
         Project(PCurrent).Log &= LogString
         Project(PCurrent).ValidationCompletionDate = Completed
     End Sub
@@ -308,6 +308,16 @@ Partial Public Class Form3
         For Each Member As String In CreateRecipients().Split(New String() {", "}, StringSplitOptions.RemoveEmptyEntries)
             ListBox4.Items.Add(Member)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' A click on a team member in ListBox4 adds him to the invitees (TextBox9, comma-separated as
+    ''' SetMeeting reads them) unless he is there already.
+    ''' </summary>
+    Private Sub ListBox4_Click(sender As Object, e As EventArgs) Handles ListBox4.Click
+        Dim Member As String = Stringize(ListBox4.SelectedItem)
+        If Member = "" OrElse TextBox9.Text.Split(","c).Any(Function(N) N.Trim.ToUpper = Member) Then Exit Sub
+        TextBox9.Text = If(TextBox9.Text.Trim = "", Member, TextBox9.Text.Trim.TrimEnd(","c) & ", " & Member)
     End Sub
 
     ''' <summary>
@@ -412,7 +422,7 @@ Partial Public Class Form3
         Dim NewList As String = String.Join("/", Entries)
         If NewList <> StringSafe(Project(PCurrent).Attachments) Then
             Dim LogText As String = UserName & " updated the attachment list on " & NewNow & "." & CrLf
-            SendProjectUpdate("UPDATE_PARAM", "ATTACH", NewList, LogText)
+            If Not SendProjectUpdate("UPDATE_PARAM", "ATTACH", NewList, LogText) Then Exit Sub
             Project(PCurrent).Attachments = NewList
             Project(PCurrent).Log &= LogText
         End If

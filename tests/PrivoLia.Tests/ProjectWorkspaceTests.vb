@@ -26,7 +26,8 @@ Public Class ProjectWorkspaceTests
         Return Day.Month & "/" & Day.Day & "/" & Day.Year
     End Function
 
-    ' Job 10: lists and tiers choose what is listed; a selected row loads; go to a project by number; window size kept.
+    ' Job 10: lists and tiers choose what is listed; a selected row loads, its summary styled; go to a project by number (TextBox125 and
+    ' Go or Enter), one no list holds refused; window size kept.
     <Fact>
     Public Sub ListsTiersSelectionGoToAndWindowSize()
         Dim P As String = SubmitProject("Lists pump", 1), Q As String = SubmitProject("Lists gauge", 3), Width As Integer
@@ -43,15 +44,25 @@ Public Class ProjectWorkspaceTests
             UI.Run(Sub()
                        Assert.Equal("Project " & Q & " - Tier 3", F3.Label1.Text)
                        Assert.Contains("Lists gauge", F3.RichTextBox1.Text)
+                       Assert.DoesNotMatch("</?(H1|BB|II)>", F3.RichTextBox1.Text)
+                       For Each Span In {("Summary of Project " & Q, F3.myFont), ("Project Overview Section:", F3.myFont3), ("Description of Lists gauge", F3.myFont2)}
+                           F3.RichTextBox1.Select(F3.RichTextBox1.Text.IndexOf(Span.Item1), Span.Item1.Length)
+                           Assert.Equal(Span.Item2.Style & " " & Span.Item2.Size, F3.RichTextBox1.SelectionFont.Style & " " & F3.RichTextBox1.SelectionFont.Size)
+                       Next
                        Assert.Equal("Description of Lists gauge", F3.Editor1.BodyText)
                        Assert.Contains("ROOT submitted this project", F3.TextBox6.Text)
                        F3.RadioButton1.PerformClick()
-                       GoToProject = CInt(P)
-                       OutLocation = "7"
+                       F3.TextBox125.Text = P
+                       Click(F3.Button2)
                    End Sub)
             WaitShown(P)
             UI.Run(Sub()
                        Assert.True(F3.RadioButton2.Checked)
+                       F3.TextBox125.Text = "99999"
+                       Raise(F3.TextBox125, "OnKeyPress", New KeyPressEventArgs(ControlChars.Cr))
+                   End Sub)
+            Assert.True(UI.WaitFor(Function() UI.Messages.Any(Function(T) T.Contains("Unable to go to Project 99999."))))
+            UI.Run(Sub()
                        F3.Width += 37
                        Width = F3.Width
                    End Sub)
@@ -163,7 +174,8 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 12: meetings held (Button21/23), cancelled (108), edited (33); invitations sent (22) after free/busy (61, Dialog1, Dialog10) or straight away.
+    ' Job 12: meetings held (Button21/23), cancelled (108), edited (33); invitations to the team member clicked (ListBox4) sent (22) after
+    ' free/busy (61, Dialog1, Dialog10) or straight away, kept as scheduled meetings that 33 starts; the panel's buttons in reach at any size.
     <Fact>
     Public Sub ProjectMeetingsAreHeldEditedAndScheduled()
         Dim M As String = SubmitProject("Meeting press", 1), Day As Date = Today.AddDays(3)
@@ -173,7 +185,11 @@ Public Class ProjectWorkspaceTests
                            OnDialog(Sub(F) Answer(F))
                            UI.Run(Sub()
                                       F3.TextBox10.Text = "Review " & M
-                                      F3.TextBox9.Text = "JANE" & M
+                                      F3.TextBox9.Text = ""
+                                      F3.ListBox4.SelectedIndex = 0
+                                      Raise(F3.ListBox4, "OnClick", EventArgs.Empty)
+                                      Raise(F3.ListBox4, "OnClick", EventArgs.Empty)
+                                      Assert.Equal("JANE" & M, F3.TextBox9.Text)
                                       F3.ComboBox7.Text = "Room 1"
                                       F3.DateTimePicker1.Value = Day
                                       F3.DateTimePicker2.Value = Day.AddHours(10)
@@ -182,9 +198,34 @@ Public Class ProjectWorkspaceTests
                                       Click(F3.Button22)
                                   End Sub)
                        End Sub
+        Dim InReach = Sub() ' each button inside its parents and in front at its centre
+                          For Each B As Button In {F3.Button21, F3.Button33, F3.Button23, F3.Button108, F3.Button61, F3.Button22}
+                              Dim C As Control = B
+                              Assert.True(Shown(B), B.Name & " is not shown")
+                              Do Until C Is F3.TabPage5
+                                  Assert.True(C.Parent.ClientRectangle.Contains(C.Bounds) AndAlso C.Parent.GetChildAtPoint(C.Location + New Size(C.Width \ 2, C.Height \ 2)) Is C, B.Name & " is hidden")
+                                  C = C.Parent
+                              Loop
+                          Next
+                      End Sub
+        UI.Run(Sub() SaveSetting("PrivoLia", "Default Settings", "Width3", "")) ' Form3 opens at its default size
         OpenWorkspace()
         Try
             ShowProject(2, M)
+            UI.Run(Sub()
+                       InReach()
+                       F3.Width += 200
+                       F3.Height += 150
+                   End Sub)
+            UI.Run(Sub()
+                       InReach()
+                       F3.Width -= 200
+                       F3.Height -= 150
+                   End Sub)
+            Act("OK", Sub()
+                          F3.ComboBox1.Text = "JANE" & M
+                          Click(F3.Button12)
+                      End Sub)
             Act("Yes,Yes", Sub()
                                Click(F3.Button21)
                                F3.TextBox10.Text = "Kickoff"
@@ -220,6 +261,19 @@ Public Class ProjectWorkspaceTests
             Assert.Equal("JANE" & M, Invitee)
             Assert.Contains("Start: " & Day.AddHours(10).ToString("yyyy-MM-dd'T'HH:mm"), Invites().Single)
             Assert.Contains("Meeting successfully scheduled.", UI.Messages.Last)
+            With Saved("Pending", M)
+                Assert.Equal({"2", MDY(Day), "Review " & M, "JANE" & M, ""}, {CStr(.MeetingTotal), .MeetingDates(1), .MeetingSubjects(1), .MeetingAttendees(1), .MeetingNotes(1)})
+            End With
+            Act("Yes,Yes", Sub()
+                               Assert.EndsWith("(scheduled)", CStr(F3.ListBox3.Items(1)))
+                               F3.ListBox3.SelectedIndex = 1
+                               Click(F3.Button33)
+                               Assert.Equal("JANE" & M, F3.TextBox13.Text)
+                               F3.TextBox12.Text = "Dates agreed"
+                               Click(F3.Button23)
+                           End Sub)
+            WaitShown(M)
+            Assert.Equal({"2", MDY(Today), "Dates agreed"}, {CStr(Saved("Pending", M).MeetingTotal), Saved("Pending", M).MeetingDates(1), Saved("Pending", M).MeetingNotes(1)})
             Schedule(Sub(D)
                          Slot = D.DataGridView1.Rows(0).Cells(D.DataGridView1.Columns("S20").Index).Style.BackColor
                          D.Button2.PerformClick()
@@ -228,11 +282,16 @@ Public Class ProjectWorkspaceTests
             Assert.Contains("Appointment could not be sent", UI.Messages.Last)
             Assert.Single(Invites())
             UI.Run(Sub()
+                       F3.DateTimePicker2.Value = Day.AddHours(15)
+                       F3.DateTimePicker3.Value = Day.AddHours(14)
+                       Click(F3.Button22)
+                       Assert.Contains("The meeting cannot end before it begins.", UI.Messages.Last)
                        F3.DateTimePicker2.Value = Day.AddHours(14)
                        F3.DateTimePicker3.Value = Day.AddHours(15)
                        Click(F3.Button22)
                    End Sub)
             Assert.Equal(2, Invites().Count)
+            Assert.Equal(3, Saved("Pending", M).MeetingTotal)
             Assert.Contains(Invites(), Function(T) T.Contains("Start: " & Day.AddHours(14).ToString("yyyy-MM-dd'T'HH:mm")))
         Finally
             CloseWorkspace()
@@ -393,7 +452,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 15: assignments (12/13), description (87/109), type and priority (104/105), requested date (79, Dialog8), validation.
+    ' Job 15: assignments (12/13), description (87/109), type and priority (104/105), requested date (79, Dialog8), validation (what the server refuses stays unsaved).
     <Fact>
     Public Sub DefinitionAssignmentsDateAndValidationAreEdited()
         Dim D As String = SubmitProject("Definition lever", 1), NewDate As Date = Today.AddDays(90)
@@ -459,13 +518,23 @@ Public Class ProjectWorkspaceTests
                                Assert.Contains("save the validation results", UI.Messages.Last)
                            End Sub)
             Assert.Equal("Bench test", Saved("Pending", D).ValidationPlan)
-            Act("Yes,Yes", Sub()
-                               Click(F3.Button50)
-                               F3.TextBox109.Text = "Passed"
-                               Click(F3.Button48)
-                               Assert.True(F3.TextBox109.ReadOnly And F3.ValidationUpdate = 0)
-                               Click(F3.Button49)
-                           End Sub)
+            Dim Away As String = ServerFile("Pending", D) & ".away" ' the server refuses to change a project it does not hold
+            Act("Yes,OK,Yes,Yes,OK,Yes", Sub()
+                                             Click(F3.Button50)
+                                             F3.TextBox109.Text = "Passed"
+                                             File.Move(ServerFile("Pending", D), Away)
+                                             Click(F3.Button48)
+                                             Assert.Contains("Unable to update the project", UI.Messages.Last)
+                                             Assert.True(Not F3.TextBox109.ReadOnly And StringSafe(Project(PCurrent).ValidationResult) = "")
+                                             File.Move(Away, ServerFile("Pending", D))
+                                             Click(F3.Button48)
+                                             Assert.True(F3.TextBox109.ReadOnly And F3.ValidationUpdate = 0)
+                                             File.Move(ServerFile("Pending", D), Away)
+                                             Click(F3.Button49)
+                                             Assert.Equal("", StringSafe(Project(PCurrent).ValidationCompletionDate))
+                                             File.Move(Away, ServerFile("Pending", D))
+                                             Click(F3.Button49)
+                                         End Sub)
             Assert.Equal({"Passed", DateToString(Now).Split(" "c)(0)}, {Saved("Pending", D).ValidationResult, Saved("Pending", D).ValidationCompletionDate.Split(" "c)(0)})
         Finally
             CloseWorkspace()
