@@ -19,8 +19,8 @@ Public MustInherit Class PlanSteps
         Return MyProject.Forms.Form17
     End Function
 
-    Protected Shared Sub Wait(Condition As Func(Of Boolean), Optional Seconds As Integer = 30)
-        Assert.True(UI.WaitFor(Condition, Seconds), "Timed out waiting for the program")
+    Protected Shared Sub Wait(Condition As Func(Of Boolean))
+        Assert.True(UI.WaitFor(Condition), "Timed out waiting for the program")
     End Sub
 
     ''' <summary>Selects the tab pages that hold the button, as a user would, and clicks it.</summary>
@@ -119,7 +119,7 @@ Public MustInherit Class PlanSteps
     ''' <summary>Form7's recache: every list loaded again from the server.</summary>
     Protected Shared Sub ReloadLists()
         UI.Run(Sub() ReCache = True)
-        Wait(Function() Not ReCache AndAlso Not ReCaching, 60)
+        Wait(Function() Not ReCache AndAlso Not ReCaching)
     End Sub
 
     ''' <summary>Opens Form3 on a list (1 Active, 2 Pending) at a project and waits until it is shown.</summary>

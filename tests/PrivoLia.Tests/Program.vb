@@ -23,7 +23,7 @@ Public Class ProgramFixture
             SaveSetting("PrivoLia", "Default Settings", Setting(0), Setting(1))
         Next
         UI.Run(Sub() MyProject.Forms.Form1.Show())
-        If Not UI.WaitFor(Function() HideSplashScreen, 90) Then Throw New TimeoutException("The program did not finish its start")
+        If Not UI.WaitFor(Function() HideSplashScreen) Then Throw New TimeoutException("The program did not finish its start")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

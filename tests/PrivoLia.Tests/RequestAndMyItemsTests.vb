@@ -187,7 +187,7 @@ Public Class MyItemsTests
                    If Not F.GroupBox7.Controls.OfType(Of CLB2).Any(Function(L) L.Items.Contains("Cogs")) Then F.GetType.GetMethod("FillReportCriteria", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(F, Nothing)
                End Sub)
         Assert.True(UI.WaitFor(Function() Fast() AndAlso Rows(F.DataGridView1).Any(Function(R) R.StartsWith(A1 & "|")) AndAlso F.ListBox2.Items.Contains("Design review 2030") AndAlso
-                                   F.ListBox4.Items.Cast(Of String).Any(Function(L) L.EndsWith(":  QUINN")) AndAlso Rows(F.DataGridView5).Any(Function(R) R.StartsWith(UserName & "|Engineering|")), 60))
+                                   F.ListBox4.Items.Cast(Of String).Any(Function(L) L.EndsWith(":  QUINN")) AndAlso Rows(F.DataGridView5).Any(Function(R) R.StartsWith(UserName & "|Engineering|"))))
         UI.Run(Sub() F.Timer3.Interval = 120000)
     End Sub
 
@@ -411,7 +411,7 @@ Public Class MyItemsTests
                    F.RichTextBox2.Clear()
                    F.RichTextBox2.LoadFile(Path.Combine(Program.Data, "SearchLists", UserName & ".RTF"))
                End Sub)
-        Assert.True(UI.WaitFor(Function() Fast() AndAlso F.ListBox6.Items.Contains("PN-200:  found in P" & A1) AndAlso F.ListBox6.Items.Contains("PN-100:  found in P" & A1), 60))
+        Assert.True(UI.WaitFor(Function() Fast() AndAlso F.ListBox6.Items.Contains("PN-200:  found in P" & A1) AndAlso F.ListBox6.Items.Contains("PN-100:  found in P" & A1)))
         UI.Run(Sub()
                    F.Timer3.Interval = 120000
                    Assert.Contains("XX-999", F.ListBox6.Items.Cast(Of String))

@@ -103,7 +103,7 @@ Public MustInherit Class RequestTestBase
     ''' <summary>Makes the program reload its project lists (Form7's recache) and waits for it.</summary>
     Protected Shared Sub ReloadLists()
         UI.Run(Sub() ReCache = True)
-        Assert.True(UI.WaitFor(Function() Not ReCache And Not ReCaching, 30))
+        Assert.True(UI.WaitFor(Function() Not ReCache And Not ReCaching))
     End Sub
 
     ''' <summary>Adds settings as Setup does (UPDATE_SETTINGS) and reloads them.</summary>

@@ -156,13 +156,13 @@ Public Class StartAndSetupTests
                        Assert.Matches("^OK \(00:[0-5]\d\)$", Notice.OK_Button.Text)
                        Notice.OK_Button.PerformClick()
                    End Sub)
-            Assert.True(UI.WaitFor(Function() Popup("maintenance") Is Nothing, 5))
+            Assert.True(UI.WaitFor(Function() Popup("maintenance") Is Nothing))
             For Each Place As String In {"2 5", "3 3"}
                 UI.Run(Sub()
                            POutLocation = Place
                            OutMessage = "Please click here to see " & Place
                        End Sub)
-                Assert.True(UI.WaitFor(Function() Popup(Place) IsNot Nothing, 5))
+                Assert.True(UI.WaitFor(Function() Popup(Place) IsNot Nothing))
                 UI.Run(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Popup(Place).RichTextBox1, {EventArgs.Empty}))
             Next
             Assert.True(UI.WaitFor(Function() InEditForm AndAlso MyProject.Forms.Form3.RadioButton5.Checked AndAlso InMyForm AndAlso MyProject.Forms.Form5.Visible AndAlso
@@ -189,7 +189,7 @@ Public Class StartAndSetupTests
                    Assert.Equal(Info.Title, Splash.ApplicationTitle.Text)
                    Assert.Equal(String.Format("Version {0}.{1:00}", Info.Version.Major, Info.Version.Minor), Splash.Version.Text)
                End Sub)
-        Assert.True(UI.WaitFor(Function() Not Splash.Visible, 5))
+        Assert.True(UI.WaitFor(Function() Not Splash.Visible))
         UI.Run(Sub() Splash.Dispose())
     End Sub
 
@@ -220,9 +220,9 @@ Public Class StartAndSetupTests
         Assert.Equal("-1", Ask("GET_PROJECT_RESULT"))
 
         UI.Run(Sub() ReCache = True)
-        Assert.True(UI.WaitFor(Function() Not ReCache And Not ReCaching, 30))
+        Assert.True(UI.WaitFor(Function() Not ReCache And Not ReCaching))
         Assert.Equal("+OK", Ask("GOTOPROJECT " & Number & ChrW(2) & "2"))
-        Dim Shown As Boolean = UI.WaitFor(Function() InEditForm AndAlso MyProject.Forms.Form3.RadioButton2.Checked AndAlso PCurrent >= 0 AndAlso Project(PCurrent).Number = Number, 30)
+        Dim Shown As Boolean = UI.WaitFor(Function() InEditForm AndAlso MyProject.Forms.Form3.RadioButton2.Checked AndAlso PCurrent >= 0 AndAlso Project(PCurrent).Number = Number)
         UI.Run(Sub()
                    GoToProject = 0
                    If InEditForm Then MyProject.Forms.Form3.Close()
@@ -580,7 +580,7 @@ Public Class StartAndSetupTests
                        UI.Answers.Enqueue("Yes")
                        F9.Button2.PerformClick()
                    End Sub)
-            Assert.True(UI.WaitFor(Function() File.Exists(DataFile("ServerSettings.txt")), 5))
+            Assert.True(UI.WaitFor(Function() File.Exists(DataFile("ServerSettings.txt"))))
             UI.Messages.Clear()
             UI.Run(Sub()
                        F9.Button4.PerformClick()
@@ -598,7 +598,7 @@ Public Class StartAndSetupTests
             Assert.True(UI.WaitFor(Function()
                                        F9.Button4.PerformClick()
                                        Return F9.RadioButton1.Checked AndAlso F9.TextBox1.Text.StartsWith("STATUS OK")
-                                   End Function, 10))
+                                   End Function))
         Finally
             File.Delete(DataFile("ServerSettings.txt"))
             UI.Run(Sub()

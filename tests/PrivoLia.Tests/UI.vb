@@ -72,10 +72,10 @@ Public NotInheritable Class UI
         If Failure IsNot Nothing Then Throw New Exception(Failure.ToString, Failure)
     End Sub
 
-    ''' <summary>Waits until Condition holds (checked on the program's thread); gives up after Seconds, and never
-    ''' sooner than three minutes, so that a busy machine only makes the wait longer.</summary>
-    Public Shared Function WaitFor(Condition As Func(Of Boolean), Optional Seconds As Integer = 180) As Boolean
-        Dim Until As Date = Now.AddSeconds(Math.Max(Seconds, 180))
+    ''' <summary>Waits until Condition holds (checked on the program's thread); gives up after three minutes, so
+    ''' that a busy machine only makes the wait longer.</summary>
+    Public Shared Function WaitFor(Condition As Func(Of Boolean)) As Boolean
+        Dim Until As Date = Now.AddMinutes(3)
         Dim Done As Boolean
         Do
             Run(Sub() Done = Condition())

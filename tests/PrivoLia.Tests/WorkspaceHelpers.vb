@@ -51,7 +51,7 @@ Friend Module WorkspaceHelpers
     ''' <summary>Reloads the project lists as Form7 does on a recache.</summary>
     Public Sub ReloadLists()
         UI.Run(Sub() ReCache = True)
-        Assert.True(UI.WaitFor(Function() Not ReCache And Not ReCaching, 30), "recache")
+        Assert.True(UI.WaitFor(Function() Not ReCache And Not ReCaching), "recache")
     End Sub
 
     ''' <summary>Adds or deletes a project type as Setup does, and reloads the settings as closing Setup does.</summary>
