@@ -483,7 +483,7 @@ Partial Public Class Form5
                     ' dropped, which also covers the empty pieces from trailing separators.
                     result = FragmentS1.Split("|"c)
                     For Each word As String In result
-                        Application.DoEvents()
+                        If Application.MessageLoop Then Application.DoEvents()
                         Thread.Sleep(0)
                         If word.Length > 1 Then
 
@@ -512,7 +512,7 @@ Partial Public Class Form5
                 MtgTotal = 0
 
                 For Each lookfile As String In My.Computer.FileSystem.GetFiles(PMPath & "\Meetings\")
-                    Application.DoEvents()
+                    If Application.MessageLoop Then Application.DoEvents()
                     Thread.Sleep(0)
                     Dim pos2 As Integer = InStrRev(lookfile, ".")
                     If lookfile.Substring(pos2, lookfile.Length - pos2) = "RTF" Then

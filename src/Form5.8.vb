@@ -415,7 +415,7 @@ Partial Public Class Form5
                     Dim A As Integer = 0
                     Do While A < AllData.Length
                         Dim itm As String = AllData(A)
-                        Application.DoEvents()
+                        If Application.MessageLoop Then Application.DoEvents()
                         Thread.Sleep(0)
                         Dim PStart As Integer = InStrRev(itm, ".")
                         ' InStrRev is 1-based, so Substring(PStart) starts just after the last
@@ -429,7 +429,7 @@ Partial Public Class Form5
                             ReDim Preserve UsersList(UsersTotal)
                             UsersList(UsersTotal) = Proj
                             Thread.Sleep(0)
-                            Application.DoEvents()
+                            If Application.MessageLoop Then Application.DoEvents()
                         End If
                         A += 1
                     Loop
@@ -448,7 +448,7 @@ Partial Public Class Form5
                 'Get all files matching mask
                 For Each foundFile As String In My.Computer.FileSystem.GetFiles(
                 PMPath & "\Logon\", FileIO.SearchOption.SearchTopLevelOnly)
-                    Application.DoEvents()
+                    If Application.MessageLoop Then Application.DoEvents()
                     Thread.Sleep(0)
                     'Remove paths from filenames
                     Dim PStart As Integer = InStrRev(foundFile, ".")

@@ -129,8 +129,9 @@ Public Class Form7
     End Sub
     Friend Sub CacheProjects()
         Dim Res As String = ""
-        ' A full reload is in progress, so incremental changes are skipped.
-        If ReCaching Then Exit Sub
+        ' A full reload is in progress, so incremental changes are skipped; InLoop is cleared so
+        ' that Timer1 polls and Timer4 recaches again.
+        If ReCaching Then InLoop = False : Exit Sub
         Try
             Res = GetDataGeneral("REQUEST_RECENT_CHANGES " & LastCheckTime.ToString, 30)
             ' Moved back one minute so consecutive polls overlap and a change near the boundary is

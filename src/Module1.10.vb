@@ -81,7 +81,7 @@ Partial Public Module Module1
                     If String.IsNullOrEmpty(CacheServerPrimary) Then
                         GoTo SkipThisShit
                     End If
-                    Application.DoEvents()
+                    If Application.MessageLoop Then Application.DoEvents()
                     Try
                         objTCPClientSocket.Connect(SelectIP(), 7778)
                         blnTemp = True

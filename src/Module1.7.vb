@@ -495,7 +495,7 @@ Label1234:
 				If LoadBySSL = False Then
 					Do Until connected
 						If String.IsNullOrEmpty(CacheServerPrimary) Then Return Nothing
-						Application.DoEvents()
+						If Application.MessageLoop Then Application.DoEvents()
 						Try
 							NewClient.Connect(SelectIP(), 7778)
 							connected = True

@@ -255,7 +255,7 @@ Partial Public Module Module1
                         If String.IsNullOrEmpty(CacheServerPrimary) = True Then Return Nothing
 
                         'Do Until Connection Established ( This Makes Sure The Cache Server Is Up And Running )
-                        Application.DoEvents()
+                        If Application.MessageLoop Then Application.DoEvents()
                         Try
                             ReceiveTCPClient.Connect(Trim(SelectIP).ToString, 7778)
                             Connected = True

@@ -239,8 +239,10 @@ Public Module Module1
                         If String.IsNullOrEmpty(CacheServerPrimary) Then Return Nothing
 
                         ' Lets the Windows Forms message loop run between connect attempts, so the
-                        ' UI stays responsive during retries.
-                        Application.DoEvents()
+                        ' UI stays responsive during retries. Only the thread that runs the loop pumps:
+                        ' a background caller has no window of its own (and under Mono it would take
+                        ' the UI thread's X events).
+                        If Application.MessageLoop Then Application.DoEvents()
                         Try
                             tcpclnt.Connect(SelectIP, 7778)
                             canConnect = True
@@ -526,7 +528,7 @@ Public Module Module1
                 If Not LoadBySSL Then
                     Do Until canConnect
                         If String.IsNullOrEmpty(CacheServerPrimary) Then Return 0
-                        Application.DoEvents()
+                        If Application.MessageLoop Then Application.DoEvents()
                         Try
                             tcpclnt.Connect(SelectIP, 7778)
                             canConnect = True

@@ -535,6 +535,15 @@ Public Class StartAndSetupTests
                        Assert.False(GlobalLockout)
                        Assert.Equal("", BMessage)
                    End Sub)
+            ' A poll that Timer1 starts during a full reload skips it and leaves the next poll and recache free.
+            UI.Run(Sub()
+                       Dim InLoop As Reflection.FieldInfo = GetType(Form7).GetField("InLoop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                       InLoop.SetValue(MyProject.Forms.Form7, True)
+                       ReCaching = True
+                       MyProject.Forms.Form7.CacheProjects()
+                       ReCaching = False
+                       Assert.False(CBool(InLoop.GetValue(MyProject.Forms.Form7)))
+                   End Sub)
         Finally
             File.Delete(DataFile("AdminLockout.txt"))
             File.Delete(DataFile("AdminMessage.txt"))
