@@ -14,20 +14,28 @@ Public NotInheritable Class UI
     Public Shared DialogHandler As Action(Of Form)
 
     Private Shared Sub Start()
-        Dim Ready As New ManualResetEvent(False)
+        Dim Ready As New ManualResetEvent(False), Failure As Exception = Nothing
         Dim T As New Thread(Sub()
-                                Host = New Control
-                                Dim Handle As IntPtr = Host.Handle
-                                Dim Closer As New System.Windows.Forms.Timer With {.Interval = 50}
-                                AddHandler Closer.Tick, AddressOf Answer
-                                Closer.Start()
-                                Ready.Set()
+                                Try
+                                    Host = New Control
+                                    Dim Handle As IntPtr = Host.Handle
+                                    Dim Closer As New System.Windows.Forms.Timer With {.Interval = 50}
+                                    AddHandler Closer.Tick, AddressOf Answer
+                                    Closer.Start()
+                                Catch ex As Exception
+                                    Failure = ex
+                                    Host = Nothing
+                                    Exit Sub
+                                Finally
+                                    Ready.Set()
+                                End Try
                                 Application.Run()
                             End Sub)
         T.SetApartmentState(ApartmentState.STA)
         T.IsBackground = True
         T.Start()
         Ready.WaitOne()
+        If Failure IsNot Nothing Then Throw New Exception("The program's thread did not start", Failure)
     End Sub
 
     Private Shared Sub Answer(sender As Object, e As EventArgs)
