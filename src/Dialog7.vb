@@ -91,7 +91,7 @@ Public Class Dialog7
         ' only the text after the first Chr(2) is listed. InStr is 1-based, so
         ' Substring(InStr(...)) starts just past the marker. For example, "Statement of Work" &
         ' Chr(2) & "spec.pdf" lists as "spec.pdf".
-        For Each File In Project(PCurrent).Attachments.Split("/"c)
+        For Each File In StringSafe(Project(PCurrent).Attachments).Split("/"c)
             If Not String.IsNullOrWhiteSpace(File) Then
                 If File.Contains(Chr(2)) Then
                     ' The folder match ignores case. If several Statement of Work files exist, the

@@ -308,6 +308,7 @@ Partial Public Class Form3
                     Dialog2.ShowDialog()
 
                     If Project(PCurrent).Tier > 3 Then Project(PCurrent).Tier -= 3
+                    Project(PCurrent).HoldDate = NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year
 
                     Dim sLog As String = "This project was placed on hold by " & UserName & " on " & Project(PCurrent).HoldDate & " for reason " & TextBox1.Text.Replace("—", "-").Replace(Chr(150), "-") & CrLf
                     If String.IsNullOrEmpty(Project(PCurrent).HoldReminderDate) = False Then sLog = sLog & UserName & " set a reminder date of " & Project(PCurrent).HoldReminderDate & " for reviewing this project's hold status." & CrLf
@@ -333,7 +334,6 @@ Partial Public Class Form3
                     End If
 
                     Project(PCurrent).HoldBy = UserName
-                    Project(PCurrent).HoldDate = NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year
                     Project(PCurrent).HoldReason = sHoldReason
                     Project(PCurrent).Log += sLog
 

@@ -346,8 +346,8 @@ Partial Public Class Form5
                 Threading.Thread.Sleep(0)
                 Application.DoEvents()
             Loop
-            ' On timeout ListBox5 keeps its previous contents.
-            If UpdateTimeout = False Then
+            ' On timeout, or before any list was read (UsersList Nothing), ListBox5 keeps its previous contents.
+            If UpdateTimeout = False AndAlso UsersList IsNot Nothing Then
                 ListBox5.Items.Clear()
 
                 ' UsersList is filled from index 1 (UsersTotal is incremented before each store),

@@ -103,10 +103,13 @@ Public Class ProjectWorkspaceTests
         Assert.Equal("False", GetSetting("PrivoLia", "Default Settings", "FilterByTitle", ""))
     End Sub
 
-    ' Job 11: approve, hold (Dialog2), change the reminder, resume, complete, reactivate, return to Pending, reject.
+    ' Job 11: approve (tier 3 with no attachments yet: its scope of work added in Dialog7), hold (Dialog2), change the
+    ' reminder, resume, complete, reactivate, return to Pending, reject.
     <Fact>
     Public Sub StatusWorkflowMovesTheProjectAndMailsTheTeam()
-        Dim A As String = SubmitProject("Workflow pump", 1), B As String = SubmitProject("Workflow valve", 2), User As String = UserName
+        Dim A As String = SubmitProject("Workflow pump", 3), B As String = SubmitProject("Workflow valve", 2), User As String = UserName
+        Dim Scope As String = Path.Combine(Program.Temp, "scope.txt"), Listed As Integer = -1
+        File.WriteAllText(Scope, "scope of the pump")
         Dim Day1 As Date = Today.AddDays(20), Day2 As Date = Today.AddDays(27)
         Dim Reminder = Sub(Day As Date)
                            OnDialog(Sub(F)
@@ -126,16 +129,38 @@ Public Class ProjectWorkspaceTests
                            F3.TextBox108.Text = "Customer approves the samples"
                            Click(F3.Button52)
                        End Sub)
-            Decide(Function() F3.Button3, "Go ahead", "JANE")
+            OnDialog(Sub(F)
+                         Dim D As Dialog7 = F
+                         Listed = D.ListBox3.Items.Count
+                         OnDialog(Sub(Box) ' Button5's folder name
+                                      PickFile(Scope)
+                                      Box.Controls.OfType(Of TextBox).Single.Text = "Statement of Work"
+                                      Box.Controls.OfType(Of Button).First(Function(C) C.Text = "OK").PerformClick()
+                                  End Sub)
+                         D.Button5.PerformClick()
+                         D.TextBox2.Text = "KIM"
+                         D.Button3.PerformClick()
+                         AddRecipient("JANE")
+                         D.Button4.PerformClick()
+                     End Sub)
+            Act("Yes,Yes", Sub()
+                               F3.TextBox1.Text = "Go ahead"
+                               Click(F3.Button3)
+                           End Sub)
+            Assert.Equal(0, Listed)
             Assert.False(File.Exists(ServerFile("Pending", A)))
-            Assert.Equal("DEVUSER", Saved("Active", A).ApprovedToProceedBy)
+            With Saved("Active", A)
+                Assert.Equal({"DEVUSER", "scope.txt", "KIM"}, {.ApprovedToProceedBy, .ExternalScopeOfWorkDocument, .ExternalScopeOfWorkReviewers})
+            End With
             Assert.Contains("To: JANE@", Mail("Notice of Project " & A & " Approval"))
             ReloadLists()
             ShowProject(1, A)
             Reminder(Day1)
             Decide(Function() F3.Button7, "Budget freeze")
             Assert.Equal({"Budget freeze", MDY(Day1)}, {Saved("Hold", A).HoldReason, Saved("Hold", A).HoldReminderDate})
+            Assert.Contains("placed on hold by DEVUSER on " & MDY(Today) & " for reason Budget freeze", Saved("Hold", A).Log)
             Assert.Contains("To: KIM@", Mail("Notice of Project " & A & " Hold"))
+            Assert.Contains("placed on hold by DEVUSER on " & MDY(Today) & " with notes", Mail("Notice of Project " & A & " Hold"))
             ReloadLists()
             ShowProject(5, A)
             Reminder(Day2)

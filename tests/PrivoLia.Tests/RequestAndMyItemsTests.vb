@@ -93,7 +93,7 @@ Public Class RequestTests
                                Press(D.Button19)
                                D.Close()
                            End Sub)
-        UI.Run(Sub() MyProject.Forms.Form1.Button4.PerformClick())
+        UI.Run(Sub() Press(MyProject.Forms.Form1.Button4))
         Assert.False(File.Exists(Draft))
         Assert.Contains(UI.Messages, Function(M) M.Contains("Your saved draft has been deleted."))
     End Sub
@@ -152,7 +152,7 @@ Public Class MyItemsTests
     Public Sub New(Program As ProgramFixture)
         MyBase.New(Program)
         If A1 = 0 Then Prepare()
-        UI.Run(Sub() MyProject.Forms.Form1.Button3.PerformClick())
+        UI.Run(Sub() Press(MyProject.Forms.Form1.Button3))
     End Sub
 
     Private Sub Prepare()
@@ -189,6 +189,7 @@ Public Class MyItemsTests
         Assert.True(UI.WaitFor(Function() Fast() AndAlso Rows(F.DataGridView1).Any(Function(R) R.StartsWith(A1 & "|")) AndAlso F.ListBox2.Items.Contains("Design review 2030") AndAlso
                                    F.ListBox4.Items.Cast(Of String).Any(Function(L) L.EndsWith(":  QUINN")) AndAlso Rows(F.DataGridView5).Any(Function(R) R.StartsWith(UserName & "|Engineering|"))))
         UI.Run(Sub() F.Timer3.Interval = 120000)
+        Assert.DoesNotContain(UI.Messages, Function(M) M.Contains("Unable to update users")) ' Error -01291 while the user list fills
     End Sub
 
     Private Shared Function Fast() As Boolean
@@ -224,7 +225,7 @@ Public Class MyItemsTests
                    Shown(F.ListBox3).SelectedItem = F.ListBox3.Items.Cast(Of String).Single(Function(L) L.Replace(" ", "").StartsWith("P" & A1 & ":"))
                    Raise(F.ListBox3, "OnDoubleClick", EventArgs.Empty)
                End Sub)
-        Assert.True(UI.WaitFor(Function() InEditForm AndAlso Idle() AndAlso PCurrent >= 0 AndAlso Project(PCurrent).Number = CStr(A1)))
+        Assert.True(UI.WaitFor(Function() ShownInForm3(A1)))
         UI.Run(Sub() MyProject.Forms.Form3.Close())
     End Sub
 
@@ -247,7 +248,7 @@ Public Class MyItemsTests
         Next
         Assert.Equal("Update Project - Read-Only Permissions Enabled|Pulley housing|False|True", Seen)
         UI.Run(Sub() Assert.Equal("2.5", F.TextBox15.Text))
-        Assert.True(UI.WaitFor(Function() InEditForm AndAlso Idle() AndAlso PCurrent >= 0 AndAlso Project(PCurrent).Number = CStr(A1)))
+        Assert.True(UI.WaitFor(Function() ShownInForm3(A1)))
         UI.Run(Sub() MyProject.Forms.Form3.Close())
     End Sub
 

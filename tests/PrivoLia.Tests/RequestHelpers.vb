@@ -11,10 +11,17 @@ Namespace Requests
 ''' Setup changes them, dialogs answered and the mail the program sends.
 ''' </summary>
 Public MustInherit Class RequestTestBase
+    Implements IDisposable
     Protected ReadOnly Program As ProgramFixture
 
     Protected Sub New(Program As ProgramFixture)
         Me.Program = Program
+    End Sub
+
+    ''' <summary>After each test, a dialog handler or answer it left unused goes, so that it cannot act on the next test's dialogs.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UI.DialogHandler = Nothing
+        UI.Answers.Clear()
     End Sub
 
     ''' <summary>Opens a new request from Form1, fills it, submits it and returns its number.</summary>
@@ -40,7 +47,7 @@ Public MustInherit Class RequestTestBase
 
     ''' <summary>Opens a new request from Form1 and waits until it shows.</summary>
     Friend Shared Sub OpenNewRequest()
-        UI.Run(Sub() MyProject.Forms.Form1.Button1.PerformClick())
+        UI.Run(Sub() Press(MyProject.Forms.Form1.Button1))
         Assert.True(UI.WaitFor(Function() InNewForm AndAlso Idle() AndAlso IsShown(MyProject.Forms.Form2)))
     End Sub
 
@@ -123,7 +130,7 @@ Public MustInherit Class RequestTestBase
 
     ''' <summary>Opens Form3 from Form1 on the list (2 Pending) with the project as go-to target.</summary>
     Protected Shared Sub OpenInForm3(List As Integer, Number As Integer)
-        UI.Run(Sub() MyProject.Forms.Form1.Button2.PerformClick())
+        UI.Run(Sub() Press(MyProject.Forms.Form1.Button2))
         Assert.True(UI.WaitFor(Function() InEditForm AndAlso Not MyProject.Forms.Form3.NewLoad AndAlso Idle()))
         UI.Run(Sub()
                    GoToProject = Number
@@ -135,6 +142,11 @@ Public MustInherit Class RequestTestBase
         Assert.True(UI.WaitFor(Function() Idle() AndAlso Not MyProject.Forms.Form3.Timer6.Enabled AndAlso PCurrent >= 0 AndAlso Project(PCurrent).Number = CStr(Number)))
         UI.Run(Sub() GoToProject = 0)
     End Sub
+
+    ''' <summary>True once Form3 shows the project and has finished loading (its first tick, which enables Form1 again).</summary>
+    Protected Shared Function ShownInForm3(Number As Integer) As Boolean
+        Return InEditForm AndAlso Not MyProject.Forms.Form3.NewLoad AndAlso Idle() AndAlso PCurrent >= 0 AndAlso Project(PCurrent).Number = CStr(Number)
+    End Function
 
     ''' <summary>Brings the tab pages holding a control to the front, as a user does before using it.</summary>
     Protected Shared Function Shown(Of T As Control)(Item As T) As T
@@ -160,9 +172,10 @@ Public MustInherit Class RequestTestBase
         Next
     End Sub
 
-    ''' <summary>Clicks a button on whatever tab page it sits.</summary>
+    ''' <summary>Clicks a button on whatever tab page it sits; fails when it cannot be clicked (PerformClick would do nothing).</summary>
     Protected Shared Sub Press(Item As Button)
-        Shown(Item).PerformClick()
+        Assert.True(Shown(Item).Visible And Item.Enabled, Item.Name & " cannot be clicked: its form " & If(Item.FindForm.Visible, "shows", "is hidden"))
+        Item.PerformClick()
     End Sub
 
     ''' <summary>

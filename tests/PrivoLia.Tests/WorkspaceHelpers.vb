@@ -135,11 +135,15 @@ Friend Module WorkspaceHelpers
     End Sub
 
     ''' <summary>Answers the next modal window with Steps once it is shown (its Load over), outside the answering timer so
-    ''' that the message boxes the steps open get answered too.</summary>
+    ''' that the message boxes the steps open get answered too; of modal windows opened one over another, the newest.</summary>
     Public Sub OnDialog(Steps As Action(Of Form))
         UI.DialogHandler = Sub(F)
                                Dim Raised As Reflection.FieldInfo = GetType(Form).GetField("shown_raised", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                               If Raised IsNot Nothing AndAlso Not CBool(Raised.GetValue(F)) Then OnDialog(Steps) Else F.BeginInvoke(New MethodInvoker(Sub() Steps(F)))
+                               If (Raised IsNot Nothing AndAlso Not CBool(Raised.GetValue(F))) OrElse F IsNot Application.OpenForms.Cast(Of Form).Last(Function(O) O.Modal) Then
+                                   OnDialog(Steps)
+                               Else
+                                   F.BeginInvoke(New MethodInvoker(Sub() Steps(F)))
+                               End If
                            End Sub
     End Sub
 
