@@ -174,8 +174,7 @@ Public MustInherit Class RequestTestBase
 
     ''' <summary>Clicks a button on whatever tab page it sits; fails when it cannot be clicked (PerformClick would do nothing).</summary>
     Protected Shared Sub Press(Item As Button)
-        Assert.True(Shown(Item).Visible And Item.Enabled, Item.Name & " cannot be clicked: its form " & If(Item.FindForm.Visible, "shows", "is hidden"))
-        Item.PerformClick()
+        Workspace.Click(Item)
     End Sub
 
     ''' <summary>
