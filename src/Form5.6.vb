@@ -434,8 +434,8 @@ Partial Public Class Form5
         Dim T As New Thread(AddressOf GetMeetingList) With {
             .Priority = ThreadPriority.BelowNormal}
         T.IsBackground = True
-        T.Start()
         MtgLoop = True
+        T.Start()
         ' Spins until GetMeetingList clears MtgLoop, or until the cache goes invalid.
         While MtgLoop
             If ReCache Or CachedPointer = 0 Or PTotal = 0 Then

@@ -47,6 +47,8 @@ Public Class Form7
         RProject = GetProjectsNew("REJECTED")
         ' These flags are cleared only after every list has loaded. Until then CacheProjects
         ' returns at once, so an incremental update cannot run against a half-loaded list.
+        ' A recache from Setup cleared CachedPointer; My Items' loads wait for it here.
+        CachedPointer = 1
         InitialProgramStartup = False
         ReCacheFlag = False
         ReCaching = False

@@ -303,22 +303,45 @@ Public Class StartAndSetupTests
         End Try
     End Sub
 
-    ' Job 22: Setup's local settings (domain, user name, display mode) are kept in the local settings store.
+    ' Job 22: Setup's local settings (data folder, domain, user name, display mode) are kept in the local settings
+    ' store; the data folder chosen (Button1) reloads the project lists, and My Items' refresh then lists its projects.
     <Fact>
     Public Sub SetupSavesLocalSettings()
+        Dim Item As ProjectType = Requests.RequestTestBase.NewProject("Chosen folder part", 30)
+        Requests.RequestTestBase.AddTask(Item, UserName, 7)
+        Item.Number = "778"
+        Item.Status = "Active"
+        Item.DataVersion = 27
+        Using Stream As New FileStream(Path.Combine(Program.Data, "Active", "P778.DAT"), FileMode.Create)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(Stream, Item)
+        End Using
         Try
             Setup(Sub(F)
                       F.TextBox10.Text = "TESTDOMAIN"
                       F.TextBox12.Text = "tester"
                       F.RadioButton7.Checked = True
+                      Workspace.OnDialog(Sub(Folder) Folder.Controls.OfType(Of Button).Single(Function(B) B.Text = "OK").PerformClick())
+                      F.Button1.PerformClick()
                   End Sub)
+            Assert.Contains(UI.Messages, Function(M) M.Contains("A valid database has been found"))
             Assert.Equal("TESTDOMAIN", GetSetting("PrivoLia", "Default Settings", "SavedDomain"))
             Assert.Equal("TESTER", GetSetting("PrivoLia", "Default Settings", "SavedUsername"))
             Assert.Equal("D", GetSetting("PrivoLia", "Default Settings", "DPIMode"))
             Assert.Equal(Program.Data, GetSetting("PrivoLia", "Default Settings", "PMPath"))
             UI.Run(Sub() Assert.Equal("D", DPIMode))
+            Assert.True(UI.WaitFor(Function() Not ReCache And Not ReCaching))
+            UI.Run(Sub() MyProject.Forms.Form1.Button3.PerformClick())
+            Assert.True(UI.WaitFor(Function() InMyForm AndAlso MyProject.Forms.Form5.Visible))
+            Assert.True(UI.WaitFor(Function()
+                                       Workspace.Click(MyProject.Forms.Form5.Button29)
+                                       Return MyProject.Forms.Form5.DataGridView2.Rows.Cast(Of DataGridViewRow).Any(Function(R) CStr(R.Cells(0).Value) = "778")
+                                   End Function))
+            UI.Run(Sub() MyProject.Forms.Form5.Close())
         Finally
+            Assert.Equal("OK", SendCommandText("DELETE_FILE " & Path.Combine(Program.Data, "Active", "P778.DAT")))
             UI.Run(Sub()
+                       ' The chosen folder is read as a share (LoadByIP off) until the program starts again.
+                       LoadByIP = Not LoadBySSL
                        SavedDomain = "" : SavedUsername = "" : DPIMode = ""
                        SaveLocalSettings()
                    End Sub)
