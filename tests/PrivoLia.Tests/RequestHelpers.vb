@@ -65,15 +65,15 @@ Public MustInherit Class RequestTestBase
     End Function
 
     ''' <summary>Stores a project file as Form2 writes one, under the next free number.</summary>
-    Friend Function Store(Folder As String, Item As ProjectType) As Integer
+    Friend Shared Function Store(Folder As String, Item As ProjectType) As Integer
         Dim Number As Integer = 1
-        Do While {"Active", "Pending", "Hold", "Completed", "Rejected"}.Any(Function(F) File.Exists(Path.Combine(Program.Data, F, "P" & Number & ".DAT")))
+        Do While {"Active", "Pending", "Hold", "Completed", "Rejected"}.Any(Function(F) File.Exists(Path.Combine(PMPath, F, "P" & Number & ".DAT")))
             Number += 1
         Loop
         Item.Number = CStr(Number)
         Item.Status = Folder
         Item.DataVersion = 27
-        Using Stream As New FileStream(Path.Combine(Program.Data, Folder, "P" & Number & ".DAT"), FileMode.Create)
+        Using Stream As New FileStream(Path.Combine(PMPath, Folder, "P" & Number & ".DAT"), FileMode.Create)
             Dim Formatter As New BinaryFormatter
             Formatter.Serialize(Stream, Item)
         End Using

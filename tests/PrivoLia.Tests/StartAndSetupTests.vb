@@ -309,12 +309,7 @@ Public Class StartAndSetupTests
     Public Sub SetupSavesLocalSettings()
         Dim Item As ProjectType = Requests.RequestTestBase.NewProject("Chosen folder part", 30)
         Requests.RequestTestBase.AddTask(Item, UserName, 7)
-        Item.Number = "778"
-        Item.Status = "Active"
-        Item.DataVersion = 27
-        Using Stream As New FileStream(Path.Combine(Program.Data, "Active", "P778.DAT"), FileMode.Create)
-            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(Stream, Item)
-        End Using
+        Dim Number As String = CStr(Requests.RequestTestBase.Store("Active", Item))
         Try
             Setup(Sub(F)
                       F.TextBox10.Text = "TESTDOMAIN"
@@ -334,11 +329,11 @@ Public Class StartAndSetupTests
             Assert.True(UI.WaitFor(Function() InMyForm AndAlso MyProject.Forms.Form5.Visible))
             Assert.True(UI.WaitFor(Function()
                                        Workspace.Click(MyProject.Forms.Form5.Button29)
-                                       Return MyProject.Forms.Form5.DataGridView2.Rows.Cast(Of DataGridViewRow).Any(Function(R) CStr(R.Cells(0).Value) = "778")
+                                       Return MyProject.Forms.Form5.DataGridView2.Rows.Cast(Of DataGridViewRow).Any(Function(R) CStr(R.Cells(0).Value) = Number)
                                    End Function))
             UI.Run(Sub() MyProject.Forms.Form5.Close())
         Finally
-            Assert.Equal("OK", SendCommandText("DELETE_FILE " & Path.Combine(Program.Data, "Active", "P778.DAT")))
+            Assert.Equal("OK", SendCommandText("DELETE_FILE " & Path.Combine(Program.Data, "Active", "P" & Number & ".DAT")))
             UI.Run(Sub()
                        ' The chosen folder is read as a share (LoadByIP off) until the program starts again.
                        LoadByIP = Not LoadBySSL
