@@ -14,19 +14,18 @@ Public Class Dialog7
         Me.Font = New Font("Microsoft Sans Serif", SystemFontSize, FontStyle.Regular)
         Dim NewFontSize As Single = ListBox1.Font.Height
 
-        Using NewFont As New Font(ListBox1.Font.Name, NewFontSize, FontStyle.Regular)
+        Dim NewFont As New Font(ListBox1.Font.Name, NewFontSize, FontStyle.Regular)
 
-            If DPIScale <> 1 Then
+        If DPIScale <> 1 Then
 
-                ListBox1.Font = NewFont
-                ListBox2.Font = NewFont
-                ListBox3.Font = NewFont
-                TextBox1.Font = NewFont
-                TextBox2.Font = NewFont
+            ListBox1.Font = NewFont
+            ListBox2.Font = NewFont
+            ListBox3.Font = NewFont
+            TextBox1.Font = NewFont
+            TextBox2.Font = NewFont
 
-            End If
+        End If
 
-        End Using
         ' A Chr(4) anywhere in the instructions marks the dialog read-only. It is stripped before
         ' display, and every control that could change reviewers or attachments is hidden.
         If PassExternalDocumentInstructions.Contains(Chr(4)) Then
@@ -151,6 +150,8 @@ Public Class Dialog7
     End Sub
 
     Private Sub Listbox1_DoubleClick(sender As Object, e As EventArgs) Handles ListBox1.DoubleClick
+
+        If String.IsNullOrEmpty(Stringize(ListBox1.SelectedItem)) Then Exit Sub
 
         AddUser(Stringize(ListBox1.SelectedItem))
 
