@@ -41,11 +41,12 @@ Public Class Form11
         CheckedListBox1.Font = myFontDefault2
 
         Dim FontHeightAtSystemScale As Single = Me.Font.Height / DPIScale
-        Using BaseFont As New Font(Me.Font.Name, FontHeightAtSystemScale, FontStyle.Regular) ' Creates another font with same characteristics but at the original system scale.
-            If DPIScale <> 1 Then
-                Me.Font = BaseFont    ' Sets the window to use the new font, thereby correcting the scaling problem.
-            End If
-        End Using
+        Dim BaseFont As New Font(Me.Font.Name, FontHeightAtSystemScale, FontStyle.Regular) ' Creates another font with same characteristics but at the original system scale.
+        If DPIScale <> 1 Then
+            Me.Font = BaseFont    ' Sets the window to use the new font, thereby correcting the scaling problem.
+        Else
+            BaseFont.Dispose()
+        End If
 
         Me.Controls.Add(CLB1)
         CLB1.Left = CheckedListBox1.Left
@@ -117,7 +118,7 @@ Public Class Form11
             For j = 0 To Project.Length - 1
                 ' Only positive numbers are listed, and projects whose ProductFamily appears in
                 ' LAPRList are left out.
-                If CCInt(Project(j).Number) > 0 And CInt(InStr("\\" & UCase(LAPRList) & "\", Project(j).ProductFamily).ToString.ToUpper) < 1 Then
+                If CCInt(Project(j).Number) > 0 And (Project(j).ProductFamily = "" OrElse InStr("\" & UCase(LAPRList) & "\", "\" & UCase(Project(j).ProductFamily) & "\") < 1) Then
                     ' The number is padded to a fixed width, so with MaxLength 3, project 42 gives
                     ' "P  42 - Title".
                     TempText = "P" & Space(MaxLength + 1 - CStr(CCInt(Project(j).Number)).Length) & CStr(CCInt(Project(j).Number)) & " - " & Project(j).Title.ToString
