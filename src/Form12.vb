@@ -10,9 +10,7 @@ Public Class Form12
         Dim ListBox1FontName As String = ListBox1.Font.Name.ToString
         ' Scale the 10 pt base size, e.g. DPIScale 1.5 gives 15 pt.
         Dim ListBox1FontSize As Integer = CInt(10 * DPIScale)
-        Using ListBox1NewFont As New Font(ListBox1FontName, ListBox1FontSize, FontStyle.Regular)
-            If DPIScale > 1 Then ListBox1.Font = ListBox1NewFont
-        End Using
+        If DPIScale > 1 Then ListBox1.Font = New Font(ListBox1FontName, ListBox1FontSize, FontStyle.Regular)
         ComboBox1.Items.Clear()
         ' Empty segments, such as those from a leading or trailing backslash, are skipped.
         For Each item As String In ProductFamilies.Split("\")
@@ -23,6 +21,7 @@ Public Class Form12
 
     Private Sub ListBox1_MouseDown(sender As Object, e As MouseEventArgs) Handles ListBox1.MouseDown
         If ListBox1.Items.Count = 0 Then Exit Sub
+        If ListBox1.SelectedItem Is Nothing Then Exit Sub
         ListBox1.DoDragDrop(ListBox1.SelectedItem, DragDropEffects.Move)
     End Sub
 
@@ -37,7 +36,11 @@ Public Class Form12
     End Sub
 
     Private Sub ListBox1_DragOver(sender As Object, e As DragEventArgs) Handles ListBox1.DragOver
-        e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(DataFormats.StringFormat) AndAlso ListBox1.Items.Contains(e.Data.GetData(DataFormats.StringFormat)) Then
+            e.Effect = DragDropEffects.Move
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
 
     Private Sub GetPriorityList(ByVal ListName As String)
@@ -46,6 +49,7 @@ Public Class Form12
         Dim OutFile As String = PTTempDir & "\" & "PriorityList.txt"
 
         Try
+            File.Delete(OutFile)
             GFTInput = Infile
             GFTResult = OutFile
             InGFT = True
@@ -176,7 +180,7 @@ Public Class Form12
             Me.Close()
             Exit Sub
         ElseIf LR.StartsWith("FALSE:") Then
-            MsgBox("Unable to start editing." & CrLf & LR.Split(":")(1))
+            MsgBox("Unable to start editing." & CrLf & LR.Substring(LR.IndexOf(":") + 1))
             Me.Close()
             Exit Sub
         End If
@@ -194,12 +198,12 @@ Public Class Form12
         GetPriorityList(ComboBox1.Text)
 
         Dim PriorityListStrings As String() = PriorityList.Split("/")
-        ' Padding width is the digit count of AProject.Length. With 120 projects this is 3, so
-        ' rank 7 is shown as "  7.".
-        Dim TrimInt As Integer = Len(AProject.Length.ToString)
         ' Unlisted projects are numbered on from here. An empty PriorityList splits into one empty
-        ' element, so the count starts at 0 and the first unlisted project gets 1.
-        Dim UCount As Integer = PriorityListStrings.Length - 1
+        ' element, so it is counted as 0 and the first unlisted project gets 1.
+        Dim UCount As Integer = If(String.IsNullOrEmpty(PriorityList), 0, PriorityListStrings.Length)
+        ' Padding width is the digit count of the highest possible rank, the saved entries plus all
+        ' projects. With 120 projects and no saved list this is 3, so rank 7 is shown as "  7.".
+        Dim TrimInt As Integer = Len((UCount + AProject.Length).ToString)
 
         ListBox1.Items.Clear()
 
