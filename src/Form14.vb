@@ -246,10 +246,10 @@ Public Class Form14
             Dim T15 As DateTime = EarliestDate
             Dim T16 As DateTime = LatestDate
             ' The axis is widened to whole years. An earliest date in March of one year and a
-            ' latest in May two years later give 1 January of the first year to 1 December of the
+            ' latest in May two years later give 1 January of the first year to 31 December of the
             ' third.
             .FromDate = New DateTime(T15.Year, 1, 1)
-            .ToDate = New DateTime(T16.Year, 12, 1)
+            .ToDate = New DateTime(T16.Year, 12, 31)
 
             StartFromDate = EarliestDate
             CurrentFromDate = EarliestDate
