@@ -414,7 +414,7 @@ Public Class Form15
             Dim DateEd As Date = NewNow
             Dim Index As Integer = 0
 
-            For X As Integer = 0 To Project.Length - 1
+            For X As Integer = 0 To If(Project Is Nothing, -1, Project.Length - 1)
                 If Not String.IsNullOrEmpty(Project(X).Number) Then
                     ' The slashes around the number make this a whole-number match. "/12/" does
                     ' not match inside "/123/".
