@@ -62,6 +62,8 @@ Partial Public Class Form17
                     End If
                 End If
             Catch ex As Exception
+                MsgBox("Unable to edit row:  " & ex.Message)
+                Exit Sub
             End Try
         Else
             TrackWhatChangedTLItem = ""
@@ -137,7 +139,7 @@ Partial Public Class Form17
                     Project(PCurrent).TaskTimePhase(UpdateValue) = Phase
                 Catch exx As Exception
                     Try
-                        ReDim Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
+                        ReDim Preserve Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
                         Project(PCurrent).TaskTimePhase(UpdateValue) = Phase
                     Catch
                     End Try
@@ -146,7 +148,7 @@ Partial Public Class Form17
                 Try
                     Project(PCurrent).TaskID(UpdateValue) = TaskID
                 Catch exx As Exception
-                    ReDim Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
+                    ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
                     Try
                         Project(PCurrent).TaskID(UpdateValue) = TaskID
                     Catch
@@ -179,7 +181,7 @@ Partial Public Class Form17
             ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
             Dim PT2 As Integer = Project(PCurrent).TaskTotal - 1
             ' Month/day/year with no zero padding, unlike the DateIze format used elsewhere.
-            Project(PCurrent).TaskAssignedOn(PT2) = NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year
+            Dim AssignedOn As String = NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year
             ' A fresh GUID identifies the task both on the server and in the calendar reminder.
             TaskID = Guid.NewGuid.ToString
             Dim RecentActivity As String = UserName & " Assigned Task #" & PT2 + 1 & " on " & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & "." & CrLf
@@ -195,7 +197,7 @@ Partial Public Class Form17
             End If
             Target2 &= "TASK" & Chr(&H3) & "NEW" & Chr(&H3) & Definition.Replace(vbCr, "").Replace(vbLf, Chr(&H4)) & Chr(&H3)
             Target2 &= Chr(&H3)
-            Target2 &= Project(PCurrent).TaskAssignedOn(PT2) & Chr(&H3) & DateIze(DateTimePicker1.Value) & Chr(&H3) & Chr(&H3) & "0" & Chr(&H3)
+            Target2 &= AssignedOn & Chr(&H3) & DateIze(DateTimePicker1.Value) & Chr(&H3) & Chr(&H3) & "0" & Chr(&H3)
             Target2 &= Phase & Chr(&H3) & NPL.Replace(Chr(&H3), Chr(&H6)) & Chr(&H3) & UserName & Chr(&H3) & TaskID & Chr(&H3)
             Target2 &= RecentActivity.Replace(vbCr, "").Replace(vbLf, Chr(&H4))
             Dim GDResult As String = ""
@@ -208,6 +210,7 @@ Partial Public Class Form17
                 Dim Preamble As String = "Project " & Project(PCurrent).Number & ":  " & Project(PCurrent).Title & CrLf & CrLf
                 SetTask(DateIze(DateTimePicker1.Value), "Project " & Project(PCurrent).Number & " Task #" & PT2 + 1, Preamble & Definition & CrLf & CrLf & "*** Please only update tasks using Project Tracker ***" & CrLf, "24", Stringize(ComboBox3.SelectedItem), TaskID)
                 Project(PCurrent).TaskAssignedTo(PT2) = NPL
+                Project(PCurrent).TaskAssignedOn(PT2) = AssignedOn
                 Project(PCurrent).TaskAssignedBy(PT2) = UserName
                 Project(PCurrent).TaskDescription(PT2) = Definition
                 Project(PCurrent).TaskTimePhase(PT2) = Phase
@@ -217,6 +220,17 @@ Partial Public Class Form17
                 Close()
             Else
                 MsgBox("Error -S86935:  Unable to assign task." & CrLf & GDResult)
+                Project(PCurrent).TaskTotal -= 1
+                ReDim Preserve Project(PCurrent).TaskRequestFinish(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskNote(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskAssignedOn(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskDescription(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskAssignedTo(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskAssignedBy(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskActualFinish(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskHours(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
             End If
         End If
     End Sub
