@@ -114,19 +114,19 @@ Partial Public Class Form17
                                         If Array(0) = ">" & CStr(UpdateValue) Then
                                             i = 5
                                             Array(4) = DateFinished
-                                            Dim TimeLine As String = String.Join(Chr(2), Array) & Chr(2)
+                                            Dim TimeLine As String = String.Join(Chr(2), Array) & If(Project(Srh).Timeline(Lupe).EndsWith(Chr(2), StringComparison.Ordinal), "", Chr(2))
                                             Dim MsgToServer2 As String = "UPDATE_TIMELINE" & " " & PrjNo & Chr(3) & Form3.GetUpdateType & Chr(3) & "EDIT" & Chr(3)
                                             MsgToServer2 = MsgToServer2 & CStr(Lupe) & Chr(3) & Project(Srh).Timeline(Lupe).Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4)) & Chr(3) & TimeLine.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4)) & Chr(3) & NOW1.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4)) & Chr(3) & Array(8)
 
                                             Project(Srh).Timeline(Lupe) = TimeLine
                                             Try
                                                 RVal = GetDataGeneral(MsgToServer2, 30)
-                                                ' FinSetTimeline becomes True only if both the
-                                                ' server call and the redate succeed. It stops the
+                                                ' FinSetTimeline becomes True only if the server
+                                                ' replies OK and the redate succeeds. It stops the
                                                 ' AProject pass from sending the same timeline
                                                 ' update again.
                                                 Project(Srh).Timeline = RedateTimeline(Project(Srh).Timeline, "", Project(Srh))
-                                                FinSetTimeline = True
+                                                If RVal.StartsWith("OK") Then FinSetTimeline = True
                                             Catch ex As Exception
                                                 MsgBox("Error -12003:  Unable to update timeline data.  The timeline may not redate correctly." & CrLf & ex.Message)
                                             End Try
@@ -168,7 +168,7 @@ Partial Public Class Form17
                                         Dim Array() As String = AProject(Srh).Timeline(Lupe).Split(Chr(2))
                                         If Array(0) = ">" & CStr(UpdateValue) Then
                                             Array(4) = DateFinished
-                                            Dim TimeLine As String = String.Join(Chr(2), Array) & Chr(2)
+                                            Dim TimeLine As String = String.Join(Chr(2), Array) & If(AProject(Srh).Timeline(Lupe).EndsWith(Chr(2), StringComparison.Ordinal), "", Chr(2))
                                             ' This pass always sends "ACTIVE" instead of Form3's
                                             ' update type.
                                             Dim MsgToServer2 As String = "UPDATE_TIMELINE" & " " & PrjNo & Chr(3) & "ACTIVE" & Chr(3) & "EDIT" & Chr(3)
