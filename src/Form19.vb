@@ -494,9 +494,12 @@ Public Class Form19
             Catch ex As Exception
                 'Just ignore.  Will occur when form not available
             End Try
+        Else
+            MsgBox("Unable to save template:  " & TempString)
+            Exit Sub
         End If
 
-        ' The form closes whether or not the server accepted the template.
+        ' The form closes only after the server has accepted the template.
         ForceExit = True
         Close()
     End Sub
