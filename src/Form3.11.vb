@@ -172,7 +172,7 @@ Partial Public Class Form3
                                     ' The project is serialized to the temp directory first, then
                                     ' sent to its place in Directory by the server transfer.
                                     Dim FName2 As String = PTTempDir & "\" & "P" & Project(PCurrent).Number & ".DAT"
-                                    Using Stream As FileStream = New FileStream(FName2, FileMode.OpenOrCreate)
+                                    Using Stream As FileStream = New FileStream(FName2, FileMode.Create)
                                         Dim BF As New BinaryFormatter
                                         ' Stamps the data version into the project before it is
                                         ' serialized, so the written file carries the current
@@ -282,7 +282,7 @@ Partial Public Class Form3
                             Dialog1.TextBox1.Text = "Please wait while this project is being updated by an administrator.  This should only take a few seconds..."
                             Enabled = False
                             Try
-                                Using Stream As FileStream = New FileStream(Directory & "\" & "P" & Project(PCurrent).Number & ".DAT", FileMode.OpenOrCreate)
+                                Using Stream As FileStream = New FileStream(Directory & "\" & "P" & Project(PCurrent).Number & ".DAT", FileMode.Create)
                                     Dim BF As New BinaryFormatter
                                     Project(PCurrent).DataVersion = 27
                                     BF.Serialize(Stream, Project(PCurrent))
@@ -355,10 +355,10 @@ Partial Public Class Form3
                 ' Pads the minute to two digits. For example, 14:07 gives "2:07 PM".
                 If StartMinute.Length < 2 Then StartMinute = "0" & StartMinute
                 Dim StartTime As String
-                If NewNow.Hour > 12 Then
-                    StartTime = (NewNow.Hour - 12) & ":" & StartMinute & " PM"
+                If NewNow.Hour >= 12 Then
+                    StartTime = ((NewNow.Hour + 11) Mod 12 + 1) & ":" & StartMinute & " PM"
                 Else
-                    StartTime = NewNow.Hour & ":" & StartMinute & " AM"
+                    StartTime = ((NewNow.Hour + 11) Mod 12 + 1) & ":" & StartMinute & " AM"
                 End If
                 Dim TempDataLog2 As String = ""
                 If Not EMCheck Then
