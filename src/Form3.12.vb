@@ -26,7 +26,7 @@ Partial Public Class Form3
 
         If Not Editing Then Exit Sub
         ' Captured once so the export name and the cleanup delete use the same number.
-        ProjectNumber = PCurrent
+        ProjectNumber = Project(PCurrent).Number
         If Not IsAdmin Then
             MsgBox("You must be an administrator in order to use this feature.")
             Exit Sub
@@ -46,6 +46,10 @@ Partial Public Class Form3
             Exit Sub
         End If
 
+        Dim OldLog = Project(PCurrent).Log
+        Dim OldFinishBy = Project(PCurrent).FinishBy
+        Dim OldFinish = Project(PCurrent).Finish
+        Dim OldMoveTo = MoveTo
         ' This choice decides which log text is written and whether Finish and MoveTo are set.
         If MsgBoxResult.Yes = MsgBox("Do you wish to close the project automatically?  Warning!  THIS CANNOT BE UNDONE!", MsgBoxStyle.YesNo, "Close Project") Then
             CloseIt = True
@@ -78,7 +82,7 @@ Partial Public Class Form3
         X = Project(PCurrent)
         Dim Success As Boolean
         Try
-            ' The file name uses PCurrent, while the confirmation shows Project(PCurrent).Number.
+            ' The file name uses Project(PCurrent).Number, as the confirmation does.
             ' A StreamWriter on a path overwrites any earlier export of the same project.
             Using delme As New StreamWriter(PMPath & "\Export\P" & ProjectNumber & ".TXT")
                 ' The record is key, tab, value, tab pairs with no line break between fields.
@@ -154,9 +158,9 @@ Partial Public Class Form3
             MsgBox("ERROR -12412:  Export Failed." & CrLf & ex.Message)
         End Try
 
-        ' The in-memory edits above were made whether or not the write succeeded. The follow-up
-        ' calls and the clearing of the notes happen only on success, so failed notes stay for
-        ' another try.
+        ' The in-memory edits above stay when the write fails, except that a close is undone. The
+        ' follow-up calls and the clearing of the notes happen only on success, so failed notes
+        ' stay for another try.
         If Success Then
             Button1_Click(sender, e)
             OkToUpdate = True
@@ -173,6 +177,14 @@ Partial Public Class Form3
             Catch ex As Exception
                 MsgBox("Error - 12481:  Delete of export failed." & CrLf & ex.Message)
             End Try
+            If CloseIt Then
+                With Project(PCurrent)
+                    .Log = OldLog
+                    .FinishBy = OldFinishBy
+                    .Finish = OldFinish
+                End With
+                MoveTo = OldMoveTo
+            End If
             MsgBox("ERROR -12491:  File was not exported successfully.")
         End If
     End Sub
