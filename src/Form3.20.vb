@@ -284,7 +284,7 @@ Partial Public Class Form3
         ' The arrow is 7 px wide and 4 px tall, with its left edge 14 px from the button's right
         ' side, centred vertically.
         Dim y As Integer = Button110.Height / 2 - 1
-        Dim b As Brush = If(Me.Enabled, SystemBrushes.ControlText, SystemBrushes.ControlDark)
+        Dim b As Brush = If(Button110.Enabled, SystemBrushes.ControlText, SystemBrushes.ControlDark)
         Dim points As Point() = New Point() {New Point(x, y), New Point(x + 7, y), New Point(x + 3, y + 4)}
         e.Graphics.FillPolygon(b, points)
 
