@@ -411,7 +411,8 @@ Partial Public Class Form3
             Me.RichTextBox1.Text = ""
             Dim RefreshThis As Boolean = False
             If Me.DataGridView1.Rows.Count > 0 Then
-                If Me.DataGridView1.SelectedRows IsNot Nothing Then PCurrent = FindNumDG(Me.DataGridView1.SelectedRows(0).Cells(0).Value.ToString)
+                If Me.DataGridView1.SelectedRows.Count = 0 Then Exit Sub
+                PCurrent = FindNumDG(Me.DataGridView1.SelectedRows(0).Cells(0).Value.ToString)
             Else
                 PCurrent = -1
             End If
@@ -511,7 +512,7 @@ Partial Public Class Form3
         Do While JPos > 0
             loc = InStr(JPos, RTB.Text, txt2Srch, CompareMethod.Text)
             loc2 = InStr(JPos, RTB.Text, txt2Srch2, CompareMethod.Text)
-            If loc > 0 Then
+            If loc > 0 And loc2 > loc Then
                 RTB.Select(loc - 1, loc2 - loc)
                 Select Case TT
                     Case "H1"
