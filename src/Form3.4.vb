@@ -28,8 +28,8 @@ Partial Public Class Form3
         TextBox108.Text = ""
         TextBox109.Text = ""
         ListBox3.Items.Clear()
-        ' Button1 is restored at the end of the method. Any Return before that point leaves it
-        ' disabled.
+        ' Button1 is restored at the end of the method and when the build is put off (OkToUpdate
+        ' False). The other Returns before that point leave it disabled.
         Dim previousUpdateButtonState As Boolean = Button1.Enabled
 
         Button1.Enabled = False ' reduce refreshes
@@ -154,6 +154,7 @@ Partial Public Class Form3
             Timer6.Enabled = False
             Timer6.Interval = 1000
             Timer6.Enabled = True
+            Button1.Enabled = previousUpdateButtonState
             Return
 
         End If
@@ -791,6 +792,12 @@ Partial Public Class Form3
             Label22.Text = "No feedback has been requested."
             SR.Append(CrLf & "No sales/customer feedback has been requested." & CrLf)
         End If
+        If Not String.IsNullOrEmpty(Project(SI).HoldBy) Then
+            Button5.Enabled = False
+            Button14.Enabled = False
+            Button15.Enabled = False
+            Button25.Enabled = False
+        End If
         SR.Append(CrLf & CrLf & "<BB>Transition Plan Section:</BB>" & CrLf)
 
         If Project(SI).ReplacesNeeded = True Then
@@ -1197,7 +1204,8 @@ Partial Public Class Form3
                         ' This compares against today's date without the time. dd is the number of
                         ' days past the requested finish, e.g. due yesterday gives dd = 1 and
                         ' counts as overdue, while due today gives 0 and does not.
-                        Temporal = CDate(Project(SI).TaskRequestFinish(iteration)).Subtract(CDate(NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year))
+                        Temporal = TimeSpan.Zero
+                        Temporal = CDate(Project(SI).TaskRequestFinish(iteration)).Subtract(NewNow.Date)
                         dd = 0 - Temporal.Days
 
                         If dd > 0 Then
