@@ -150,6 +150,7 @@ Partial Public Class Form3
         Try
             UpdateOverviewDetails()
         Catch ex As Exception
+            MsgBox("Error:  UpdateOverviewDetails" & CrLf & ex.Message)
 
         End Try
 
@@ -181,13 +182,13 @@ Partial Public Class Form3
                     ' Per-control fonts are replaced only when the scale is above 1. At a scale of
                     ' 1 or below, controls keep their designer fonts.
                     If (DPIScale > 1) Then
-                        ListBox1A.Font = myFontB
+                        ListBox1A.Font = CType(myFontB.Clone(), Font)
                         ListBox1A.DrawMode = DrawMode.Normal
                         CheckBox7.Enabled = False
-                        Label2.Font = myFontN
-                        Label4.Font = myFontN
-                        Label1.Font = myFontNB2
-                        Label3.Font = myFontNB2
+                        Label2.Font = CType(myFontN.Clone(), Font)
+                        Label4.Font = CType(myFontN.Clone(), Font)
+                        Label1.Font = CType(myFontNB2.Clone(), Font)
+                        Label3.Font = CType(myFontNB2.Clone(), Font)
                         ListBox2.Font = myFont
                         ListBox3.Font = myFont
                         ListBox4.Font = myFont
@@ -720,7 +721,7 @@ Partial Public Class Form3
 
         Dim PathSource As String = PMPath + "\" & "PriorityList-" & ListName & ".txt"
         ' The destination name does not depend on ListName and matches GetNewPriorityDataOLD's. A
-        ' copy left by an earlier fetch is therefore read if this fetch writes nothing.
+        ' copy left by an earlier fetch is removed before this fetch starts.
         Dim PathDest As String = PTTempDir + "\PriorityList.txt"
 
         Try
@@ -730,6 +731,7 @@ Partial Public Class Form3
             GFTInput = PathSource
             GFTResult = PathDest
 
+            If File.Exists(PathDest) Then File.Delete(PathDest)
             InGFT = True
             Silentize = True
             Dim PFTT As New Thread(AddressOf GetFileThread) With {
