@@ -140,52 +140,50 @@ Partial Public Class Form5
         ' Font.Height is the line spacing in pixels. Here it is passed as the size of a Font built
         ' with the default unit of points.
         Dim myFontDefault = ListBox1.Font.Height()
-        Using myFont3 = New Font(ListBox1.Font.Name, myFontDefault, FontStyle.Regular)
-            CheckedListBox1.Font = myFontDefault2
-            CheckedListBox2.Font = myFontDefault2
-            CheckedListBox3.Font = myFontDefault2
-            CheckedListBox4.Font = myFontDefault2
-            CheckedListBox5.Font = myFontDefault2
-            ' Divides by DPIScale and CInt rounds half to even. For example, Height 24 at DPIScale
-            ' 1.5 gives 16, and 16.5 would also give 16.
-            Dim myFontDefault6 = Me.Font.Height() / DPIScale
-            Using MyFont7 = New Font(Me.Font.Name, CInt(myFontDefault6), FontStyle.Regular)
-                ' At DPIScale 1 or below, the form, list boxes, text boxes and pickers keep their
-                ' designer fonts. The checked lists and tab pages get myFontDefault2 either way.
-                If DPIScale > 1 Then
-                    Me.Font = MyFont7
-                    ListBox1.Font = myFont3
-                    ListBox2.Font = myFont3
-                    ListBox3.Font = myFont3
-                    ListBox4.Font = myFont3
-                    ListBox5.Font = myFont3
-                    ListBox6.Font = myFont3
-                    TextBox1.Font = myFont3
-                    TextBox2.Font = myFont3
-                    TextBox3.Font = myFont3
-                    TextBox4.Font = myFont3
-                    TextBox5.Font = myFont3
-                    TextBox6.Font = myFont3
-                    TextBox8.Font = myFont3
-                    TextBox9.Font = myFont3
-                    TextBox10.Font = myFont3
-                    TextBox11.Font = myFont3
-                    TextBox13.Font = myFont3
-                    DateTimePicker2.Font = myFont3
-                    DateTimePicker3.Font = myFont3
-                    DateTimePicker4.Font = myFont3
-                    DateTimePicker5.Font = myFont3
-                    DateTimePicker6.Font = myFont3
-                    DateTimePicker7.Font = myFont3
-                    DateTimePicker8.Font = myFont3
-                    DateTimePicker9.Font = myFont3
-                    DateTimePicker10.Font = myFont3
-                    DateTimePicker11.Font = myFont3
-                    TabControl1.Font = myFont3
+        Dim myFont3 = New Font(ListBox1.Font.Name, myFontDefault, FontStyle.Regular)
+        CheckedListBox1.Font = myFontDefault2
+        CheckedListBox2.Font = myFontDefault2
+        CheckedListBox3.Font = myFontDefault2
+        CheckedListBox4.Font = myFontDefault2
+        CheckedListBox5.Font = myFontDefault2
+        ' Divides by DPIScale and CInt rounds half to even. For example, Height 24 at DPIScale
+        ' 1.5 gives 16, and 16.5 would also give 16.
+        Dim myFontDefault6 = Me.Font.Height() / DPIScale
+        Dim MyFont7 = New Font(Me.Font.Name, CInt(myFontDefault6), FontStyle.Regular)
+        ' At DPIScale 1 or below, the form, list boxes, text boxes and pickers keep their
+        ' designer fonts. The checked lists and tab pages get myFontDefault2 either way.
+        If DPIScale > 1 Then
+            Me.Font = MyFont7
+            ListBox1.Font = myFont3
+            ListBox2.Font = myFont3
+            ListBox3.Font = myFont3
+            ListBox4.Font = myFont3
+            ListBox5.Font = myFont3
+            ListBox6.Font = myFont3
+            TextBox1.Font = myFont3
+            TextBox2.Font = myFont3
+            TextBox3.Font = myFont3
+            TextBox4.Font = myFont3
+            TextBox5.Font = myFont3
+            TextBox6.Font = myFont3
+            TextBox8.Font = myFont3
+            TextBox9.Font = myFont3
+            TextBox10.Font = myFont3
+            TextBox11.Font = myFont3
+            TextBox13.Font = myFont3
+            DateTimePicker2.Font = myFont3
+            DateTimePicker3.Font = myFont3
+            DateTimePicker4.Font = myFont3
+            DateTimePicker5.Font = myFont3
+            DateTimePicker6.Font = myFont3
+            DateTimePicker7.Font = myFont3
+            DateTimePicker8.Font = myFont3
+            DateTimePicker9.Font = myFont3
+            DateTimePicker10.Font = myFont3
+            DateTimePicker11.Font = myFont3
+            TabControl1.Font = myFont3
 
-                End If
-            End Using
-        End Using
+        End If
         For Each objfont As TabPage In TabControl1.TabPages
             objfont.Font = myFontDefault2
         Next
