@@ -13,10 +13,14 @@ Partial Public Class Form5
         Dim I As Integer
         Dim FTot() As Integer
 
-        ' With no projects the grid is cleared and the method returns. PrjTot, Update1 and the
-        ' label visibility keep their previous values.
+        ' With no projects the grid is cleared and hidden, the label is shown, PrjTot is zeroed,
+        ' Update1 is set and the method returns.
         If PTotal < 1 Then
             DataGridView1.Rows.Clear()
+            DataGridView1.Visible = False
+            Label1.Visible = True
+            PrjTot = 0
+            Update1 = True
             Exit Sub
         End If
 
