@@ -150,6 +150,8 @@ Partial Public Class Form5
                             LockFail = True
                         Else
                             Cursor = System.Windows.Forms.Cursors.Default
+                            Dialog1.Close()
+                            Button1.Enabled = True
                             Return -1
                         End If
                     End Try
@@ -267,7 +269,7 @@ Partial Public Class Form5
         Dim CallSuccess As Boolean = False
         If (LoadByIP = True Or LoadBySSL = True) And IPSave = True Then
             Try
-                Using file As New System.IO.FileStream(PTTempDir & "\P" & AProject(PrjNo).Number & ".DAT", IO.FileMode.OpenOrCreate)
+                Using file As New System.IO.FileStream(PTTempDir & "\P" & AProject(PrjNo).Number & ".DAT", IO.FileMode.Create)
                     Dim binary As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                     AProject(PrjNo).DataVersion = 27
                     binary.Serialize(file, AProject(PrjNo))
@@ -353,7 +355,7 @@ Partial Public Class Form5
         End If
         If SaveFailed = True Then
             Try
-                Using file As New System.IO.FileStream(PTU & "\P" & AProject(PrjNo).Number & ".DAT", IO.FileMode.OpenOrCreate)
+                Using file As New System.IO.FileStream(PTU & "\P" & AProject(PrjNo).Number & ".DAT", IO.FileMode.Create)
                     Dim binary As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                     AProject(PrjNo).DataVersion = 27
                     binary.Serialize(file, AProject(PrjNo))
