@@ -173,7 +173,7 @@ Partial Public Class Form5
         End If
     End Sub
     Friend Sub RefreshNewsData(Optional Reload As Boolean = True)
-        Dim Results As String = "Error"
+        Dim Results As String = "-Error"
         If Reload = True Then
             Try
                 Results = GetDataGeneral("REQUEST_NEWS ", 30)
@@ -332,12 +332,12 @@ Partial Public Class Form5
             ListAllUsers()
             Dim BackgroundStarter As New Threading.Thread(AddressOf UpdateUsersBackground)
             BackgroundStarter.IsBackground = True
+            UpdateUsersLoop = True
             BackgroundStarter.Start()
             UpdateTimeout = False
             AddHandler Timeout.Elapsed, AddressOf TimeoutUserUpdate
             Timeout.Interval = 5000
             Timeout.Start()
-            UpdateUsersLoop = True
             Do While UpdateUsersLoop = True
                 ' The wait also ends when the background thread clears UpdateUsersLoop, or after
                 ' the 5 second timer sets UpdateTimeout. DoEvents keeps the form responsive
@@ -363,6 +363,8 @@ Partial Public Class Form5
         Catch ex As Exception
             MsgBox("Error -01291:  Unable to update users." & CrLf & ex.Message)
         End Try
+        Timeout.Stop()
+        RemoveHandler Timeout.Elapsed, AddressOf TimeoutUserUpdate
         UpdateUsersLoop = False
         Update5 = True
     End Sub
