@@ -167,9 +167,9 @@ Partial Public Class Form5
             ExValue = 0
             ' PReport stays Nothing when this type's box is unchecked. It also stays Nothing when
             ' the source list is Nothing, because the ReDim then fails and is skipped. Both cases
-            ' are counted in BadRuns, but only checked types add to TotalRuns.
+            ' leave the list skipped, but only a checked type adds to BadRuns and TotalRuns.
             If PReport Is Nothing Then
-                BadRuns += 1
+                If ReportProjectType <> "" Then BadRuns += 1
             Else
 
                 For ln = 0 To PReport.Length - 1
