@@ -497,7 +497,7 @@ L0:
 
         Do Until String.IsNullOrEmpty(usrs) Or loc <= 0
             loc = InStr(usrs, "\")
-            If loc > 0 Then u = usrs.Substring(0, loc - 1)
+            If loc > 0 Then u = usrs.Substring(0, loc - 1) Else u = usrs
             If String.IsNullOrWhiteSpace(u) = False Then ListBox4.Items.Add(u)
             usrs = usrs.Substring(loc, usrs.Length - loc)
         Loop
