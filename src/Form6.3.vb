@@ -123,7 +123,7 @@ Partial Public Class Form6
                 If Not String.IsNullOrWhiteSpace(TextBox1.Text) Then
                     .SelectedPath = TextBox1.Text
                 Else
-                    .SelectedPath = Environment.SpecialFolder.Desktop.ToString
+                    .SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
                 End If
                 .Description = "Select Project Tracker data directory"
 
@@ -187,7 +187,8 @@ Partial Public Class Form6
                             ' the last folder name. "C:\Data" yields "Data" and becomes
                             ' "C:\Data\ProjectTracker"; "C:\Data\ProjectTracker" is kept as is.
                             Dim Pos As Integer = InStrRev(TextBox1.Text, "\")
-                            If TextBox1.Text.Substring(Pos, TextBox1.Text.Length - Pos) = "\" Then TextBox1.Text = TextBox1.Text.Substring(0, TextBox1.Text.Length - 1)
+                            If TextBox1.Text.EndsWith("\") Then TextBox1.Text = TextBox1.Text.Substring(0, TextBox1.Text.Length - 1)
+                            Pos = InStrRev(TextBox1.Text, "\")
                             If TextBox1.Text.Substring(Pos, TextBox1.Text.Length - Pos) <> "ProjectTracker" Then TextBox1.Text = TextBox1.Text & "\ProjectTracker"
                             ScrewedUpSettings = False
                             LoadByIP = False
@@ -252,9 +253,14 @@ Partial Public Class Form6
         Timer1.Enabled = False
         File = PMPath & "\MasterSettings.lck"
         ' The first line of the lock file holds the name of the user who owns the lock.
-        Using SR = New StreamReader(File)
-            Owner = SR.ReadLine
-        End Using
+        Try
+            Using SR = New StreamReader(File)
+                Owner = SR.ReadLine
+            End Using
+        Catch ex As FileNotFoundException
+            ' The lock was already released, so nothing is left to ask about.
+            Owner = UserName
+        End Try
         ' If the lock is our own, no question is asked. GMOH is set in every branch to mark the
         ' wait as answered. GQuit is True only when the user declines to remove another user's
         ' lock.
