@@ -71,8 +71,6 @@ Partial Public Class Form6
             TextBox19.Text = ""
             Exit Sub
         Else '--Save---
-            EnableUserEdit(True)
-            'turn off all the checkboxes
             'get user name
             Dim TempName2 As String = ""
             ' A selected user wins over the text box; Button25_Click clears the selection for a
@@ -99,7 +97,6 @@ Partial Public Class Form6
             If CheckBox33.Checked Then UserCmd &= "QUAL " & TempName2 & "" & Char.ConvertFromUtf32(4)
             If CheckBox47.Checked Then UserCmd &= "BIZD " & TempName2 & "" & Char.ConvertFromUtf32(4)
             If CheckBox48.Checked Then UserCmd &= "FINA " & TempName2 & "" & Char.ConvertFromUtf32(4)
-            If String.IsNullOrWhiteSpace(UserCmd) Then UserCmd = "USER " & TempName2 & "" & Char.ConvertFromUtf32(4)
             'limited admin
             If CheckBox34.Checked And String.IsNullOrWhiteSpace(Stringize(ComboBox3.SelectedItem)) Then
                 MsgBox("You selected Limited Administrator category, but didn't select a limited administrator group.  Please correct before proceeding.")
@@ -118,6 +115,9 @@ Partial Public Class Form6
             ' project type is selected; LADM and OTGR use NAME|GROUP instead.
             If CheckBox35.Checked Then UserCmd &= "ALAP " & ComboBox4.SelectedItem.ToString & "\" & TempName2 & "" & Char.ConvertFromUtf32(4)
             If CheckBox36.Checked Then UserCmd &= "OTGR " & TempName2 & "|" & ComboBox5.SelectedItem.ToString & "" & Char.ConvertFromUtf32(4)
+            If UserCmd.EndsWith(Char.ConvertFromUtf32(2)) Then UserCmd &= "USER " & TempName2 & "" & Char.ConvertFromUtf32(4)
+            EnableUserEdit(True)
+            'turn off all the checkboxes
             'run command
             UpdateSettings(UserCmd)
             ' Settings are not reloaded here; the next selection change in ListBox10 calls
