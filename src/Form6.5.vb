@@ -372,7 +372,7 @@ Partial Public Class Form6
         For Each x In initiatives2
             ' Adding ":" to both sides makes the type match only up to its colon, so a type "Web"
             ' does not pick up "Website:  ..." entries.
-            If (x.ToUpper & ":").StartsWith(ListBox17.SelectedItem.ToString & ":") Then
+            If (x.ToUpper & ":").StartsWith(ListBox17.SelectedItem.ToString.ToUpper & ":") Then
                 ' Splitting on "\" yields empty pieces at both ends; these are skipped.
                 If Not String.IsNullOrEmpty(x) Then
                     ListBox18.Items.Add(x)
@@ -406,6 +406,7 @@ Partial Public Class Form6
         Dim search As String = InputBox("Enter ID to search for:").Trim
         If String.IsNullOrEmpty(search) Then Exit Sub
         search = search.Trim.ToUpper
+        Dim found As Boolean = False
 
         ' The search is a case-insensitive substring match. Each hit is selected and scrolled to
         ' the top before asking whether to continue.
@@ -415,6 +416,7 @@ Partial Public Class Form6
 
                 ListBox10.SelectedIndex = x
                 ListBox10.TopIndex = x
+                found = True
 
                 If MsgBoxResult.No = MsgBox("Find next?", vbYesNo) Then
                     Exit Sub
@@ -424,9 +426,8 @@ Partial Public Class Form6
 
         Next
 
-        ' This is reached whenever the loop runs to the end, including after matches the user
-        ' chose to step past.
-        MsgBox("Not found.")
+        ' This is shown only when the loop runs to the end without any match.
+        If Not found Then MsgBox("Not found.")
 
     End Sub
 
@@ -437,9 +438,9 @@ Partial Public Class Form6
         Else
             AddUser(UCase(Trim(TextBox8.Text)), 4)
             TextBox8.Text = ""
+            SaveMe = True
+            ListBox2_Click(sender, e)
         End If
-        SaveMe = True
-        ListBox2_Click(sender, e)
 
     End Sub
 
