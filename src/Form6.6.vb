@@ -15,14 +15,15 @@ Partial Public Class Form6
 		If vbNo = MsgBox("Do you really want to group " & Stringize(ListBox9.SelectedItem) & "?  This will affect any user or project where this group name is used, so it is recommended to not remove a group name that has already beeen used.", vbYesNo, "Delete Group Name") Then
 			Exit Sub
 		End If
-		For Each Address As String In ListBox6.Items
-			' Each entry ends with a backslash, so entries "a" and "b" add "a\b\".
+		ListBox9.Items.Remove(ListBox9.SelectedItem)
+		OutsideGroupList = "\"
+		For Each Address As String In ListBox9.Items
+			' Each entry ends with a backslash, so entries "a" and "b" give "\a\b\".
 			OutsideGroupList = OutsideGroupList & Address & "\"
 		Next
 		UpdateComboBox1()
 		' Marks the settings as changed.
 		SaveMe = True
-		ListBox9.Items.Remove(ListBox9.SelectedItem)
 	End Sub
 
 
