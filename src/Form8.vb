@@ -29,28 +29,29 @@ Public Class Form8
             End Try
         End If
         Dim fsize As Single = ComboBox1.Font.Height
-        Using fc = New Font(ComboBox1.Font.Name, fsize, FontStyle.Regular)
-            Dim fsize2 As Single = CSng(Me.Font.Height / DPIScale)
-            Using fc2 = New Font(Me.Font.Name, fsize2, FontStyle.Regular)
-                If DPIScale > 1 Then
-                    ' The form grows by DPIScale squared times 13 wide and 15 high. At scale 1.5
-                    ' that is +29 and +34 pixels.
-                    MaximumSize = New Drawing.Size(Size.Width + CInt(DPIScale * DPIScale * 13), Size.Height + CInt(DPIScale * DPIScale * 15))
-                    Size = MaximumSize
-                    Me.Font = fc2
-                    TextBox1.Font = fc
-                    TextBox2.Font = fc
-                    TextBox3.Font = fc
-                    ComboBox1.Font = fc
-                    CheckedListBox1.Font = fc
-                    ComboBox3.Font = fc
-                    ComboBox4.Font = fc
-                    ComboBox5.Font = fc
-                    DateTimePicker1.Font = fc
-                    DateTimePicker2.Font = fc
-                End If
-            End Using
-        End Using
+        Dim fc As New Font(ComboBox1.Font.Name, fsize, FontStyle.Regular)
+        Dim fsize2 As Single = CSng(Me.Font.Height / DPIScale)
+        Dim fc2 As New Font(Me.Font.Name, fsize2, FontStyle.Regular)
+        If DPIScale > 1 Then
+            ' The form grows by DPIScale squared times 13 wide and 15 high. At scale 1.5
+            ' that is +29 and +34 pixels.
+            MaximumSize = New Drawing.Size(Size.Width + CInt(DPIScale * DPIScale * 13), Size.Height + CInt(DPIScale * DPIScale * 15))
+            Size = MaximumSize
+            Me.Font = fc2
+            TextBox1.Font = fc
+            TextBox2.Font = fc
+            TextBox3.Font = fc
+            ComboBox1.Font = fc
+            CheckedListBox1.Font = fc
+            ComboBox3.Font = fc
+            ComboBox4.Font = fc
+            ComboBox5.Font = fc
+            DateTimePicker1.Font = fc
+            DateTimePicker2.Font = fc
+        Else
+            fc.Dispose()
+            fc2.Dispose()
+        End If
         ComboBox1.Items.Clear()
         Dim DevFinder As String = DevLoc
         If String.IsNullOrEmpty(DevFinder) Then DevFinder = "\1\"
