@@ -60,7 +60,9 @@ Public Class LoginForm1
 
             End Try
 
-            If (Trim(UCase(receivedUID)) <> Trim(UCase(UsernameTextBox.Text))) Then
+            If String.IsNullOrEmpty(datapackage) Then
+                Authenticated = False
+            ElseIf (Trim(UCase(receivedUID)) <> Trim(UCase(UsernameTextBox.Text))) Then
                 MsgBox("Authentication mismatch.  You look like a hacker.  Your actions have been reported.")
                 Authenticated = False
                 Me.Cursor = Cursors.WaitCursor
@@ -241,7 +243,7 @@ Class Security1
 
         Catch ex As Exception
 
-            Return (ex.Message)
+            Return ""
         End Try
 
     End Function
