@@ -202,13 +202,13 @@ Partial Public Module Module1
                         blnFileOK = True
                     Else
                         ' When the size check fails but nothing at all was written, the result is
-                        ' still reported as OK.
+                        ' also reported as failed.
                         If lngBytesWritten > 0 Then
                             blnFileOK = False
                             Dialog4.Label2.Text = "Error reading file"
                             System.Threading.Thread.Sleep(2)
                         Else
-                            blnFileOK = True
+                            blnFileOK = False
                         End If
                     End If
                     If Silent = False Then
@@ -385,6 +385,7 @@ SkipThisShit:
 
                             Try
                                 lngNumRets = objNetwork.Read(bytInBuffer, 0, objTCPClientSocket.ReceiveBufferSize)
+                                If lngNumRets = 0 Then Exit While
 
                             Catch ex As Exception
                                 blnFinished = True
@@ -446,12 +447,12 @@ SkipThisShit:
                                     End Try
 
                                     Try
-                                        ' Example: a 10,000-byte file gives a count of 9,999. With
+                                        ' Example: a 10,000-byte file gives a count of 10,000. With
                                         ' 8,192-byte chunks that means writes of 8,192 and then
-                                        ' 1,808 bytes before the count drops below 1.
+                                        ' 1,808 bytes before the count reaches 0.
                                         lngSlack = CInt(oFile.Length)
 
-                                        lngBytesRead = CCInt(lngSlack.ToString) - 1
+                                        lngBytesRead = CCInt(lngSlack.ToString)
 
                                     Catch ex As Exception
 
@@ -539,6 +540,7 @@ SkipThisShit:
 
                                     Try
                                         lngNumRets = objNetwork.Read(bytInBuffer, 0, objTCPClientSocket.ReceiveBufferSize)
+                                        If lngNumRets = 0 Then Exit While
 
                                     Catch ex As Exception
                                         blnFinished = True
@@ -557,7 +559,7 @@ SkipThisShit:
                                     strTempA = System.Text.Encoding.UTF8.GetString(bytData)
                                     strTempB = strTempA.Substring(0, strTempA.Length - 1)
 
-                                    strBuffer = strBuffer & strTempB
+                                    strBuffer = strTempB
                                     If InStr(strBuffer, CrLf) > 0 Then
                                         Exit While
                                     End If
@@ -887,7 +889,7 @@ SkipThisShit:
                             Dialog4.Label2.Text = "Error reading file"
                             System.Threading.Thread.Sleep(2)
                         Else
-                            blnFileOK = True
+                            blnFileOK = False
                         End If
                     End If
                     If Silent = False Then
