@@ -134,7 +134,9 @@ Partial Public Module Module1
                             Try
                                 NumberBytesRead = stream.Read(RecvData2, 0, client.ReceiveBufferSize)
                             Catch ex As Exception
+                                Exit Do
                             End Try
+                            If NumberBytesRead = 0 Then Exit Do
 
                             ' The copy below is inclusive, so RecvData always holds one byte more
                             ' than was received, and that last byte is the zero from the fresh
@@ -288,6 +290,7 @@ Partial Public Module Module1
                                         Catch ex As Exception
                                             Ended = True
                                         End Try
+                                        If NumberBytesRead = 0 Then Exit Do
                                         ReDim Preserve RecvData(TotalBytesRead + NumberBytesRead)
                                         For i As Integer = TotalBytesRead To (NumberBytesRead + TotalBytesRead)
                                             RecvData(i) = RecvData2(i - TotalBytesRead)
@@ -296,7 +299,7 @@ Partial Public Module Module1
 
                                         Dim TempMessage As String = System.Text.Encoding.UTF8.GetString(RecvData)
                                         Dim TempMessage2 As String = TempMessage.Substring(0, (TempMessage.Length - 1))
-                                        TotalMessage = TotalMessage & TempMessage2
+                                        TotalMessage = TempMessage2
 
                                         REM Iterate through segments of main message
                                         If InStr(TotalMessage, CrLf, CompareMethod.Binary) > 0 Then
