@@ -167,20 +167,20 @@ Partial Public Module Module1
 
             Dim Arr(,) As Object
             ' VB bounds are inclusive, so the array has one more row and column than the data. Row
-            ' 0 holds the column names, and table rows start at index 1.
+            ' 0 holds the column names when includeheader is True, and table rows follow them.
             ReDim Arr(dt.Rows.Count + 1, dt.Columns.Count)
 
             Dim ArrResult(,) As Object
             Dim Rng As Microsoft.Office.Interop.Excel.Range
 
             For colcnt = 0 To dt.Columns.Count - 1
-                Arr(0, colcnt) = dt.Columns(colcnt).ColumnName
+                If includeheader = True Then Arr(0, colcnt) = dt.Columns(colcnt).ColumnName
             Next
 
             For rowcnt = 1 To dt.Rows.Count
 
                 For colcnt = 0 To dt.Columns.Count - 1
-                    Arr(rowcnt, colcnt) = dt.Rows(rowcnt - 1).Item(colcnt)
+                    Arr(If(includeheader, rowcnt, rowcnt - 1), colcnt) = dt.Rows(rowcnt - 1).Item(colcnt)
                 Next
 
 
@@ -193,6 +193,7 @@ Partial Public Module Module1
 
         Else
 
+            CancelExcel = False
             oExcel.DisplayAlerts = False
             ' Manual calculation and suppressed alerts keep Excel from recalculating or prompting
             ' during the paste. Both are restored right after.
