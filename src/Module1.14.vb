@@ -120,8 +120,12 @@ Partial Public Module Module1
                         Dim networkStream As NetworkStream = clientSocket.GetStream()
                         Dim bytesFrom(clientSocket.ReceiveBufferSize) As Byte
 
-                        networkStream.Read(bytesFrom, 0, CInt(clientSocket.ReceiveBufferSize))
-                        responseMsg = System.Text.Encoding.UTF8.GetString(bytesFrom)
+                        Dim bytesRead As Integer = networkStream.Read(bytesFrom, 0, CInt(clientSocket.ReceiveBufferSize))
+                        If bytesRead = 0 Then
+                            clientSocket.Close()
+                            Exit Do
+                        End If
+                        responseMsg = System.Text.Encoding.UTF8.GetString(bytesFrom, 0, bytesRead)
                         DataFromClient = DataFromClient & responseMsg
 
                         n = InStr(DataFromClient, CrLf)
@@ -222,7 +226,8 @@ Partial Public Module Module1
                             End Select
                         End If
                     Catch ex As Exception
-
+                        clientSocket.Close()
+                        Exit Do
                     End Try
                 Loop
             End Using
@@ -292,6 +297,8 @@ Partial Public Module Module1
                     Next
                 Else
                     MessageBox.Show("You must use excel 2000 or above, opperation can not continue", "Excel Report", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    oExcel.DisplayAlerts = False
+                    oExcel.Application.Quit()
                     Exit Sub
                 End If
 
@@ -326,6 +333,10 @@ Partial Public Module Module1
                 End If
             Catch ex As Exception
                 MsgBox("Error -89336:  Error converting to Excel" & CrLf & ex.Message)
+                If Not oExcel.Visible Then
+                    oExcel.DisplayAlerts = False
+                    oExcel.Application.Quit()
+                End If
             End Try
 
             oSheets = Nothing
