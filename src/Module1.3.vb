@@ -150,6 +150,8 @@ Partial Module Module1
                 Return Color.FromArgb(255, 64, 128, 128)
             Case "INTENSE BROWN"
                 Return Color.FromArgb(255, 64, 0, 64)
+            Case "FUSCHIA"
+                Return Color.FromArgb(255, 255, 0, 255)
             ' Unlisted names such as "Red" or "Teal" go to the .NET named colors.
             Case Else
                 Return Color.FromName(InputColor)
