@@ -450,6 +450,12 @@ Partial Public Module Module1
         If IOInProgress Then Exit Sub
         IOInProgress = True
 
+        ' The local cache is kept as it is when the shared Active folder cannot be reached.
+        If Not My.Computer.FileSystem.DirectoryExists(PMPath & "\Active") Then
+            IOInProgress = False
+            Exit Sub
+        End If
+
         ' The local folder is emptied first. Files no longer in the shared Active folder then
         ' disappear, and File.Copy, which does not overwrite, meets no existing name.
         For Each FileTemp As String In My.Computer.FileSystem.GetFiles("C:\temp\ProjectTracker\Active", Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly)
@@ -577,7 +583,7 @@ Partial Public Module Module1
             Hold1 = 0
             Hold3 = Box2.TextLength
             Box2.Select(0, 1)
-            Colr = Box2.SelectionColor.ToKnownColor.ToString
+            Colr = System.Drawing.ColorTranslator.ToHtml(Box2.SelectionColor)
             BoldB = Box2.SelectionFont.Bold
             ItalB = Box2.SelectionFont.Italic
             UnderB = Box2.SelectionFont.Underline
@@ -597,7 +603,7 @@ Partial Public Module Module1
             If ItalB Then stringBuilder.Append("<i>")
             If UnderB Then stringBuilder.Append("<u>")
 
-            stringBuilder.Append(Box2.Text.Substring(0, 1))
+            stringBuilder.Append(Box2.Text.Substring(0, 1).Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;"))
 
             ' Builds a list of character positions at roughly 5% steps. For example, 200
             ' characters give a step of 10 and "//0/10/20/.../200/", so twenty hits raise the
@@ -623,14 +629,14 @@ Partial Public Module Module1
 
                 ' A new span is started only when the colour, font family or size differs from the
                 ' last one written.
-                If Box2.SelectionColor.ToKnownColor.ToString() <> Colr Or Box2.SelectionFont.FontFamily.Name <> FntB Or Box2.SelectionFont.Size <> SizeSingle Then
-                    stringBuilder.Append("</span><span style=""font-family: " & Box2.SelectionFont.FontFamily.Name & "; font-size: " & Box2.SelectionFont.Size & "pt; color: " & Box2.SelectionColor.ToKnownColor.ToString() & """>")
+                If System.Drawing.ColorTranslator.ToHtml(Box2.SelectionColor) <> Colr Or Box2.SelectionFont.FontFamily.Name <> FntB Or Box2.SelectionFont.Size <> SizeSingle Then
+                    stringBuilder.Append("</span><span style=""font-family: " & Box2.SelectionFont.FontFamily.Name & "; font-size: " & Box2.SelectionFont.Size & "pt; color: " & System.Drawing.ColorTranslator.ToHtml(Box2.SelectionColor) & """>")
                     SizeB = True
                 Else
                     SizeB = False
                 End If
 
-                If SizeB Then
+                If SizeB Or Box2.SelectionFont.Bold <> BoldB Or Box2.SelectionFont.Italic <> ItalB Or Box2.SelectionFont.Underline <> UnderB Then
                     If Box2.SelectionFont.Bold <> BoldB Then
                         If Box2.SelectionFont.Bold Then
                             stringBuilder.Append("<b>")
@@ -654,7 +660,7 @@ Partial Public Module Module1
                             stringBuilder.Append("</u>")
                         End If
                     End If
-                    Colr = Box2.SelectionColor.ToKnownColor.ToString()
+                    Colr = System.Drawing.ColorTranslator.ToHtml(Box2.SelectionColor)
                     BoldB = Box2.SelectionFont.Bold
                     ItalB = Box2.SelectionFont.Italic
                     UnderB = Box2.SelectionFont.Underline
@@ -663,7 +669,7 @@ Partial Public Module Module1
                 End If
 
 
-                stringBuilder.Append(Mid(Box2.Text, I, 1))
+                stringBuilder.Append(Mid(Box2.Text, I, 1).Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;"))
             Next I
             stringBuilder.Append("</span></html>" & Module1.CrLf)
 
