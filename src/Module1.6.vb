@@ -27,8 +27,9 @@ Partial Public Module Module1
             tst = "0" & tst
         End If
 
-        If NTH > 12 Then
-            TimeNow = NTH - 12 & "_" & tst & " PM"
+        If NTH >= 12 Then
+            If NTH > 12 Then NTH = NTH - 12
+            TimeNow = NTH & "_" & tst & " PM"
         Else
             If NTH = 0 Then
                 NTH = 12
