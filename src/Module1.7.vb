@@ -366,7 +366,7 @@ Partial Public Module Module1
 			Return NewNow
 		End If
 		Try
-			Return Date.ParseExact(Input, "M/d/yyyy", System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat)
+			Return Date.ParseExact(Input, "M/d/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo)
 		Catch ex As Exception
 			Return NewNow
 		End Try
@@ -407,6 +407,7 @@ Partial Public Module Module1
 
 		Do While StopPoint < InString.Length
 			SkipPoint = InString.IndexOf(ControlChars.Lf, StopPoint)
+			If SkipPoint = -1 AndAlso InString.Length - StopPoint >= CharsPerLine Then SkipPoint = InString.Length
 			If SkipPoint - StopPoint < CharsPerLine Then
 				If SkipPoint = -1 Then
 					newstring = InString.Substring(StopPoint, InString.Length - StopPoint)
@@ -420,9 +421,10 @@ Partial Public Module Module1
 				TempString &= newstring & CrLf
 			Else
 				Do Until Increment + StopPoint > SkipPoint
-					Do Until InString.Substring(StopPoint + Increment - 1, 1) = " "
+					Do Until Increment = 0 OrElse InString.Substring(StopPoint + Increment - 1, 1) = " "
 						Increment -= 1
 					Loop
+					If Increment = 0 Then Increment = CharsPerLine
 					newstring = InString.Substring(StopPoint, Increment)
 					TempString &= newstring & CrLf
 
@@ -449,7 +451,7 @@ Partial Public Module Module1
 		Using oStream As New FileStream(Path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
 			Dim str As String = oStream.Length.ToString()
 			Dim iNumBytes As Integer = CType(str, Integer)
-			ReDim Preserve hFile(iNumBytes)
+			ReDim Preserve hFile(iNumBytes - 1)
 			While (iNumBytes > 0)
 				Dim n As Integer = oStream.Read(hFile, NumBytesRead, iNumBytes)
 				If n = 0 Then Exit While
@@ -615,10 +617,10 @@ Label1234:
 
 					End Using
 				Else
-					If NwStream.CanRead = False And sslStream.CanRead = False Then
+					If (LoadBySSL = False AndAlso NwStream.CanRead = False) OrElse (LoadBySSL AndAlso sslStream.CanRead = False) Then
 						Console.WriteLine("cannot not write data to this stream")
 					Else
-						If NwStream.CanWrite = False And sslStream.CanWrite = False Then
+						If (LoadBySSL = False AndAlso NwStream.CanWrite = False) OrElse (LoadBySSL AndAlso sslStream.CanWrite = False) Then
 							Console.WriteLine("cannot read data from this stream")
 						End If
 					End If
@@ -627,6 +629,7 @@ Label1234:
 			End Using
 
 		Catch ex As Exception
+			Return Nothing
 		Finally
 			If sslStream IsNot Nothing Then sslStream.Dispose()
 		End Try
