@@ -155,6 +155,7 @@ Partial Public Module Module1
                                     Exit Do
                                 End If
                             Catch ReadError As Exception
+                                Exit Do
                             End Try
 
                         Loop
@@ -679,7 +680,7 @@ Partial Public Module Module1
 
         If Not ProjectBin Is Nothing Then
 
-            ReDim P(ProjectBin.Length)
+            ReDim P(ProjectBin.Length - 1)
 
             For B As Integer = 0 To ProjectBin.Length - 1
 
