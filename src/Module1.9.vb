@@ -135,6 +135,7 @@ Public Module Module1
                                 WriteCount = nsSSLOnly.Read(readData, 0, tcpclnt.ReceiveBufferSize) '-exit loop when done reading-
                             End If
                         Catch ex As Exception
+                            WriteCount = 0
                         End Try
 
                         ' The growth step of 100000 must stay larger than any single read, because
@@ -314,6 +315,7 @@ Public Module Module1
                                 WriteCount = sslStream.Read(readData, 0, tcpclnt.ReceiveBufferSize)
                             End If
                         Catch ex As Exception
+                            WriteCount = 0
                         End Try
 
                         If (TotalCount + WriteCount) >= MyData.Length Then
