@@ -43,7 +43,7 @@ Public Class PopUpMessage
         Me.TopMost = True
         Me.BackColor = BGCol
         ' The working area excludes the taskbar, so the pop-up sits just above it.
-        Me.Left = Screen.PrimaryScreen.WorkingArea.Width - Me.Width
+        Me.Left = Screen.PrimaryScreen.WorkingArea.Right - Me.Width
         Me.Top = Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height
 
         With Me.MessageLabel
@@ -63,8 +63,8 @@ Public Class PopUpMessage
             .BackColor = ButtonBG
         End With
 
-        Me.CountdownTiming_Thread.Start()
         Me.Show()
+        Me.CountdownTiming_Thread.Start()
     End Sub
 
 
@@ -149,7 +149,7 @@ Public Class PopUpMessage
         'resize button control
         On Error Resume Next
         ' Re-anchor to the corner whenever auto-sizing changes the form's size.
-        Me.Left = Screen.PrimaryScreen.WorkingArea.Width - Me.Width
+        Me.Left = Screen.PrimaryScreen.WorkingArea.Right - Me.Width
         Me.Top = Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height
         With Me.OK_Button
             ' Centre the button and keep it 7 px above the bottom edge. For a 119 px wide form and
