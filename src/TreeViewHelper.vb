@@ -182,11 +182,10 @@ Friend Class TreeViewHelper
     End Sub
     Friend Sub AddNode(ByVal Key As String, ByVal Text As String)
         With iTreeView
-            .SelectedNode.Nodes.Add(Key, Text)
+            Dim newNode As TreeNode = .SelectedNode.Nodes.Add(Key, Text)
             .SelectedNode.Expand()
-            ' Find searches the whole tree, so if another node already has this Key, that node may
-            ' be selected instead of the new one.
-            .SelectedNode = .Nodes.Find(Key, True)(0)
+            ' The node returned by Add is selected, even if another node already has this Key.
+            .SelectedNode = newNode
         End With
     End Sub
     Friend Sub DeleteNode()
