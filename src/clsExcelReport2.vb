@@ -60,9 +60,8 @@ Public Class clsExcelReport2
                                 Else
 
                                     Try
-                                        ' A DBNull cell value cannot convert to String. It throws
-                                        ' here, and the cell is written as "Error".
-                                        strTempval = DGV.Item(iCol, iRow).Value
+                                        ' A DBNull cell value is written as an empty cell.
+                                        strTempval = If(IsDBNull(DGV.Item(iCol, iRow).Value), "", DGV.Item(iCol, iRow).Value)
                                         .Cells.Item((intRows + 2), iCol + 1) = strTempval
                                         .Cells((intRows + 2), iCol + 1).Font.Color = ColorTranslator.ToOle(DGV.Rows(iRow).DefaultCellStyle.ForeColor)
                                         ' The row back colour wins; a cell's own back colour is
@@ -92,6 +91,8 @@ Public Class clsExcelReport2
                 Else
 
                     MessageBox.Show("You must use Excel 2000 or above.  Operation cannot continue.", "Excel Report", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                    objApp.DisplayAlerts = False
+                    objApp.Quit()
                     Exit Sub
                 End If
 
@@ -143,7 +144,8 @@ Public Class clsExcelReport2
             MsgBox("Error -M1:  Error converting to Excel" & (Chr(13)) & (Chr(10)) & ex.Message)
             Try
 
-                CObj(objApp).Close(False)
+                objApp.DisplayAlerts = False
+                objApp.Quit()
             Catch ex2 As Exception
 
                 MsgBox("Error -M2:  Error closing Excel" & (Chr(13)) & (Chr(10)) & ex2.Message)
