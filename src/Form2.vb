@@ -220,105 +220,103 @@ Partial Public Class Form2
         Dim ListFontHeight As Single
         ListFontHeight = ListBox1.Font.Height
 
-        Using sf As New Font(ListBox1.Font.Name, ListFontHeight, FontStyle.Regular)
-            CheckedListBox1.Font = myFontDefault2
-            Dim CLBHeight As Single = CInt(Me.Font.Height / DPIScale)
-            Using objFont As New Font(Me.Font.Name, CLBHeight, FontStyle.Regular)
-                If DPIScale <> 1 Then
-                    Me.Font = objFont
-                    ListBox1.Font = sf
-                    TextBox1.Font = sf
-                    TextBox2.Font = sf
-                    TextBox3.Font = sf
-                    TextBox4.Font = sf
-                    TextBox5.Font = sf
-                    TextBox6.Font = sf
-                    TextBox7.Font = sf
-                    TextBox8.Font = sf
-                    TextBox9.Font = sf
-                    TextBox10.Font = sf
-                    TextBox11.Font = sf
-                    TextBox12.Font = sf
-                    TextBox13.Font = sf
-                    TextBox14.Font = sf
-                    TextBox15.Font = sf
-                    TextBox16.Font = sf
-                    TextBox17.Font = sf
-                    TextBox18.Font = sf
-                    TextBox19.Font = sf
-                    TextBox20.Font = sf
-                    TextBox21.Font = sf
-                    TextBox22.Font = sf
-                    TextBox23.Font = sf
-                    TextBox24.Font = sf
-                    TextBox25.Font = sf
-                    TextBox26.Font = sf
-                    TextBox27.Font = sf
-                    TextBox28.Font = sf
-                    TextBox29.Font = sf
-                    TextBox30.Font = sf
-                    TextBox31.Font = sf
-                    TextBox32.Font = sf
-                    TextBox33.Font = sf
-                    TextBox34.Font = sf
+        Dim sf As New Font(ListBox1.Font.Name, ListFontHeight, FontStyle.Regular)
+        CheckedListBox1.Font = myFontDefault2
+        Dim CLBHeight As Single = CInt(Me.Font.Height / DPIScale)
+        Dim objFont As New Font(Me.Font.Name, CLBHeight, FontStyle.Regular)
+        If DPIScale <> 1 Then
+            Me.Font = objFont
+            ListBox1.Font = sf
+            TextBox1.Font = sf
+            TextBox2.Font = sf
+            TextBox3.Font = sf
+            TextBox4.Font = sf
+            TextBox5.Font = sf
+            TextBox6.Font = sf
+            TextBox7.Font = sf
+            TextBox8.Font = sf
+            TextBox9.Font = sf
+            TextBox10.Font = sf
+            TextBox11.Font = sf
+            TextBox12.Font = sf
+            TextBox13.Font = sf
+            TextBox14.Font = sf
+            TextBox15.Font = sf
+            TextBox16.Font = sf
+            TextBox17.Font = sf
+            TextBox18.Font = sf
+            TextBox19.Font = sf
+            TextBox20.Font = sf
+            TextBox21.Font = sf
+            TextBox22.Font = sf
+            TextBox23.Font = sf
+            TextBox24.Font = sf
+            TextBox25.Font = sf
+            TextBox26.Font = sf
+            TextBox27.Font = sf
+            TextBox28.Font = sf
+            TextBox29.Font = sf
+            TextBox30.Font = sf
+            TextBox31.Font = sf
+            TextBox32.Font = sf
+            TextBox33.Font = sf
+            TextBox34.Font = sf
 
-                    ComboBox1.Font = sf
-                    ComboBox2.Font = sf
-                    ComboBox3.Font = sf
-                    ComboBox4.Font = sf
+            ComboBox1.Font = sf
+            ComboBox2.Font = sf
+            ComboBox3.Font = sf
+            ComboBox4.Font = sf
 
-                    DateTimePicker1.Font = sf
-                    DateTimePicker2.Font = sf
-                    DateTimePicker3.Font = sf
-                    DateTimePicker4.Font = sf
-                    DateTimePicker5.Font = sf
-                    DateTimePicker6.Font = sf
-                    DateTimePicker7.Font = sf
+            DateTimePicker1.Font = sf
+            DateTimePicker2.Font = sf
+            DateTimePicker3.Font = sf
+            DateTimePicker4.Font = sf
+            DateTimePicker5.Font = sf
+            DateTimePicker6.Font = sf
+            DateTimePicker7.Font = sf
 
-                    TabControl1.Font = sf
+            TabControl1.Font = sf
 
-                End If
-                For Each T In TabControl1.TabPages
-                    T.Font = myFontDefault2
-                Next
+        End If
+        For Each T In TabControl1.TabPages
+            T.Font = myFontDefault2
+        Next
 
 
-                Try
-                    'CheckBoxList begins as CheckedListBox1.  Its font is only set as myFontDefault2 or any size type when the checkedlistbox is created, so 
-                    'this action, if set incorrectly, will change fonts and adjust DPI on the fly.
-                    GroupBox5.Controls.Add(CLB1)
+        Try
+            'CheckBoxList begins as CheckedListBox1.  Its font is only set as myFontDefault2 or any size type when the checkedlistbox is created, so 
+            'this action, if set incorrectly, will change fonts and adjust DPI on the fly.
+            GroupBox5.Controls.Add(CLB1)
 
-                    'CheckListBox has been established.  Now we will copy over the critical control properties such as Font.  Then we will hide CheckListBox1.  Then we will show CheckListBox2
-                    'This is the important code that does the swap forcing the new font size.
-                    CLB1.Left = CheckedListBox1.Left
-                    CLB1.Top = CheckedListBox1.Top
-                    CLB1.Font = CheckedListBox1.Font
-                    CLB1.Width = CheckedListBox1.Width
-                    CLB1.Height = CheckedListBox1.Height
+            'CheckListBox has been established.  Now we will copy over the critical control properties such as Font.  Then we will hide CheckListBox1.  Then we will show CheckListBox2
+            'This is the important code that does the swap forcing the new font size.
+            CLB1.Left = CheckedListBox1.Left
+            CLB1.Top = CheckedListBox1.Top
+            CLB1.Font = CheckedListBox1.Font
+            CLB1.Width = CheckedListBox1.Width
+            CLB1.Height = CheckedListBox1.Height
 
-                    'Scale the ItemHeight by the DPI Scale
-                    CLB1.ItemHeight = CLB1.ItemHeight * DPIScale
+            'Scale the ItemHeight by the DPI Scale
+            CLB1.ItemHeight = CLB1.ItemHeight * DPIScale
 
-                    'CheckBoxList will be always be swapped with ListBox of the same name since there is no listbox with CheckBoxes
-                    CheckedListBox1.Visible = False
-                    CLB1.Anchor = CheckedListBox1.Anchor
+            'CheckBoxList will be always be swapped with ListBox of the same name since there is no listbox with CheckBoxes
+            CheckedListBox1.Visible = False
+            CLB1.Anchor = CheckedListBox1.Anchor
 
-                    CLB1.Visible = True
+            CLB1.Visible = True
 
-                    'Add all target markets
-                    CLB1.Items.Add("USA")
-                    CLB1.Items.Add("Canada")
-                    CLB1.Items.Add("Mexico")
-                    CLB1.Items.Add("South America")
-                    CLB1.Items.Add("Europe")
-                    CLB1.Items.Add("Asia")
-                    CLB1.Items.Add("Australia")
+            'Add all target markets
+            CLB1.Items.Add("USA")
+            CLB1.Items.Add("Canada")
+            CLB1.Items.Add("Mexico")
+            CLB1.Items.Add("South America")
+            CLB1.Items.Add("Europe")
+            CLB1.Items.Add("Asia")
+            CLB1.Items.Add("Australia")
 
-                Catch ex5 As Exception
+        Catch ex5 As Exception
 
-                End Try
-            End Using
-        End Using
+        End Try
 
 
         EnableBoxes()

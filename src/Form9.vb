@@ -12,15 +12,14 @@ Public Class Form9
 
         Font = New Font("Microsoft Sans Serif", 8)
         Dim myFontHeight As Single = ComboBox1.Font.Height
-        Using NewFont As New Font(ComboBox1.Font.Name, myFontHeight)
-            If Not DPIScale = 1 Then
-                ComboBox1.Font = NewFont
-                TextBox1.Font = NewFont
-                TextBox2.Font = NewFont
-                TextBox3.Font = NewFont
-                TextBox4.Font = NewFont
-            End If
-        End Using
+        Dim NewFont As New Font(ComboBox1.Font.Name, myFontHeight)
+        If Not DPIScale = 1 Then
+            ComboBox1.Font = NewFont
+            TextBox1.Font = NewFont
+            TextBox2.Font = NewFont
+            TextBox3.Font = NewFont
+            TextBox4.Font = NewFont
+        End If
         CenterToScreen()
 
         ComboBox1.Items.Clear()
