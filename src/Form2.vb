@@ -24,7 +24,7 @@ Partial Public Class Form2
 
         FileName = "\Drafts\" & UserName & "-Draft" & ".DAT"
         If IEditMode = False Then
-            Using fstream As FileStream = New FileStream(PMPath & FileName, FileMode.OpenOrCreate)
+            Using fstream As FileStream = New FileStream(PMPath & FileName, FileMode.Create)
                 Dim bFormatter As New BinaryFormatter
                 'setup item for serialization
                 'create two-way binary serialization of the data, and write the actual file
@@ -40,7 +40,7 @@ Partial Public Class Form2
 
             'Serialize TProject and write it to the draft.dat file.
             Try
-                Using fstream As FileStream = New FileStream(PTTempDir & "\Draft.DAT", FileMode.OpenOrCreate)
+                Using fstream As FileStream = New FileStream(PTTempDir & "\Draft.DAT", FileMode.Create)
                     Dim bFormatter As New BinaryFormatter
                     'setup item for serialization
                     'create two-way binary serialization of the data, and write the actual file
