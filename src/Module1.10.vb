@@ -408,7 +408,7 @@ SkipThisShit:
                             strTempA = System.Text.Encoding.UTF8.GetString(bytData)
                             strTempB = strTempA.Substring(0, strTempA.Length - 1)
 
-                            strBuffer = strBuffer & strTempB
+                            strBuffer = strTempB
 
                             If InStr(strBuffer, CrLf) > 0 Then
                                 Exit While

@@ -151,7 +151,7 @@ Partial Public Module Module1
 
                             TotalMessage = System.Text.Encoding.UTF8.GetString(RecvData)
                             tempstring = TotalMessage.Substring(0, (TotalMessage.Length - 1))
-                            DecodeTemp = DecodeTemp & tempstring
+                            DecodeTemp = tempstring
 
                             If InStr(DecodeTemp, CrLf, CompareMethod.Binary) > 0 Then
                                 Exit Do
