@@ -66,13 +66,13 @@ Partial Public Class Form3
             ' Single-digit minutes are padded, so 5 becomes "05". Hours are not padded.
             If ThisMin.Length < 2 Then ThisMin = "0" & ThisMin
             Dim ThisTime As String
-            ' This is a 12-hour conversion: 13:07 becomes "1:07 PM" and 12:30 becomes "12:30 PM".
+            ' This is a 12-hour conversion: 13:07 becomes "1:07 PM", 12:30 "12:30 PM" and 0:05 "12:05 AM".
             If NewNow.Hour > 12 Then
                 ThisTime = CStr(NewNow.Hour - 12) & ":" & ThisMin & " PM"
             ElseIf NewNow.Hour = 12 Then
                 ThisTime = "12:" & ThisMin & " PM"
             Else
-                ThisTime = CStr(NewNow.Hour) & ":" & ThisMin & " AM"
+                ThisTime = CStr(If(NewNow.Hour = 0, 12, NewNow.Hour)) & ":" & ThisMin & " AM"
             End If
 
             ' Month and day are not zero-padded. The log line ends with CrLf so later entries
