@@ -127,6 +127,17 @@ Partial Class Form17
                 End If
             Else
                 MsgBox("Unable to assign task.  Please try again later." & CrLf & MQueryResult)
+                Project(PCurrent).TaskTotal -= 1
+                ReDim Preserve Project(PCurrent).TaskRequestFinish(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskNote(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskAssignedOn(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskDescription(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskAssignedTo(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskAssignedBy(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskActualFinish(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskHours(Project(PCurrent).TaskTotal)
+                ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
                 Exit Sub
             End If
 
