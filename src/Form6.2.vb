@@ -713,6 +713,7 @@ L0:
     End Sub
 
     Private Sub ListBox1_DoubleClick(sender As Object, e As EventArgs) Handles ListBox1.DoubleClick
+        If String.IsNullOrEmpty(Stringize(ListBox1.SelectedItem)) Then Exit Sub
         AddUser(Stringize(ListBox1.SelectedItem), 0)
         ' SaveMe marks the user list as edited. The ListBox2 click handler is then run for the new
         ' state.

@@ -413,6 +413,7 @@ Partial Public Class Form6
     End Sub
 
     Private Sub ListBox3_DoubleClick(sender As Object, e As EventArgs) Handles ListBox3.DoubleClick
+        If String.IsNullOrEmpty(Stringize(ListBox3.SelectedItem)) Then Exit Sub
         ' A visible ListBox6 means the project-type access panel is open, so a double-click adds
         ' the name there instead of to the meeting rooms. Member additions don't set SaveMe here;
         ' Button15 sets it when the panel closes.
