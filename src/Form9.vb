@@ -182,10 +182,10 @@ Public Class Form9
                     Result = Result.Substring(0, Result.Length - 1)
                 Else
                     ' Server was not active.
-                    If Not stream.CanRead And Not sslStream.CanRead Then
+                    If ((Not LoadBySSL) AndAlso Not stream.CanRead) OrElse ((LoadBySSL) AndAlso Not sslStream.CanRead) Then
                         Console.WriteLine("cannot not write data to this stream")
                     Else
-                        If Not stream.CanWrite And Not sslStream.CanWrite Then
+                        If ((Not LoadBySSL) AndAlso Not stream.CanWrite) OrElse ((LoadBySSL) AndAlso Not sslStream.CanWrite) Then
                             Console.WriteLine("cannot read data from this stream")
                         End If
                     End If

@@ -631,11 +631,11 @@ Partial Public Module Module1
 
                     Else
 
-                        If NetStream.CanRead = False And SecureStream.CanRead = False Then
+                        If (LoadBySSL = False AndAlso NetStream.CanRead = False) OrElse (LoadBySSL = True AndAlso SecureStream.CanRead = False) Then
                             Console.WriteLine("cannot not write data to this stream")
                         Else
 
-                            If NetStream.CanWrite = False And SecureStream.CanWrite = False Then
+                            If (LoadBySSL = False AndAlso NetStream.CanWrite = False) OrElse (LoadBySSL = True AndAlso SecureStream.CanWrite = False) Then
                                 Console.WriteLine("cannot read data from this stream")
                             End If
 

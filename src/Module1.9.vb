@@ -170,10 +170,10 @@ Public Module Module1
                     Result = MyResult.Substring(0, MyResult.Length - 1)
 
                 Else
-                    If (Not netStream.CanRead And Not nsSSLOnly.CanRead) Then
+                    If (Not LoadBySSL AndAlso Not netStream.CanRead) OrElse (LoadBySSL AndAlso Not nsSSLOnly.CanRead) Then
                         Console.WriteLine("cannot not write data to this stream")
                     Else
-                        If (Not netStream.CanWrite And Not nsSSLOnly.CanWrite) Then
+                        If (Not LoadBySSL AndAlso Not netStream.CanWrite) OrElse (LoadBySSL AndAlso Not nsSSLOnly.CanWrite) Then
                             Console.WriteLine("cannot read data from this stream")
                         End If
                     End If
@@ -342,10 +342,10 @@ Public Module Module1
                     If MyResult.StartsWith("-BUPKIS") Then MyResult = ""
                     Result = MyResult
                 Else
-                    If (Not netStream.CanRead And Not sslStream.CanRead) Then
+                    If (Not LoadBySSL AndAlso Not netStream.CanRead) OrElse (LoadBySSL AndAlso Not sslStream.CanRead) Then
                         Console.WriteLine("cannot not write data to this stream")
                     Else
-                        If (Not netStream.CanWrite And Not sslStream.CanWrite) Then
+                        If (Not LoadBySSL AndAlso Not netStream.CanWrite) OrElse (LoadBySSL AndAlso Not sslStream.CanWrite) Then
                             Console.WriteLine("cannot read data from this stream")
                         End If
                     End If
@@ -475,10 +475,10 @@ Public Module Module1
                     ' reply is a single piece and gives 0.
                     Result = (ReadCount - 1).ToString
                 Else
-                    If (Not netStream.CanRead And Not sslStream.CanRead) Then
+                    If (Not LoadBySSL AndAlso Not netStream.CanRead) OrElse (LoadBySSL AndAlso Not sslStream.CanRead) Then
                         Console.WriteLine("cannot not write data to this stream")
                     Else
-                        If (Not netStream.CanWrite And Not sslStream.CanWrite) Then
+                        If (Not LoadBySSL AndAlso Not netStream.CanWrite) OrElse (LoadBySSL AndAlso Not sslStream.CanWrite) Then
                             Console.WriteLine("cannot read data from this stream")
                         End If
                     End If
@@ -619,10 +619,10 @@ Public Module Module1
                     If Environment.UserName.ToUpper.Contains("JDOE") Or Environment.UserName.ToUpper.Contains("RROE") Then WriteLog(Now & ":  GetFileSize: Read=" & Encoding.UTF8.GetString(MyData) & " : " & byteCount & " : " & Bytesread, False)
                 Else
                     If Environment.UserName.ToUpper.Contains("JDOE") Or Environment.UserName.ToUpper.Contains("RROE") Then WriteLog(Now & ":  GetFileSize: Error CanRead", False)
-                    If (Not netStream.CanRead And Not sslStream.CanRead) Then
+                    If (Not LoadBySSL AndAlso Not netStream.CanRead) OrElse (LoadBySSL AndAlso Not sslStream.CanRead) Then
                         Console.WriteLine("cannot not write data to this stream")
                     Else
-                        If (Not netStream.CanWrite And Not sslStream.CanWrite) Then
+                        If (Not LoadBySSL AndAlso Not netStream.CanWrite) OrElse (LoadBySSL AndAlso Not sslStream.CanWrite) Then
                             Console.WriteLine("cannot read data from this stream")
                         End If
                     End If
