@@ -509,6 +509,8 @@ L0:
 
             If loc > 0 Then
                 u = usrs.Substring(0, loc - 1)
+            Else
+                u = usrs
             End If
 
             If String.IsNullOrWhiteSpace(u) = False Then
@@ -523,7 +525,7 @@ L0:
 
         Do Until String.IsNullOrEmpty(usrs) Or loc <= 0
             loc = InStr(usrs, "\")
-            If loc > 0 Then u = usrs.Substring(0, loc - 1)
+            If loc > 0 Then u = usrs.Substring(0, loc - 1) Else u = usrs
             If String.IsNullOrWhiteSpace(u) = False Then ListBox7.Items.Add(u)
             usrs = usrs.Substring(loc, usrs.Length - loc)
         Loop
@@ -534,7 +536,7 @@ L0:
 
         Do Until String.IsNullOrEmpty(usrs) Or loc <= 0
             loc = InStr(usrs, "\")
-            If loc > 0 Then u = usrs.Substring(0, loc - 1)
+            If loc > 0 Then u = usrs.Substring(0, loc - 1) Else u = usrs
             If String.IsNullOrWhiteSpace(u) = False Then ListBox8.Items.Add(u)
             usrs = usrs.Substring(loc, usrs.Length - loc)
         Loop
