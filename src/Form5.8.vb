@@ -377,6 +377,7 @@ Partial Public Class Form5
         ' Text that is empty after cleaning does nothing, with no message.
         If Not String.IsNullOrEmpty(Find300) Then
             Find300 = Find300.Trim.ToUpper
+            Dim found As Boolean = False
             For A = 0 To ListBox7.Items.Count - 1
                 ' The search matches anywhere in the stored item, including id, dates, user and
                 ' Chr(4) separators, case-insensitively.
@@ -384,10 +385,11 @@ Partial Public Class Form5
                     'Found
                     ListBox7.SelectedIndex = A
                     ListBox7.TopIndex = A
+                    found = True
                     If MsgBoxResult.No = MsgBox("Find next?", MsgBoxStyle.YesNo) Then Exit Sub
                 End If
             Next
-            MsgBox("Not found.")
+            If Not found Then MsgBox("Not found.")
         End If
     End Sub
 
