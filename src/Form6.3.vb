@@ -10,6 +10,7 @@ Partial Public Class Form6
                 AddUser(Stringize(ListBox1.SelectedItem), 0)
             Else
                 MsgBox("Please select or type a username to add before continuing.")
+                Exit Sub
             End If
         Else
             AddUser(UCase(Trim(TextBox2.Text)), 0)
@@ -438,6 +439,7 @@ Partial Public Class Form6
     Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         If String.IsNullOrWhiteSpace(TextBox5.Text) Then
             MsgBox("Please enter a new project type before continuing.")
+            Exit Sub
         Else
             AddUser(UCase(Trim(TextBox5.Text)), 2)
             TextBox5.Text = ""
