@@ -578,7 +578,7 @@ Partial Public Class Form6
             ' The group list is rebuilt from the list box, skipping blank entries, then the combo
             ' box is refreshed from it.
             OutsideGroupList = "\"
-            For Each x As String In ListBox6.Items
+            For Each x As String In ListBox9.Items
                 If Not String.IsNullOrWhiteSpace(x) Then
                     OutsideGroupList = OutsideGroupList & x & "\"
                 End If
