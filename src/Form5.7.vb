@@ -70,6 +70,7 @@ Partial Public Class Form5
                             ' Whole days from the requested finish to NewNow's date. The item
                             ' counts as overdue only from the day after that date: a request date
                             ' of yesterday gives 1, while today gives 0 and is not reported.
+                            OverDueDays = 0
                             OverDueDays = NewNow.Date.Subtract(CDate(AProject(i).TaskRequestFinish(j))).Days
 
                             If OverDueDays > 0 Then
