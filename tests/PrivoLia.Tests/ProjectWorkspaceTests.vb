@@ -323,7 +323,8 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Jobs 12, 19, 27: the list kept in Form11 (Dialog6), notes and attendees in Form4, minutes logged, saved and mailed;
+    ' Jobs 12, 19, 27: the list kept in Form11 (Dialog6), notes and attendees in Form4, minutes logged, saved and mailed
+    ' (the mail's HTML closes its headings and escapes the notes);
     ' the minutes of another meeting ended in the same minute (the clock held there) stay beside them.
     <Fact>
     Public Sub RecurringMeetingUsesTheListKeepsNotesAndSavesMinutes()
@@ -355,7 +356,7 @@ Public Class ProjectWorkspaceTests
             Assert.True(UI.WaitFor(Function() MyProject.Forms.Form4.Label1.Text.StartsWith("Notes for Project " & K)))
             UI.Run(Sub()
                        With MyProject.Forms.Form4
-                           .wpfRTFbox.Text = "Crane frame ordered"
+                           .wpfRTFbox.Text = "Crane frame ordered <2 wk & paid"
                            .TextBox1.Text = "JANE"
                            Raise(.TextBox1, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                            Assert.Equal({"JANE"}, .ListBox2.Items.Cast(Of String))
@@ -376,6 +377,8 @@ Public Class ProjectWorkspaceTests
             Assert.Equal("{\rtf1 Earlier minutes\par}", File.ReadAllText(Earlier))
             Assert.Contains("Crane frame ordered", Saved("Active", K).Log)
             Assert.Contains("To: JANE@", Mail("Subject: Weekly Meeting "))
+            Assert.Contains("ordered &lt;2 wk &amp; paid", Mail("Subject: Weekly Meeting "))
+            Assert.Contains("</b>", Mail("Subject: Weekly Meeting "))
             Assert.Contains("Meeting notes successfully emailed.", UI.Messages.Last)
         Finally
             UI.Run(Sub() MyProject.Forms.Form1.Timer1.Enabled = True)
@@ -426,7 +429,8 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 13: note to the team (Button34), sample/prototype/feedback requests (58/59/60), approve (5), reject (15), orders.
+    ' Job 13: note to the team (Button34), sample/prototype/feedback requests (58/59/60), approve (5), reject (15), orders;
+    ' none of them is offered once the project is on hold.
     <Fact>
     Public Sub NotesRequestsApprovalsAndPrototypeOrders()
         Dim N As String = SubmitProject("Requests winch", 1, Deliveries:=True)
@@ -472,6 +476,17 @@ Public Class ProjectWorkspaceTests
                 Assert.True(.SampleApproval = "ROOT" And .SampleActualDate <> "" And .PrototypeActualDate = "" And .Log.Contains("rejected the prototypes"))
             End With
             Assert.Contains("To: PETE@", Mail("Project " & N & " Prototypes Notice"))
+            OnDialog(Sub(F)
+                         Dim D As Dialog2 = F
+                         D.DateTimePicker1.Checked = True
+                         D.DateTimePicker1.Value = Today.AddDays(20)
+                         D.Button1.PerformClick()
+                         AddRecipient("")
+                     End Sub)
+            Decide(Function() F3.Button7, "Waiting on parts")
+            ReloadLists()
+            ShowProject(5, N)
+            UI.Run(Sub() Assert.False(F3.Button5.Enabled Or F3.Button14.Enabled Or F3.Button15.Enabled Or F3.Button25.Enabled))
         Finally
             CloseWorkspace()
         End Try
@@ -615,7 +630,8 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 28: Form12 reserves a type's list, saves a dragged order (used by Form3's sort), cancels, refuses a list in use.
+    ' Job 28: Form12 reserves a type's list, saves a dragged order (used by Form3's sort), cancels, ranks a project the
+    ' saved list leaves out after it, refuses a list in use.
     <Fact>
     Public Sub PriorityListIsReservedReorderedSavedAndCancelled()
         ProjectType("CRANES", True)
@@ -656,6 +672,9 @@ Public Class ProjectWorkspaceTests
             Prioritize(Function(F) F.Button2)
             Assert.Equal({"1.  " & E2 & ":  Priority gantry", "2.  " & E1 & ":  Priority jib"}, Listing)
             Assert.Equal(E2 & "/" & E1, File.ReadAllText(Store).Trim)
+            File.WriteAllText(Store, E1) ' a saved list without E2 ranks E2 after it
+            Prioritize(Function(F) F.Button2)
+            Assert.Equal({"1.  " & E1 & ":  Priority jib", "2.  " & E2 & ":  Priority gantry"}, Listing)
             UI.Run(Sub() GetDataGeneral("START_EDIT_PRIORITY CRANES" & ChrW(2) & "OTHER@DESK", 30))
             Prioritize(Nothing)
             Assert.Contains("being edited by OTHER@DESK", UI.Messages.Last)

@@ -481,7 +481,8 @@ Public Class StartAndSetupTests
     End Sub
 
     ' Rule: the send/receive helpers' answers: "False" when neither server takes the call, "" for the server's OK,
-    ' other replies unchanged, a note for an empty reply; GetDataGeneral gives Nothing when no server can be reached.
+    ' other replies unchanged, a note for an empty reply; GetDataGeneral gives Nothing when no server can be reached;
+    ' an uploaded file arrives whole.
     <Fact>
     Public Sub SendHelpersReportErrors()
         Dim Silent As New TcpListener(IPAddress.Loopback, 0)
@@ -515,6 +516,12 @@ Public Class StartAndSetupTests
                            CacheServerList = List
                            CacheServerPrimary = Primary
                        End Try
+                       For Each Size As Integer In {2, 8193} ' the last byte of such uploads went missing
+                           Dim Source As String = Path.Combine(Program.Temp, "upload.bin"), Target As String = DataFile("Upload" & Size & ".bin")
+                           File.WriteAllBytes(Source, Enumerable.Range(1, Size).Select(Function(i) CByte(i Mod 251)).ToArray)
+                           Assert.True(SendFileByIP(Source, Target, True))
+                           Assert.Equal(File.ReadAllBytes(Source), File.ReadAllBytes(Target))
+                       Next
                    End Sub)
         Finally
             Silent.Stop()
