@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Windows.Forms.Calendar
 Imports PrivoLia.My
 
-' Jobs 17, 18, 29, 30, 32, 33 and 34: the project plan in Form3 and Form17, its Gantt views
+' The project plan in Form3 and Form17, its Gantt views
 ' (Form3, Form14, Form15), templates (Form19) and the master calendar (Form18, Form20).
 <Collection("Program")>
 Public Class PlanTests
@@ -14,7 +14,7 @@ Public Class PlanTests
         Me.Program = Program
     End Sub
 
-    ' Jobs 17 and 32: plan rows added in Form17 (business-day dates; a dependent row starts the
+    ' Plan rows added in Form17 (business-day dates; a dependent row starts the
     ' business day after its predecessor ends), edited (the dependent row follows) and deleted
     ' with Form17's Delete (Form3's Timer13 and Delete button).
     <Fact>
@@ -44,7 +44,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Jobs 17 and 32: rows moved up, copied and pasted at the end, cut and pasted at the top, and
+    ' Rows moved up, copied and pasted at the end, cut and pasted at the top, and
     ' several rows edited at once (only the field the user changed is marked).
     <Fact>
     Public Sub PlanRowsAreMovedCopiedAndMultiEdited()
@@ -91,7 +91,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Job 17: the Gantt view - tooltip and double-click on a bar, zoom, save as image.
+    ' The Gantt view - tooltip and double-click on a bar, zoom, save as image.
     <Fact>
     Public Sub GanttViewShowsEditsZoomsAndSavesTheChart()
         Dim Num As String = ActiveProject()
@@ -119,7 +119,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Job 17: completed rows hidden on request; the plan exported to Excel.
+    ' Completed rows hidden on request; the plan exported to Excel.
     <Fact>
     Public Sub CompletedRowsHideAndThePlanGoesToExcel()
         Dim Num As String = ActiveProject()
@@ -138,7 +138,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Jobs 17 and 32: a task added to a phase from the plan's menu is assigned (UPDATE_TASK, and
+    ' A task added to a phase from the plan's menu is assigned (UPDATE_TASK, and
     ' SEND_TASK to the server's Outbox); its assignee completes it and the task list shows it
     ' completed; it is reopened.
     <Fact>
@@ -204,7 +204,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Job 18: an in-grid rename of a plan row (Timer14 saves it) with the "save or cancel" overlay
+    ' An in-grid rename of a plan row (Timer14 saves it) with the "save or cancel" overlay
     ' over the project list (Timer11); a second edit cancelled with a double-click on the overlay.
     <Fact>
     Public Sub InGridEditsSaveOrCancelBehindTheOverlay()
@@ -233,7 +233,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Job 18: Timer4 answers "are you there" (removes the AYT marker) and hands the open project
+    ' Timer4 answers "are you there" (removes the AYT marker) and hands the open project
     ' back to an administrator (saves it, removes the OPEN lock).
     <Fact>
     Public Sub OpenProjectIsHandedBackToAnAdministrator()
@@ -257,7 +257,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Jobs 17 and 34: the plan saved as a template (Form19), edited (rows added, deleted and
+    ' The plan saved as a template (Form19), edited (rows added, deleted and
     ' moved, a circular dependency found, reverted, renumbered, guidance) and saved again, then
     ' deleted.
     <Fact>
@@ -322,7 +322,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Job 33: the master calendar in month and week views, moving between them; an entry added on
+    ' The master calendar in month and week views, moving between them; an entry added on
     ' a day with Form20 (MANAGE_CALENDAR ADD), edited (EDIT) and deleted (DELETE).
     <Fact>
     Public Sub MasterCalendarEntriesAreAddedEditedAndDeleted()
@@ -392,7 +392,7 @@ Public Class PlanTests
         CloseForm3()
     End Sub
 
-    ' Job 29: Form14, opened with My Items' Gantt button, charts the active projects;
+    ' Form14, opened with My Items' Gantt button, charts the active projects;
     ' tooltip, zoom, legend, image.
     <Fact>
     Public Sub ActiveProjectsGanttChartZoomsAndSaves()
@@ -423,7 +423,7 @@ Public Class PlanTests
         Assert.True(IsJpeg(Image))
     End Sub
 
-    ' Job 30: Form15 (from the dashboard) lists Form3's projects and charts them; font size,
+    ' Form15 (from the dashboard) lists Form3's projects and charts them; font size,
     ' zoom and image. (It lists nothing while the list holds a single project.)
     <Fact>
     Public Sub ProjectViewListsChartsAndSaves()

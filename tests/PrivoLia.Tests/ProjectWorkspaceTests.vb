@@ -26,7 +26,7 @@ Public Class ProjectWorkspaceTests
         Return Day.Month & "/" & Day.Day & "/" & Day.Year
     End Function
 
-    ' Job 10: lists and tiers choose what is listed; a selected row loads, its summary styled; go to a project by number (TextBox125 and
+    ' Lists and tiers choose what is listed; a selected row loads, its summary styled; go to a project by number (TextBox125 and
     ' Go or Enter), one no list holds refused; window size kept.
     <Fact>
     Public Sub ListsTiersSelectionGoToAndWindowSize()
@@ -75,7 +75,7 @@ Public Class ProjectWorkspaceTests
         CloseWorkspace()
     End Sub
 
-    ' Job 25: Form8's Apply filters the list, Save Permanent also saves it locally, Cancel keeps it, Clear empties it.
+    ' Form8's Apply filters the list, Save Permanent also saves it locally, Cancel keeps it, Clear empties it.
     <Fact>
     Public Sub FilterAppliesSavesCancelsAndClears()
         Dim R As String = SubmitProject("Filter zinc", 1), S As String = SubmitProject("Filter tin", 1)
@@ -103,7 +103,7 @@ Public Class ProjectWorkspaceTests
         Assert.Equal("False", GetSetting("PrivoLia", "Default Settings", "FilterByTitle", ""))
     End Sub
 
-    ' Job 11: approve (tier 3 with no attachments yet: its scope of work added in Dialog7), hold (Dialog2), change the
+    ' Approve (tier 3 with no attachments yet: its scope of work added in Dialog7), hold (Dialog2), change the
     ' reminder, resume, complete, reactivate, return to Pending, reject.
     <Fact>
     Public Sub StatusWorkflowMovesTheProjectAndMailsTheTeam()
@@ -199,7 +199,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 12: meetings held (Button21/23), cancelled (108), edited (33); invitations to the team member clicked (ListBox4) sent (22) after
+    ' Meetings held (Button21/23), cancelled (108), edited (33); invitations to the team member clicked (ListBox4) sent (22) after
     ' free/busy (61, Dialog1, Dialog10) or straight away, kept as scheduled meetings that 33 starts; the panel's buttons in reach at any size.
     <Fact>
     Public Sub ProjectMeetingsAreHeldEditedAndScheduled()
@@ -323,7 +323,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Jobs 12, 19, 27: the list kept in Form11 (Dialog6), notes and attendees in Form4, minutes logged, saved and mailed
+    ' The list kept in Form11 (Dialog6), notes and attendees in Form4, minutes logged, saved and mailed
     ' (the mail's HTML closes its headings and escapes the notes);
     ' the minutes of another meeting ended in the same minute (the clock held there) stay beside them.
     <Fact>
@@ -386,7 +386,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Jobs 13, 14, 35: folder and file added (Button86/17, Dialog4), list rebuilt (47), scope of work named (57, Dialog7).
+    ' Folder and file added (Button86/17, Dialog4), list rebuilt (47), scope of work named (57, Dialog7).
     <Fact>
     Public Sub AttachmentsAreAddedRebuiltAndNamedScopeOfWork()
         Dim A As String = SubmitProject("Attached bracket", 1), Progress As String = ""
@@ -429,7 +429,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 13: note to the team (Button34), sample/prototype/feedback requests (58/59/60), approve (5), reject (15), orders;
+    ' Note to the team (Button34), sample/prototype/feedback requests (58/59/60), approve (5), reject (15), orders;
     ' none of them is offered once the project is on hold.
     <Fact>
     Public Sub NotesRequestsApprovalsAndPrototypeOrders()
@@ -492,7 +492,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 15: assignments (12/13), description (87/109), type and priority (104/105), requested date (79, Dialog8), validation (what the server refuses stays unsaved).
+    ' Assignments (12/13), description (87/109), type and priority (104/105), requested date (79, Dialog8), validation (what the server refuses stays unsaved).
     <Fact>
     Public Sub DefinitionAssignmentsDateAndValidationAreEdited()
         Dim D As String = SubmitProject("Definition lever", 1), NewDate As Date = Today.AddDays(90)
@@ -581,7 +581,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 16: every journal and memo saved by its button, a memo edit cancelled, pricing saved and cancelled, page click.
+    ' Every journal and memo saved by its button, a memo edit cancelled, pricing saved and cancelled, page click.
     <Fact>
     Public Sub JournalsMemosAndPricingAreSavedAndCancelled()
         Dim J As String = SubmitProject("Journal hinge", 1)
@@ -630,7 +630,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Job 28: Form12 reserves a type's list, saves a dragged order (used by Form3's sort), cancels, ranks a project the
+    ' Form12 reserves a type's list, saves a dragged order (used by Form3's sort), cancels, ranks a project the
     ' saved list leaves out after it, refuses a list in use.
     <Fact>
     Public Sub PriorityListIsReservedReorderedSavedAndCancelled()

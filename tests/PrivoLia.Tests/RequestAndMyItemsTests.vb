@@ -3,7 +3,7 @@ Imports PrivoLia.My
 
 Namespace Requests
 
-' Jobs 6 to 9: the new project request and the project definition (Form2).
+' The new project request and the project definition (Form2).
 <Collection("Program")>
 Public Class RequestTests
     Inherits RequestTestBase
@@ -12,7 +12,7 @@ Public Class RequestTests
         MyBase.New(Program)
     End Sub
 
-    ' Job 6: a filled-in request goes to Pending on the server with its fields, its other requestor
+    ' A filled-in request goes to Pending on the server with its fields, its other requestor
     ' is mailed, and the reloaded lists hold it.
     <Fact>
     Public Sub NewRequestIsSubmittedToPending()
@@ -41,7 +41,7 @@ Public Class RequestTests
         UI.Run(Sub() Assert.Contains(PProject, Function(Q) Q.Number = CStr(Number) And Q.Title = "Bracket redesign"))
     End Sub
 
-    ' Job 7: the definition opened from Form3 (Button16) is changed and sent (UPDATE_PRJDEF).
+    ' The definition opened from Form3 (Button16) is changed and sent (UPDATE_PRJDEF).
     <Fact>
     Public Sub DefinitionChangeFromForm3ReachesTheServer()
         Dim Item As ProjectType = NewProject("Hinge cover", 40)
@@ -69,7 +69,7 @@ Public Class RequestTests
         End Try
     End Sub
 
-    ' Job 8: a draft is saved on the server, offered and loaded when the form opens again, and
+    ' A draft is saved on the server, offered and loaded when the form opens again, and
     ' deleted from Setup (DELETE_DRAFT).
     <Fact>
     Public Sub DraftIsSavedReloadedAndDeleted()
@@ -98,7 +98,7 @@ Public Class RequestTests
         Assert.Contains(UI.Messages, Function(M) M.Contains("Your saved draft has been deleted."))
     End Sub
 
-    ' Job 9: additional requestors are removed one by one or all at once; the number boxes take
+    ' Additional requestors are removed one by one or all at once; the number boxes take
     ' digits and one point, drop the separators while edited and show them again after.
     <Fact>
     Public Sub RequestorListAndNumberBoxes()
@@ -140,7 +140,7 @@ Public Class RequestTests
     End Sub
 End Class
 
-' Jobs 20, 21 and 31: My Items (Form5), kept alive hidden after the start, and the dashboard.
+' My Items (Form5), kept alive hidden after the start, and the dashboard.
 <Collection("Program")>
 Public Class MyItemsTests
     Inherits RequestTestBase
@@ -203,7 +203,7 @@ Public Class MyItemsTests
         End Get
     End Property
 
-    ' Job 20: the user's projects with the next step, the open tasks (overdue in red), a refresh that
+    ' The user's projects with the next step, the open tasks (overdue in red), a refresh that
     ' picks up a new task, and going to a project from the project list (ListBox3).
     <Fact>
     Public Sub MyProjectsTasksRefreshAndGoTo()
@@ -229,7 +229,7 @@ Public Class MyItemsTests
         UI.Run(Sub() MyProject.Forms.Form3.Close())
     End Sub
 
-    ' Jobs 20 and 9: a task's project opens read-only in Form2 (the one of the task chosen), whose
+    ' A task's project opens read-only in Form2 (the one of the task chosen), whose
     ' Button7 goes to it in Form3; clicking a task shows its hours.
     <Fact>
     Public Sub TaskOpensReadOnlyAndGoesToProject()
@@ -252,7 +252,7 @@ Public Class MyItemsTests
         UI.Run(Sub() MyProject.Forms.Form3.Close())
     End Sub
 
-    ' Job 21: a person's overdue items are listed and mailed to them with the administrator's note;
+    ' A person's overdue items are listed and mailed to them with the administrator's note;
     ' the workload counts each person's projects by tier.
     <Fact>
     Public Sub OverdueItemsAreMailedAndWorkloadCounted()
@@ -276,7 +276,7 @@ Public Class MyItemsTests
         Assert.Contains("Task #1 Overdue by 3 days.", Sent)
     End Sub
 
-    ' Job 21: the project search report lists what matches and draws its Gantt chart.
+    ' The project search report lists what matches and draws its Gantt chart.
     <Fact>
     Public Sub SearchReportWithGantt()
         UI.Run(Sub()
@@ -293,7 +293,7 @@ Public Class MyItemsTests
                End Sub)
     End Sub
 
-    ' Job 21: the requested-date change report and its Excel export (the workbook file).
+    ' The requested-date change report and its Excel export (the workbook file).
     <Fact>
     Public Sub DateChangeReportGoesToExcel()
         Dim Since As Date = Now
@@ -312,7 +312,7 @@ Public Class MyItemsTests
         Next
     End Sub
 
-    ' Job 21: the affected parts of the active projects, saved as a file and mailed.
+    ' The affected parts of the active projects, saved as a file and mailed.
     <Fact>
     Public Sub AffectedPartsAreListedSavedAndMailed()
         Dim Since As Date = Now, Saved As String = Path.Combine(Program.Temp, "parts.rtf")
@@ -331,7 +331,7 @@ Public Class MyItemsTests
         Assert.Contains("PN-100 -- from Project " & A1, Sent)
     End Sub
 
-    ' Job 21: meeting minutes from the server's Meetings folder are shown, saved and mailed as HTML.
+    ' Meeting minutes from the server's Meetings folder are shown, saved and mailed as HTML.
     <Fact>
     Public Sub MeetingMinutesAreShownSavedAndMailed()
         Dim Since As Date = Now, Saved As String = Path.Combine(Program.Temp, "minutes.rtf")
@@ -349,7 +349,7 @@ Public Class MyItemsTests
         Assert.Matches("Minutes of the .*design.* review", Sent)
     End Sub
 
-    ' Job 21: news items are added, edited and deleted on the server (ADD_NEWS) and listed.
+    ' News items are added, edited and deleted on the server (ADD_NEWS) and listed.
     <Fact>
     Public Sub NewsIsAddedEditedAndDeleted()
         Dim News As String = Path.Combine(Program.Data, "News.txt")
@@ -382,7 +382,7 @@ Public Class MyItemsTests
         Assert.Empty(Stored())
     End Sub
 
-    ' Job 21: who is logged on, and the submission statistics of one requestor (headings styled).
+    ' Who is logged on, and the submission statistics of one requestor (headings styled).
     <Fact>
     Public Sub LoggedOnUsersAndSubmissionStatistics()
         UI.Run(Sub()
@@ -401,7 +401,7 @@ Public Class MyItemsTests
                End Sub)
     End Sub
 
-    ' Job 21: the part watch list is saved when My Items closes and loads back line by line (as a
+    ' The part watch list is saved when My Items closes and loads back line by line (as a
     ' restart loads it), and parts found in active projects are listed at the next refresh.
     <Fact>
     Public Sub PartWatchListIsSavedAndSearched()
@@ -419,7 +419,7 @@ Public Class MyItemsTests
                End Sub)
     End Sub
 
-    ' Job 21: an administrator locks everyone else out with a message (AdminLockout.txt and
+    ' An administrator locks everyone else out with a message (AdminLockout.txt and
     ' AdminMessage.txt on the server) and lifts it again.
     <Fact>
     Public Sub AdminLockoutAndMessage()
@@ -449,7 +449,7 @@ Public Class MyItemsTests
                End Sub)
     End Sub
 
-    ' Job 31: the dashboard lists the open tasks; an employee's tasks and hours open in Form23.
+    ' The dashboard lists the open tasks; an employee's tasks and hours open in Form23.
     <Fact>
     Public Sub DashboardShowsAnEmployeesTasks()
         UI.Run(Sub() MyProject.Forms.Form1.DashboardToolStripMenuItem.PerformClick())
@@ -468,7 +468,7 @@ Public Class MyItemsTests
                End Sub)
     End Sub
 
-    ' Job 21 rules: each criterion of the search report narrows it as its label says; a search
+    ' Rules: each criterion of the search report narrows it as its label says; a search
     ' without a project type, or with journal areas but no term, is refused.
     <Fact>
     Public Sub SearchCriteriaNarrowTheReport()

@@ -87,7 +87,7 @@ Public Class StartAndSetupTests
         Return Application.OpenForms.OfType(Of PopUpMessage).FirstOrDefault(Function(P) P.RichTextBox1.Text.Contains(Key))
     End Function
 
-    ' Job 2: Form1's buttons open New (Form2), View/Edit (Form3), My Items (Form5) and, from the tray menu, Setup (Form6).
+    ' Form1's buttons open New (Form2), View/Edit (Form3), My Items (Form5) and, from the tray menu, Setup (Form6).
     <Fact>
     Public Sub ButtonsOpenTheirForms()
         Dim F1 As Form1 = Nothing
@@ -116,7 +116,7 @@ Public Class StartAndSetupTests
         UI.Run(Sub() Assert.True(F1.Enabled))
     End Sub
 
-    ' Job 2: Help fetches the user guide from the server into the temp folder; Exit rests on Log_Off, which removes
+    ' Help fetches the user guide from the server into the temp folder; Exit rests on Log_Off, which removes
     ' the server's Logon file that Log_On made.
     <Fact>
     Public Sub HelpFetchesTheGuideAndLogOffEndsTheSession()
@@ -133,7 +133,7 @@ Public Class StartAndSetupTests
         Assert.Single(Directory.GetFiles(DataFile("Logon")))
     End Sub
 
-    ' Jobs 3 and 36: an administrator's message becomes Form5's notice (OutMessage), which Form1's timer shows in a
+    ' An administrator's message becomes Form5's notice (OutMessage), which Form1's timer shows in a
     ' PopUpMessage with a countdown in the corner; OK closes it. A click on a "click here" notice opens the place Form5
     ' names (POutLocation): View/Edit on the Hold list, My Items on the Watch List tab.
     <Fact>
@@ -178,7 +178,7 @@ Public Class StartAndSetupTests
         End Try
     End Sub
 
-    ' Job 36: the splash shows the program's title and version and hides once the start has finished.
+    ' The splash shows the program's title and version and hides once the start has finished.
     <Fact>
     Public Sub SplashShowsTitleAndVersionThenHides()
         Dim Splash As SplashScreen1 = Nothing
@@ -193,7 +193,7 @@ Public Class StartAndSetupTests
         UI.Run(Sub() Splash.Dispose())
     End Sub
 
-    ' Job 4: another client submits a project through this one (SUBMIT_PROJECT_INTERACTIVE, GET_PROJECT_RESULT) and
+    ' Another client submits a project through this one (SUBMIT_PROJECT_INTERACTIVE, GET_PROJECT_RESULT) and
     ' then sends it there (GOTOPROJECT).
     <Fact>
     Public Sub ListenerSubmitsAndGoesToProjects()
@@ -247,7 +247,7 @@ Public Class StartAndSetupTests
         "ZDJ5GatIVh8UVykGFBtAql6BfPFanhzzPrJf8pdJDfW1wxVDUq4N/JhpB76vWGF9oxJTAjBgkqhkiG9w0BCRUxFgQU2U7SZO0i6QDBZlZaSv2IXR2T4xAwMTAhMAkGBSsOAwIaBQAEFH1HD0xuo2OV6/418JY4hpZOXT71BAjF" &
         "xXnZQdbpXQICCAA="
 
-    ' Job 5: remote sign-in goes over TLS only, and the certificate pin refuses this machine's server: the user is
+    ' Remote sign-in goes over TLS only, and the certificate pin refuses this machine's server: the user is
     ' warned once, nothing is sent and nobody is signed in.
     <Fact>
     Public Sub SignInRefusesAServerWithAnotherCertificate()
@@ -303,7 +303,7 @@ Public Class StartAndSetupTests
         End Try
     End Sub
 
-    ' Job 22: Setup's local settings (data folder, domain, user name, display mode) are kept in the local settings
+    ' Setup's local settings (data folder, domain, user name, display mode) are kept in the local settings
     ' store; the data folder chosen (Button1) reloads the project lists, and My Items' refresh then lists its projects.
     <Fact>
     Public Sub SetupSavesLocalSettings()
@@ -343,7 +343,7 @@ Public Class StartAndSetupTests
         End Try
     End Sub
 
-    ' Job 23: Setup's user, outside group, room, project type, access list and email/lockout changes go to the
+    ' Setup's user, outside group, room, project type, access list and email/lockout changes go to the
     ' server (UPDATE_SETTINGS) and come back through LoadSettings; with non-users locked out, one is refused.
     <Fact>
     Public Sub SetupChangesTheSharedSettings()
@@ -528,7 +528,7 @@ Public Class StartAndSetupTests
         End Try
     End Sub
 
-    ' Job 24: Form7's poll brings a new project into the cache and drops a deleted one, and picks up the
+    ' Form7's poll brings a new project into the cache and drops a deleted one, and picks up the
     ' administrator's lockout and message; during the lockout a new project is refused.
     <Fact>
     Public Sub CachePollFollowsTheServer()
@@ -589,7 +589,7 @@ Public Class StartAndSetupTests
         End Using
     End Function
 
-    ' Job 26: Form9 (My Items' server management) shows a server's status, sends it new settings and restarts it;
+    ' Form9 (My Items' server management) shows a server's status, sends it new settings and restarts it;
     ' only system administrators may change or restart a server.
     <Fact>
     Public Sub ServerManagement()

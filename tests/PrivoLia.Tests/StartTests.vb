@@ -8,7 +8,7 @@ Public Class StartTests
         Me.Program = Program
     End Sub
 
-    ' Job 1: the start loads the shared settings, signs the user on at the server and loads the lists.
+    ' The start loads the shared settings, signs the user on at the server and loads the lists.
     <Fact>
     Public Sub StartSignsOnAndLoadsTheSettings()
         Assert.True(IsAdmin)
