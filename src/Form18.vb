@@ -41,7 +41,7 @@ Public Class Form18
 
                     CItems.Add(CI)
 
-                Case 3
+                Case CalendarItemType.GeneralOverride
 
                     ItemColor = Color.LightGreen
 
@@ -68,9 +68,8 @@ Public Class Form18
                         DTStart = CCDate(CL.StartDate.Month & "/" & CL.StartDate.Day & "/" & CalYear).AddHours(8)
                         DTEnd = CCDate(CL.EndDate.Month & "/" & CL.EndDate.Day & "/" & CalYear).AddHours(17)
 
-                        ' DayOfWeek 6 is Saturday and 0 is Sunday, here and in the checks below.
-                        If DTStart.DayOfWeek = 6 Then
-                            If DTEnd.DayOfWeek = 6 Then
+                        If DTStart.DayOfWeek = DayOfWeek.Saturday Then
+                            If DTEnd.DayOfWeek = DayOfWeek.Saturday Then
                                 ' If a single date and it's a Saturday, it gets moved to the Friday before (recur starts on Monday)
                                 DTStart = DTStart.AddDays(-1)
                                 ' Adding 9 hours to an 08:00 start gives 17:00 on the same Friday.
@@ -85,21 +84,21 @@ Public Class Form18
                                 DTEnd = DTStart.AddDays((CL.EndDate - CL.StartDate).TotalDays + 2).AddHours(9)
                             End If
                         Else
-                            If DTStart.DayOfWeek = 0 Then
+                            If DTStart.DayOfWeek = DayOfWeek.Sunday Then
                                 DTStart = DTStart.AddDays(1)
                                 DTEnd = DTEnd.AddDays(1)
                             Else
-                                If CL.ItemType = 21 And DTStart.DayOfWeek = 2 And Not (DTEnd.Month = 12 And DTEnd.Day = 25) Then
+                                If CL.ItemType = 21 And DTStart.DayOfWeek = DayOfWeek.Tuesday And Not (DTEnd.Month = 12 And DTEnd.Day = 25) Then
                                     ' For Christmas, if the day off is on a Tuesday (Dec 25, 2012), move the Monday before as a day off, except if it's actually December 25
                                     DTStart = DTStart.AddDays(-1)
                                     DTEnd = DTEnd.AddDays(-1)
                                 Else
-                                    If CL.ItemType = 21 And DTEnd.DayOfWeek = 4 Then
+                                    If CL.ItemType = 21 And DTEnd.DayOfWeek = DayOfWeek.Thursday Then
                                         ' For Christmas, if the day off ends on a Thursday, move it forward one day
                                         DTStart = DTStart.AddDays(1)
                                         DTEnd = DTEnd.AddDays(1)
                                     Else
-                                        If DTEnd.DayOfWeek = 6 Then
+                                        If DTEnd.DayOfWeek = DayOfWeek.Saturday Then
                                             ' If an end date is on a Saturday, move it back to the Friday before (recur ends on Friday)
                                             DTStart = DTStart.AddDays(-1)
                                             DTEnd = DTEnd.AddDays(-1)
@@ -235,11 +234,11 @@ Public Class Form18
         ' The range is widened to whole Sunday-to-Saturday weeks to cover the leading and trailing
         ' days of the month grid. Month view keeps only items that lie fully inside this range,
         ' while week view keeps any item that overlaps the view.
-        Do Until DS.DayOfWeek = 0
+        Do Until DS.DayOfWeek = DayOfWeek.Sunday
             DS = DS.AddDays(-1)
         Loop
 
-        Do Until DE.DayOfWeek = 6
+        Do Until DE.DayOfWeek = DayOfWeek.Saturday
             DE = DE.AddDays(1)
         Loop
 
@@ -344,7 +343,7 @@ Public Class Form18
         End Try
 
         ' Weeks run from Sunday to Saturday.
-        Do Until DTStart.DayOfWeek = 0
+        Do Until DTStart.DayOfWeek = DayOfWeek.Sunday
             DTStart = DTStart.AddDays(-1)
         Loop
 
