@@ -7,7 +7,7 @@ Public Class Form12
     Private InGFT As Boolean = False
 
     Private Sub Form12_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim ListBox1FontName As String = ListBox1.Font.Name.ToString
+        Dim ListBox1FontName As String = ListBox1.Font.Name
         ' Scale the 10 pt base size, e.g. DPIScale 1.5 gives 15 pt.
         Dim ListBox1FontSize As Integer = CInt(10 * DPIScale)
         If DPIScale > 1 Then ListBox1.Font = New Font(ListBox1FontName, ListBox1FontSize, FontStyle.Regular)

@@ -278,7 +278,7 @@ Public Class Form14
             Try
                 ' Each zoom-in step grows the width by 10% less 20 pixels, so 764 becomes 820. A
                 ' failed resize is ignored.
-                GanttChart1.Width = ((GanttChart1.Width - 0) * 1.1) - 20
+                GanttChart1.Width = (GanttChart1.Width * 1.1) - 20
             Catch ex As Exception
 
             End Try
@@ -294,7 +294,7 @@ Public Class Form14
         If Me.Width > 0 Then
             ' Zooming out shrinks by 10% and 20 pixels. Once the chart is no wider than the form,
             ' it snaps back to the layout set by DisplayGanttChart.
-            GanttChart1.Width = ((GanttChart1.Width - 0) / 1.1) - 20
+            GanttChart1.Width = (GanttChart1.Width / 1.1) - 20
             If GanttChart1.Width <= Me.Width Then
                 GanttChart1.Width = Me.Width - 20
                 GanttChart1.Left = 10

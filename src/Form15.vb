@@ -668,7 +668,7 @@ Public Class Form15
             Try
                 ' Width becomes width * 1.1 - 40, so 940 becomes 994. At 400 px or less this does
                 ' not grow the chart, because 400 * 1.1 - 40 = 400.
-                GanttChart1.Width = ((GanttChart1.Width - 0) * Multiplier) - 40
+                GanttChart1.Width = (GanttChart1.Width * Multiplier) - 40
             Catch ex As Exception
 
             End Try
@@ -684,7 +684,7 @@ Public Class Form15
         If Me.Width > 0 Then
             ' Width becomes width / 1.1 - 40, so 1100 becomes 960. Once the result is no wider
             ' than the form, the chart snaps back to Me.Width - 40 at Left 10.
-            GanttChart1.Width = ((GanttChart1.Width - 0) / Multiplier) - 40
+            GanttChart1.Width = (GanttChart1.Width / Multiplier) - 40
             If GanttChart1.Width > Me.Width Then
                 'OK
             Else

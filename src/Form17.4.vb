@@ -17,7 +17,7 @@ Partial Class Form17
             ErrorString += "The Item Description cannot be blank." & CrLf
         If String.IsNullOrWhiteSpace(ComboBox2.Text) Then _
             ErrorString += "The Item Category must be selected." & CrLf
-        If (CCDate(DateIze(DateTimePicker3.Value)) - CCDate(DateIze(DateTimePicker2.Value))).TotalDays < 0 Then _
+        If (DateTimePicker3.Value.Date - DateTimePicker2.Value.Date).TotalDays < 0 Then _
             ErrorString += "The end date can't be before the start date." & CrLf
 
         If Not CloseAfterSave And Not String.IsNullOrWhiteSpace(ErrorString) Then

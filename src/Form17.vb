@@ -352,7 +352,7 @@ Partial Public Class Form17
             End If
         End If
         If CCDbl(TextBox14.Text) <= 0 Then ErrorMessage &= "Estimated hours required for the task was not entered." & CrLf
-        If DateTimePicker4.Visible AndAlso CCDate(DateIze(DateTimePicker1.Value)).Subtract(CCDate(DateIze(DateTimePicker4.Value))).TotalDays < 0 Then ErrorMessage &= "The start date cannot be after the finish date." & CrLf
+        If DateTimePicker4.Visible AndAlso DateTimePicker1.Value.Date.Subtract(DateTimePicker4.Value.Date).TotalDays < 0 Then ErrorMessage &= "The start date cannot be after the finish date." & CrLf
         If TextBox6.Text.Trim.Replace(CrLf, "").Length < 5 Then ErrorMessage &= "The task request must be at least 5 characters long." & CrLf
         If Not String.IsNullOrEmpty(ErrorMessage) Then
             MsgBox("The following errors must be corrected before proceeding:" & CrLf & CrLf & ErrorMessage)

@@ -363,7 +363,7 @@ Partial Public Class Form2
 
         ComboBox5.Items.Clear()
         Dim vpvalue As String
-        Dim vp() As String = ProgramTypes.Split(CType("\", Char))
+        Dim vp() As String = ProgramTypes.Split("\"c)
         For Each vpvalue In vp
             If Not String.IsNullOrWhiteSpace(vpvalue) Then
                 ComboBox5.Items.Add(vpvalue)
@@ -372,7 +372,7 @@ Partial Public Class Form2
 
         ComboBox6.Items.Clear()
         Dim v As String
-        Dim var() As String = Initiatives.Split(New [Char]() {CType("\", [Char])})
+        Dim var() As String = Initiatives.Split("\"c)
         For Each v In var
             If Not String.IsNullOrWhiteSpace(v) Then
                 ComboBox6.Items.Add(v)
@@ -398,7 +398,7 @@ Partial Public Class Form2
         Else
             Try
                 Dim vpvalue1 As String
-                Dim vp1() As String = StringSafe(TProject.TargetMarkets).Split(CType("/", Char))
+                Dim vp1() As String = StringSafe(TProject.TargetMarkets).Split("/"c)
                 For Each vpvalue1 In vp1
                     'SubmitFormData() assembles the list as "/" deliminated and sets the topic as "TargetMarkets"
                     'LoadProjectData reconstructs the list as a "/" deliminated string and calls it "TargetMarkets"

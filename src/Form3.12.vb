@@ -41,7 +41,7 @@ Partial Public Class Form3
             TextBox1.Focus()
             Exit Sub
         End If
-        If UserName <> "JDOE" Or 0 Then
+        If UserName <> "JDOE" Then
             MsgBox("This functionality is still in testing, and cannot be used until testing is completed.")
             Exit Sub
         End If

@@ -279,7 +279,7 @@ Partial Public Class Form3
                     Dim FoundNodes() As TreeNode
                     FoundNodes = TreeView1.Nodes.Find("", True)
                     For Each ActNode In FoundNodes
-                        If ActNode.Text.ToString.Trim.ToUpper = NowFile.Trim.ToUpper Then
+                        If ActNode.Text.Trim.ToUpper = NowFile.Trim.ToUpper Then
                             ActNode.BackColor = Color.Yellow
                             If FoundNode Is Nothing Then FoundNode = ActNode
                             NowCount += 1

@@ -154,11 +154,11 @@ Partial Public Class Form3
 
         End Try
 
-        Dim MyFontNT As String = TabControl1.Font.Name.ToString
+        Dim MyFontNT As String = TabControl1.Font.Name
         ' Assigning to an Integer rounds to the nearest integer, with ties going to the even
         ' number. For example, a DPIScale of 1.5 gives 12.375, which becomes 12.
         Dim MyFontS As Integer = (8.25) * DPIScale
-        Dim MyFontNB As String = ListBox1A.Font.Name.ToString
+        Dim MyFontNB As String = ListBox1A.Font.Name
         ' With a DPIScale of 1.25, 10 * 1.25 = 12.5 rounds to 12, not 13.
         Dim MyFontSB As Integer = (10) * DPIScale
 
@@ -172,8 +172,8 @@ Partial Public Class Form3
             myFont2 = New Font(myFontDefault, FontStyle.Italic)
             myFont3 = New Font(myFontDefault, FontStyle.Bold)
             Dim myFontNS As Single = 9
-            Using myFontN As New Font(Label1.Font.Name.ToString, myFontNS, FontStyle.Regular)
-                Using myFontNB2 As New Font(Label1.Font.Name.ToString, myFontNS, FontStyle.Bold)
+            Using myFontN As New Font(Label1.Font.Name, myFontNS, FontStyle.Regular)
+                Using myFontNB2 As New Font(Label1.Font.Name, myFontNS, FontStyle.Bold)
 
                     Timer9.Interval = 5
                     Me.Font = myFont

@@ -203,8 +203,8 @@ Partial Public Class Form5
                         Dim Title As String = items(1) & ":  " & items(3) & " - " & items(4) & "  (By " & items(5) & " on " & items(6) & ")"
                         ' These are day differences from today. Green means started and not
                         ' finished, red means finish date passed, black means not started yet.
-                        Dim StartDiff As Double = CCDate(DateIze(NewNow)).Subtract(CCDate(items(3))).TotalDays
-                        Dim EndDiff As Double = CCDate(DateIze(NewNow)).Subtract(CCDate(items(4))).TotalDays
+                        Dim StartDiff As Double = NewNow.Date.Subtract(CCDate(items(3))).TotalDays
+                        Dim EndDiff As Double = NewNow.Date.Subtract(CCDate(items(4))).TotalDays
                         If StartDiff >= 0 AndAlso EndDiff <= 0 Then
                             ListBox7.Items.Add(New MyListBoxItem(Color.DarkGreen, Title))
                         ElseIf StartDiff >= 0 Then

@@ -64,7 +64,7 @@ Partial Public Class Form6
 
         ' Normalising case before the check means "new type" and "New Type" are treated as the
         ' same item, since Contains compares case-sensitively.
-        TextBox25.Text = StrConv(TextBox25.Text.ToString, vbProperCase)
+        TextBox25.Text = StrConv(TextBox25.Text, vbProperCase)
 
         If ListBox16.Items.Contains(TextBox25.Text) Then
             MsgBox("Duplicate item not added")

@@ -116,7 +116,7 @@ Public Class LoginForm1
 
     Private Sub LoginForm1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
-        Dim fontName As String = Label1.Font.Name.ToString
+        Dim fontName As String = Label1.Font.Name
         Dim fontSize As Integer = CInt(8.25 * DPIScale)
         If DPIScale > 1 Then
         End If

@@ -452,7 +452,7 @@ SkipThisShit:
                                         ' 1,808 bytes before the count reaches 0.
                                         lngSlack = CInt(oFile.Length)
 
-                                        lngBytesRead = CCInt(lngSlack.ToString)
+                                        lngBytesRead = lngSlack
 
                                     Catch ex As Exception
 

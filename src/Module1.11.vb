@@ -192,7 +192,7 @@ Partial Public Module Module1
                                             ' exception is swallowed and TotalBytesToRead keeps
                                             ' the size measured before the header was sent.
                                             FileLen = CInt(file.Length)
-                                            TotalBytesToRead = CCInt(FileLen.ToString())
+                                            TotalBytesToRead = FileLen
                                         Catch ex As Exception
                                         End Try
                                         Dim TotalRead As Long = 0

@@ -200,7 +200,6 @@ Partial Public Module Module1
                                         InMyForm = False
                                         GoToProject = CCInt(reqVar.Split(Chr(2))(0))
                                         Dim iTemp As Integer = CInt(reqVar.Split(Chr(2))(1)) + 5
-                                        iTemp = CCInt(iTemp.ToString)
                                         OutLocation = iTemp.ToString
                                         If OutLocation = "10" Then OutLocation = "0"
                                         If Not InEditForm Then

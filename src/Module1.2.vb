@@ -60,7 +60,7 @@ Partial Public Module Module1
             For i = 0 To Timeline.Length - 1
                 If Not String.IsNullOrEmpty(Timeline(i)) AndAlso Timeline(i).Contains(Chr(2)) Then
                     Dim CHK As String()
-                    CHK = (Timeline(i) & "").Split(CType(Chr(2), Char))
+                    CHK = (Timeline(i) & "").Split(Chr(2))
 
                     If DateTime.Compare(NewestDate, CCDate(CHK(3))) > 0 Then
                         NewestDate = CCDate(CHK(3))
@@ -95,11 +95,11 @@ Partial Public Module Module1
                 '//Redate Task check
                 For i = 0 To Timeline.Length - 1
                     If Not String.IsNullOrEmpty(Timeline(i)) AndAlso Timeline(i).Contains(Chr(2)) Then
-                        ITEM = (Timeline(i) & "").Split(CType(Chr(2), Char))
+                        ITEM = (Timeline(i) & "").Split(Chr(2))
                         If Not String.IsNullOrEmpty(ITEM(7)) AndAlso Not NewLoop.Contains("/" & ITEM(8) & "/") AndAlso ITEM(10) <> "Complete" Then
                             NewDate = Nothing
 
-                            Dim DependsOn() As String = (ITEM(7) & ",").Split(CType(",", Char()))
+                            Dim DependsOn() As String = (ITEM(7) & ",").Split(","c)
                             Dim Depend As String
                             Dim ii As Integer
                             Dim CK As Integer
@@ -110,7 +110,7 @@ Partial Public Module Module1
                                     For CK = 0 To Timeline.Length - 1
                                         If CK <> i Then
                                             If Not String.IsNullOrEmpty(Timeline(CK)) AndAlso Timeline(CK).Contains(Chr(2)) Then
-                                                Dim CK1() As String = (Timeline(CK) & "").Split(CType(Chr(2), Char))
+                                                Dim CK1() As String = (Timeline(CK) & "").Split(Chr(2))
                                                 If CK1(8) = Depend Then
                                                     NextDate = AddBusinessDaysToDate(CCDate(CK1(4)), 1, CalendarList, ITEM(6))
                                                     '//end of chain, calculated end date is start date
@@ -276,7 +276,7 @@ Partial Public Module Module1
 
             For i = 0 To SelectTimeline.Length - 1
                 If Not String.IsNullOrEmpty(SelectTimeline(i)) AndAlso SelectTimeline(i).Contains(Chr(2)) Then
-                    Dim CHK As String() = (SelectTimeline(i) & "").Split(CType(Chr(2), Char))
+                    Dim CHK As String() = (SelectTimeline(i) & "").Split(Chr(2))
                     If CHK(2) = "Phase" AndAlso NewLoop.Contains("/" & CHK(8) & "/") Then
                         '//Update control record
                         If LastPhaseRow <> -1 Then
@@ -394,7 +394,7 @@ Partial Public Module Module1
 
         For i As Integer = 0 To PRJ.Timeline.Length - 1
             If StringSafe(PRJ.Timeline(i)).Contains(Chr(2)) Then
-                Dim CHK() As String = PRJ.Timeline(i).Split(CType(Chr(2), Char))
+                Dim CHK() As String = PRJ.Timeline(i).Split(Chr(2))
                 If CHK(2) = "Task" AndAlso (Not String.IsNullOrEmpty(CHK(6)) And Not CHK(6).Contains("(") And CHK(0).Contains(">")) Then
                     Dim CC As Integer = CCInt(CHK(0).Replace(">", ""))
                     If Not String.IsNullOrEmpty(PRJ.TaskActualFinish(CC)) Then
@@ -431,7 +431,7 @@ Partial Public Module Module1
         If PRJ.Timeline IsNot Nothing AndAlso PRJ.Timeline.Length > 0 Then
             For i As Integer = 0 To PRJ.Timeline.Length - 1
                 If StringSafe(PRJ.Timeline(i)).Contains(Chr(2)) Then
-                    Dim CHK() As String = PRJ.Timeline(i).Split(CType(Chr(2), Char))
+                    Dim CHK() As String = PRJ.Timeline(i).Split(Chr(2))
                     AcmTimeline += CCDbl(CHK(5))
                     If CHK(2) = "Task" AndAlso (Not String.IsNullOrEmpty(CHK(6)) And Not CHK(6).Contains("(") And CHK(0).Contains(">")) Then
                         Dim CC As Integer = CCInt(CHK(0).Replace(">", ""))
@@ -493,7 +493,7 @@ Partial Public Module Module1
             Select Case CI.ItemType
                 Case 22
                     'WEEK_OF_MONTH/DAY_OF_WEEK/MONTH/NUMBER_OF_DAYS
-                    RuleData = (CI.Rule & "///").Split(CType("/", Char()))
+                    RuleData = (CI.Rule & "///").Split("/"c)
 
                     Select Case CCInt(RuleData(1))
                         Case 1

@@ -360,7 +360,7 @@ Partial Public Module Module1
             Return False
         Catch ex As Exception
             Dim HoldError As String
-            HoldError = ex.Message.ToString
+            HoldError = ex.Message
             ' A sharing violation is recognised by its message text. Any other error is shown and
             ' still reported as in use.
             If InStr(HoldError, "The process cannot access the file") > 0 Then

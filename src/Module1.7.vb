@@ -449,8 +449,7 @@ Partial Public Module Module1
 		Dim hFile As Byte() = Nothing
 		Dim NumBytesRead As Integer = 0
 		Using oStream As New FileStream(Path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-			Dim str As String = oStream.Length.ToString()
-			Dim iNumBytes As Integer = CType(str, Integer)
+			Dim iNumBytes As Integer = CInt(oStream.Length)
 			ReDim Preserve hFile(iNumBytes - 1)
 			While (iNumBytes > 0)
 				Dim n As Integer = oStream.Read(hFile, NumBytesRead, iNumBytes)

@@ -258,7 +258,7 @@ Partial Public Module Module1
                         'Do Until Connection Established ( This Makes Sure The Cache Server Is Up And Running )
                         If Application.MessageLoop Then Application.DoEvents()
                         Try
-                            ReceiveTCPClient.Connect(Trim(SelectIP).ToString, 7778)
+                            ReceiveTCPClient.Connect(Trim(SelectIP), 7778)
                             Connected = True
                         Catch ex As Exception
                             SelectBestCacheServer()
@@ -441,7 +441,7 @@ Partial Public Module Module1
                             'Do Until Connection Established ( This Makes Sure The Cache Server Is Up And Running )
                             Application.DoEvents()
                             Try
-                                ReceiveTCPClient.Connect(Trim(SelectIP).ToString, 7778)
+                                ReceiveTCPClient.Connect(Trim(SelectIP), 7778)
                                 Connected = True
                             Catch ex As Exception
                                 SelectBestCacheServer()
