@@ -14,7 +14,6 @@ Partial Public Module Module1
 
         Dim Response As String
         Dim blnSuccess As Boolean
-        Dim lngRet As Long
         Dim lngFileSize As Long
         Dim blnError As Boolean
         Dim lngNumRets As Long
@@ -25,8 +24,6 @@ Partial Public Module Module1
         Dim bytData() As Byte
         Dim blnFinished As Boolean
         Dim bytInBuffer() As Byte
-        Dim strTempA As String
-        Dim strTempB As String
         Dim lntBytesWrittenLocal As Long
         Dim objNetwork As System.Net.Sockets.NetworkStream
         Dim blnFileOK As Boolean
@@ -54,8 +51,7 @@ Partial Public Module Module1
                 End Try
             End If
 
-            lngRet = GetFileSize(InputFile, False)
-            lngFileSize = lngRet
+            lngFileSize = GetFileSize(InputFile, False)
 
             blnSuccess = 0
 
@@ -258,7 +254,6 @@ SkipThisShit:
 
         Dim Response As String
         Dim blnSuccess As Boolean
-        Dim lngRet As Long
         Dim lngFileSize As Long
         Dim blnError As Boolean
         Dim lngNumRets As Long
@@ -270,7 +265,6 @@ SkipThisShit:
         Dim blnFinished As Boolean
         Dim bytInBuffer() As Byte
         Dim strTempA As String
-        Dim strTempB As String
         Dim lntBytesWrittenLocal As Long
         Dim objNetwork As System.Net.Sockets.NetworkStream
         Dim blnFileOK As Boolean
@@ -406,9 +400,8 @@ SkipThisShit:
                             lngBytesReadTotal = lngBytesReadTotal + lngNumRets
 
                             strTempA = System.Text.Encoding.UTF8.GetString(bytData)
-                            strTempB = strTempA.Substring(0, strTempA.Length - 1)
 
-                            strBuffer = strTempB
+                            strBuffer = strTempA.Substring(0, strTempA.Length - 1)
 
                             If InStr(strBuffer, CrLf) > 0 Then
                                 Exit While
@@ -557,9 +550,8 @@ SkipThisShit:
                                     lngBytesReadTotal = lngBytesReadTotal + lngNumRets
 
                                     strTempA = System.Text.Encoding.UTF8.GetString(bytData)
-                                    strTempB = strTempA.Substring(0, strTempA.Length - 1)
 
-                                    strBuffer = strTempB
+                                    strBuffer = strTempA.Substring(0, strTempA.Length - 1)
                                     If InStr(strBuffer, CrLf) > 0 Then
                                         Exit While
                                     End If
@@ -698,8 +690,6 @@ SkipThisShit:
         Dim bytData() As Byte
         Dim blnFinished As Boolean
         Dim bytInBuffer() As Byte
-        Dim strTempA As String
-        Dim strTempB As String
         Dim objNetwork As System.Net.Security.SslStream
         Dim blnFileOK As Boolean
 
@@ -707,8 +697,6 @@ SkipThisShit:
         Dim lngNumRets As Long
         Dim lngBytesReadTotal As Long
 
-        Dim TrustingThing As System.Runtime.Remoting.Messaging.HeaderHandler
-        TrustingThing = Nothing
 
         lngBlocksRead = 0
         lngBytesRead = 0

@@ -43,7 +43,7 @@ Partial Public Module Module1
         Dim TotalBytesToRead As Long = 0
         Dim tData As Byte()
         Dim stream As SslStream = Nothing
-        Dim TotalMessage, tempstring As String
+        Dim TotalMessage As String
 
         RecvData(1) = CByte(0)
         Try
@@ -150,8 +150,7 @@ Partial Public Module Module1
                             TotalBytesRead += NumberBytesRead
 
                             TotalMessage = System.Text.Encoding.UTF8.GetString(RecvData)
-                            tempstring = TotalMessage.Substring(0, (TotalMessage.Length - 1))
-                            DecodeTemp = tempstring
+                            DecodeTemp = TotalMessage.Substring(0, (TotalMessage.Length - 1))
 
                             If InStr(DecodeTemp, CrLf, CompareMethod.Binary) > 0 Then
                                 Exit Do
@@ -298,8 +297,7 @@ Partial Public Module Module1
                                         TotalBytesRead += NumberBytesRead
 
                                         Dim TempMessage As String = System.Text.Encoding.UTF8.GetString(RecvData)
-                                        Dim TempMessage2 As String = TempMessage.Substring(0, (TempMessage.Length - 1))
-                                        TotalMessage = TempMessage2
+                                        TotalMessage = TempMessage.Substring(0, (TempMessage.Length - 1))
 
                                         REM Iterate through segments of main message
                                         If InStr(TotalMessage, CrLf, CompareMethod.Binary) > 0 Then
