@@ -77,15 +77,15 @@ Partial Public Class Form17
                 RecentActivity &= " > The old task defnintion was:  " & SavedTaskDefinition & CrLf
                 MadeAChangeFlag = True
             End If
-            ' NPL holds the assignee, then Chr(3), then the notify list joined by Chr(2). Example:
+            ' AssigneeAndNotifyList holds the assignee, then Chr(3), then the notify list joined by Chr(2). Example:
             ' "X" & Chr(3) & "Y" & Chr(2) & "Z".
-            Dim NPL As String = Stringize(ComboBox3.SelectedItem) & Chr(&H3)
+            Dim AssigneeAndNotifyList As String = Stringize(ComboBox3.SelectedItem) & Chr(&H3)
             If ListBox3.Items.Count > 0 Then
                 For Each item As String In ListBox3.Items
-                    If NPL.EndsWith(Chr(&H3)) Then
-                        NPL &= item
+                    If AssigneeAndNotifyList.EndsWith(Chr(&H3)) Then
+                        AssigneeAndNotifyList &= item
                     Else
-                        NPL &= Chr(&H2) & item
+                        AssigneeAndNotifyList &= Chr(&H2) & item
                     End If
                 Next
             End If
@@ -96,7 +96,7 @@ Partial Public Class Form17
                 CloseOLTask("Project " & Project(PCurrent).Number & " Task #" & UpdateValue + 1, SavedRequestedDate, "This task has been reassigned.  You can remove from your calendar.", TaskID, (AssignedTo & Chr(&H3)).Split(Chr(&H3))(0))
                 MadeAChangeFlag = True
             End If
-            If (AssignedTo & Chr(&H3)).Split(Chr(&H3))(1) <> NPL.Split(Chr(&H3))(1) Then
+            If (AssignedTo & Chr(&H3)).Split(Chr(&H3))(1) <> AssigneeAndNotifyList.Split(Chr(&H3))(1) Then
                 RecentActivity &= " > Changed the list of people to be notified upon task completion." & CrLf
                 MadeAChangeFlag = True
             End If
@@ -118,8 +118,8 @@ Partial Public Class Form17
             Target2 &= Chr(&H3)
             Target2 &= Project(PCurrent).TaskAssignedOn(UpdateValue) & Chr(&H3) & DateIze(DateTimePicker1.Value) & Chr(&H3)
             Target2 &= Chr(&H3) & Chr(&H3) & Phase & Chr(&H3)
-            ' Chr(3) inside NPL becomes Chr(6), so the list travels as one field.
-            Target2 &= NPL.Replace(Chr(&H3), Chr(&H6)) & Chr(&H3) & UserName & Chr(&H3) & TaskID & Chr(&H3)
+            ' Chr(3) inside AssigneeAndNotifyList becomes Chr(6), so the list travels as one field.
+            Target2 &= AssigneeAndNotifyList.Replace(Chr(&H3), Chr(&H6)) & Chr(&H3) & UserName & Chr(&H3) & TaskID & Chr(&H3)
             Target2 &= RecentActivity.Replace(vbCr, "").Replace(vbLf, Chr(&H4))
             Dim GDResult As String = ""
             Try
@@ -130,7 +130,7 @@ Partial Public Class Form17
             If GDResult.StartsWith("OK") Then
                 Dim Preamble As String = "Project " & Project(PCurrent).Number & ":  " & Project(PCurrent).Title & CrLf & CrLf
                 SetTask(DateIze(DateTimePicker1.Value), "Project " & Project(PCurrent).Number & " Task #" & UpdateValue + 1, Preamble & Definition & CrLf & CrLf & "*** Please only update tasks using Project Tracker ***" & CrLf, "24", Stringize(ComboBox3.SelectedItem), TaskID)
-                Project(PCurrent).TaskAssignedTo(UpdateValue) = NPL
+                Project(PCurrent).TaskAssignedTo(UpdateValue) = AssigneeAndNotifyList
                 Project(PCurrent).TaskAssignedBy(UpdateValue) = UserName
                 Project(PCurrent).TaskDescription(UpdateValue) = Definition
                 ' If the array is too short for UpdateValue, it is resized to TaskTotal and the
@@ -185,20 +185,20 @@ Partial Public Class Form17
             ' A fresh GUID identifies the task both on the server and in the calendar reminder.
             TaskID = Guid.NewGuid.ToString
             Dim RecentActivity As String = UserName & " Assigned Task #" & PT2 + 1 & " on " & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & "." & CrLf
-            Dim NPL As String = Stringize(ComboBox3.SelectedItem) & Chr(&H3)
+            Dim AssigneeAndNotifyList As String = Stringize(ComboBox3.SelectedItem) & Chr(&H3)
             If ListBox3.Items.Count > 0 Then
                 For Each item As String In ListBox3.Items
-                    If NPL.EndsWith(Chr(&H3)) Then
-                        NPL &= item
+                    If AssigneeAndNotifyList.EndsWith(Chr(&H3)) Then
+                        AssigneeAndNotifyList &= item
                     Else
-                        NPL &= Chr(&H2) & item
+                        AssigneeAndNotifyList &= Chr(&H2) & item
                     End If
                 Next
             End If
             Target2 &= "TASK" & Chr(&H3) & "NEW" & Chr(&H3) & Definition.Replace(vbCr, "").Replace(vbLf, Chr(&H4)) & Chr(&H3)
             Target2 &= Chr(&H3)
             Target2 &= AssignedOn & Chr(&H3) & DateIze(DateTimePicker1.Value) & Chr(&H3) & Chr(&H3) & "0" & Chr(&H3)
-            Target2 &= Phase & Chr(&H3) & NPL.Replace(Chr(&H3), Chr(&H6)) & Chr(&H3) & UserName & Chr(&H3) & TaskID & Chr(&H3)
+            Target2 &= Phase & Chr(&H3) & AssigneeAndNotifyList.Replace(Chr(&H3), Chr(&H6)) & Chr(&H3) & UserName & Chr(&H3) & TaskID & Chr(&H3)
             Target2 &= RecentActivity.Replace(vbCr, "").Replace(vbLf, Chr(&H4))
             Dim GDResult As String = ""
             Try
@@ -209,7 +209,7 @@ Partial Public Class Form17
             If GDResult.StartsWith("OK") Then
                 Dim Preamble As String = "Project " & Project(PCurrent).Number & ":  " & Project(PCurrent).Title & CrLf & CrLf
                 SetTask(DateIze(DateTimePicker1.Value), "Project " & Project(PCurrent).Number & " Task #" & PT2 + 1, Preamble & Definition & CrLf & CrLf & "*** Please only update tasks using Project Tracker ***" & CrLf, "24", Stringize(ComboBox3.SelectedItem), TaskID)
-                Project(PCurrent).TaskAssignedTo(PT2) = NPL
+                Project(PCurrent).TaskAssignedTo(PT2) = AssigneeAndNotifyList
                 Project(PCurrent).TaskAssignedOn(PT2) = AssignedOn
                 Project(PCurrent).TaskAssignedBy(PT2) = UserName
                 Project(PCurrent).TaskDescription(PT2) = Definition

@@ -148,30 +148,30 @@ Public Class Form19
             R.Cells(7).Value = Rx.ToString
 
             For Each RC As DataGridViewRow In DataGridView1.Rows
-                Dim MCO As String = Stringize(RC.Cells(6).Value)
-                If Not String.IsNullOrEmpty(MCO) Then
-                    If MCO.Contains(",") Then
-                        Dim MCOO As String = ""
-                        For Each ST As String In MCO.Split(",")
+                Dim DependencyList As String = Stringize(RC.Cells(6).Value)
+                If Not String.IsNullOrEmpty(DependencyList) Then
+                    If DependencyList.Contains(",") Then
+                        Dim NewDependencyList As String = ""
+                        For Each ST As String In DependencyList.Split(",")
                             Dim STT As String = ST.Trim
                             If STT = CellValue Then
-                                If String.IsNullOrEmpty(MCOO) Then
-                                    MCOO = "A" + Rx.ToString
+                                If String.IsNullOrEmpty(NewDependencyList) Then
+                                    NewDependencyList = "A" + Rx.ToString
                                 Else
-                                    MCOO = MCOO + ", A" + Rx.ToString
+                                    NewDependencyList = NewDependencyList + ", A" + Rx.ToString
                                 End If
                             ElseIf Not String.IsNullOrEmpty(STT) Then
-                                If String.IsNullOrEmpty(MCOO) Then
-                                    MCOO = STT
+                                If String.IsNullOrEmpty(NewDependencyList) Then
+                                    NewDependencyList = STT
                                 Else
-                                    MCOO = MCOO + ", " + STT
+                                    NewDependencyList = NewDependencyList + ", " + STT
                                 End If
                             End If
                         Next
                         ' The list is rebuilt with ", " separators and blank entries removed.
-                        RC.Cells(6).Value = MCOO
+                        RC.Cells(6).Value = NewDependencyList
                     Else
-                        If MCO.Trim = CellValue Then
+                        If DependencyList.Trim = CellValue Then
                             RC.Cells(6).Value = "A" + Rx.ToString
                         End If
                     End If

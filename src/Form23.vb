@@ -9,11 +9,11 @@ Public Class Form23
         dtDetail.Columns.Add(New DataColumn("Title", GetType(String)))
         dtDetail.Columns.Add(New DataColumn("Task", GetType(String)))
         dtDetail.Columns.Add(New DataColumn("Hours", GetType(String)))
-        ' Expected form: employee, Chr(5), task list. Without a Chr(5), strBlah(1) throws.
-        Dim strBlah() As String = PassTaskHoursDetails.Split(Chr(5))
-        Dim strEmp As String = strBlah(0)
+        ' Expected form: employee, Chr(5), task list. Without a Chr(5), DetailParts(1) throws.
+        Dim DetailParts() As String = PassTaskHoursDetails.Split(Chr(5))
+        Dim strEmp As String = DetailParts(0)
         Label1.Text = strEmp
-        Dim strTasks As String = strBlah(1)
+        Dim strTasks As String = DetailParts(1)
 
         ' A task list with no Chr(3) at all is dropped, so even a single task must end with
         ' Chr(3).

@@ -84,73 +84,73 @@ Partial Public Class Form3
         Try
             ' The file name uses Project(PCurrent).Number, as the confirmation does.
             ' A StreamWriter on a path overwrites any earlier export of the same project.
-            Using delme As New StreamWriter(PMPath & "\Export\P" & ProjectNumber & ".TXT")
+            Using ExportWriter As New StreamWriter(PMPath & "\Export\P" & ProjectNumber & ".TXT")
                 ' The record is key, tab, value, tab pairs with no line break between fields.
                 ' Values are written as-is, so the CrLf line breaks in the log appear inside the
                 ' file.
-                delme.Write("INTERNAL_REQUESTOR" & tab & X.Requestor & tab)
-                delme.Write("CUSTOMER_NAME" & tab & X.Customer & tab)
-                delme.Write("TIER" & tab & X.Tier & tab)
-                delme.Write("REQUESTED_DATE" & tab & X.RequestedDate & tab)
-                delme.Write("PRIMARY_PART" & tab & X.Title & tab)
-                delme.Write("DESCRIPTION" & tab & X.Description & tab)
-                delme.Write("PROTOTYPE_NEEDED" & tab & X.PrototypeNeeded & tab)
-                delme.Write("PROTOTYPE_NEED_DATE" & tab & X.PrototypeDate & tab)
-                delme.Write("PROTOTYPE_QUANTITY" & tab & X.PrototypeQuantity & tab)
-                delme.Write("PROTOTYPE_DESCRIPTION" & tab & X.PrototypeDescription & tab)
-                delme.Write("SAMPLES_NEEDED" & tab & X.SampleNeeded & tab)
-                delme.Write("SAMPLE_NEED_DATE" & tab & X.SampleDate & tab)
-                delme.Write("SAMPLE_QUANTITY" & tab & X.SampleQuantity & tab)
-                delme.Write("SAMPLE_DESCRIPTION" & tab & X.SampleDescription & tab)
-                delme.Write("FEEDBACK_NEEDED" & tab & X.FeedbackNeeded & tab)
-                delme.Write("FEEDBACK_NEED_DATE" & tab & X.FeedbackDate & tab)
-                delme.Write("FEEDBACK_DESCRIPTION" & tab & X.FeedbackDescription & tab)
-                delme.Write("REPLACE_NEEDED" & tab & X.ReplacesNeeded & tab)
-                delme.Write("REPLACE_PART" & tab & X.ReplacesPart & tab)
-                delme.Write("REPLACE_DESCRIPTION" & tab & X.TransitionPlan & tab)
-                delme.Write("MARKETING_NEEDED" & tab & CCBool(X.MarketingRequired) & tab)
-                delme.Write("MARKETING_NEED_DATE" & tab & X.MarketingDate & tab)
-                delme.Write("MARKETING_PHOTO_NEEDED" & tab & X.PhotoNeeded & tab)
-                delme.Write("MARKETING_COLLATERAL_NEEDED" & tab & X.CatalogNeeded & tab)
-                delme.Write("MARKETING_DESCRIPTION" & tab & X.MarketingDescription & tab)
-                delme.Write("UNIT_COST_GOAL" & tab & X.CostGoal & tab)
-                delme.Write("TOOLING_COST_GOAL" & tab & X.ToolingBudget & tab)
-                delme.Write("EST_ANNUAL_QUANTITY" & tab & X.QtyGoal & tab)
-                delme.Write("FIRST_SO_QUANTITY" & tab & X.FirstSOCommitment & tab)
-                delme.Write("CUSTOMER_NAME" & tab & X.CustomerName & tab)
-                delme.Write("CUSTOMER_PHONE" & tab & X.CustomerPhone & tab)
-                delme.Write("CUSTOMER_EXT" & tab & X.CustomerExt & tab)
-                delme.Write("OPPORTUNITY_NON_CUSTOM" & tab & X.OpportunityOtherParts & tab)
-                delme.Write("PROJECT_LIFETIME" & tab & X.ProjectLifetime & tab)
-                delme.Write("OPPORTUNITY_IN_SALESFORCE" & tab & X.OpportunityInSalesForce & tab)
-                delme.Write("OPPORTUNITY_NAME" & tab & X.OpportunityName & tab)
-                delme.Write("SALES_PIPELINE_STAGE" & tab & X.SalesPipelineStage & tab)
-                delme.Write("PROJECT_FUNDED" & tab & X.Funded & tab)
-                delme.Write("PROJECT_BUDGETED" & tab & X.Budgeted & tab)
-                delme.Write("EXPECTED_BUDGET" & tab & X.ExpectedBudget & tab)
-                delme.Write("CUSTOMER_PAY_DEVELOPMENT" & tab & X.CustomerPaysDevCosts & tab)
-                delme.Write("DEVELOPMENT_COST_AMOUNT" & tab & X.DevelopmentCost & tab)
-                delme.Write("DECISION_MAKER_NAME" & tab & X.DecisionMakerName & tab)
-                delme.Write("DECISION_MAKER_TITLE" & tab & X.DecisionMakerTitle & tab)
-                delme.Write("DECISION_MAKER_PHONE" & tab & X.DecisionMakerPhone & tab)
-                delme.Write("DECISION_MAKER_EXT" & tab & X.DecisionMakerExt & tab)
-                delme.Write("DECISION_MAKER_EMAIL" & tab & X.DecisionMakerEmail & tab)
-                delme.Write("DECISION_MAKER_FAX" & tab & X.DecisionMakerFax & tab)
-                delme.Write("REQUESTED_COMPLETION_DATE" & tab & X.RequestedDate & tab)
-                delme.Write("WORST_CASE_PURCHASE_DATE" & tab & X.WorstCasePurchaseDate & tab)
-                delme.Write("EDRAWING_NEEDED" & tab & X.EDrawingNeeded & tab)
-                delme.Write("EDRAWING_NEED_DATE" & tab & X.EdrawingNeededDate & tab)
-                delme.Write("CUSTOMER_PURCHASE_PROTOTYPES" & tab & X.CustomerPurchaseProto & tab)
-                delme.Write("PROJECT_RISK" & tab & X.Risk & tab)
-                delme.Write("MARKET_SIZE" & tab & X.MarketSize & tab)
-                delme.Write("SCOPE_OF_WORK_EXISTS" & tab & X.ExternalScopeOfWork & tab)
-                delme.Write("PROJECT_CRITERIA" & tab & X.ProjectCriteria & tab)
-                delme.Write("PROJECT_TYPE" & tab & X.ProductFamily & tab)
-                delme.Write("NUMBER" & tab & ProjectNumber & tab)
-                delme.Write("EXPORT_DATE" & tab & NewNow & tab)
-                delme.Write("EXPORT_USER" & tab & UserName & tab)
-                delme.Write("LOG" & tab & X.Log & tab)
-                delme.Flush()
+                ExportWriter.Write("INTERNAL_REQUESTOR" & tab & X.Requestor & tab)
+                ExportWriter.Write("CUSTOMER_NAME" & tab & X.Customer & tab)
+                ExportWriter.Write("TIER" & tab & X.Tier & tab)
+                ExportWriter.Write("REQUESTED_DATE" & tab & X.RequestedDate & tab)
+                ExportWriter.Write("PRIMARY_PART" & tab & X.Title & tab)
+                ExportWriter.Write("DESCRIPTION" & tab & X.Description & tab)
+                ExportWriter.Write("PROTOTYPE_NEEDED" & tab & X.PrototypeNeeded & tab)
+                ExportWriter.Write("PROTOTYPE_NEED_DATE" & tab & X.PrototypeDate & tab)
+                ExportWriter.Write("PROTOTYPE_QUANTITY" & tab & X.PrototypeQuantity & tab)
+                ExportWriter.Write("PROTOTYPE_DESCRIPTION" & tab & X.PrototypeDescription & tab)
+                ExportWriter.Write("SAMPLES_NEEDED" & tab & X.SampleNeeded & tab)
+                ExportWriter.Write("SAMPLE_NEED_DATE" & tab & X.SampleDate & tab)
+                ExportWriter.Write("SAMPLE_QUANTITY" & tab & X.SampleQuantity & tab)
+                ExportWriter.Write("SAMPLE_DESCRIPTION" & tab & X.SampleDescription & tab)
+                ExportWriter.Write("FEEDBACK_NEEDED" & tab & X.FeedbackNeeded & tab)
+                ExportWriter.Write("FEEDBACK_NEED_DATE" & tab & X.FeedbackDate & tab)
+                ExportWriter.Write("FEEDBACK_DESCRIPTION" & tab & X.FeedbackDescription & tab)
+                ExportWriter.Write("REPLACE_NEEDED" & tab & X.ReplacesNeeded & tab)
+                ExportWriter.Write("REPLACE_PART" & tab & X.ReplacesPart & tab)
+                ExportWriter.Write("REPLACE_DESCRIPTION" & tab & X.TransitionPlan & tab)
+                ExportWriter.Write("MARKETING_NEEDED" & tab & CCBool(X.MarketingRequired) & tab)
+                ExportWriter.Write("MARKETING_NEED_DATE" & tab & X.MarketingDate & tab)
+                ExportWriter.Write("MARKETING_PHOTO_NEEDED" & tab & X.PhotoNeeded & tab)
+                ExportWriter.Write("MARKETING_COLLATERAL_NEEDED" & tab & X.CatalogNeeded & tab)
+                ExportWriter.Write("MARKETING_DESCRIPTION" & tab & X.MarketingDescription & tab)
+                ExportWriter.Write("UNIT_COST_GOAL" & tab & X.CostGoal & tab)
+                ExportWriter.Write("TOOLING_COST_GOAL" & tab & X.ToolingBudget & tab)
+                ExportWriter.Write("EST_ANNUAL_QUANTITY" & tab & X.QtyGoal & tab)
+                ExportWriter.Write("FIRST_SO_QUANTITY" & tab & X.FirstSOCommitment & tab)
+                ExportWriter.Write("CUSTOMER_NAME" & tab & X.CustomerName & tab)
+                ExportWriter.Write("CUSTOMER_PHONE" & tab & X.CustomerPhone & tab)
+                ExportWriter.Write("CUSTOMER_EXT" & tab & X.CustomerExt & tab)
+                ExportWriter.Write("OPPORTUNITY_NON_CUSTOM" & tab & X.OpportunityOtherParts & tab)
+                ExportWriter.Write("PROJECT_LIFETIME" & tab & X.ProjectLifetime & tab)
+                ExportWriter.Write("OPPORTUNITY_IN_SALESFORCE" & tab & X.OpportunityInSalesForce & tab)
+                ExportWriter.Write("OPPORTUNITY_NAME" & tab & X.OpportunityName & tab)
+                ExportWriter.Write("SALES_PIPELINE_STAGE" & tab & X.SalesPipelineStage & tab)
+                ExportWriter.Write("PROJECT_FUNDED" & tab & X.Funded & tab)
+                ExportWriter.Write("PROJECT_BUDGETED" & tab & X.Budgeted & tab)
+                ExportWriter.Write("EXPECTED_BUDGET" & tab & X.ExpectedBudget & tab)
+                ExportWriter.Write("CUSTOMER_PAY_DEVELOPMENT" & tab & X.CustomerPaysDevCosts & tab)
+                ExportWriter.Write("DEVELOPMENT_COST_AMOUNT" & tab & X.DevelopmentCost & tab)
+                ExportWriter.Write("DECISION_MAKER_NAME" & tab & X.DecisionMakerName & tab)
+                ExportWriter.Write("DECISION_MAKER_TITLE" & tab & X.DecisionMakerTitle & tab)
+                ExportWriter.Write("DECISION_MAKER_PHONE" & tab & X.DecisionMakerPhone & tab)
+                ExportWriter.Write("DECISION_MAKER_EXT" & tab & X.DecisionMakerExt & tab)
+                ExportWriter.Write("DECISION_MAKER_EMAIL" & tab & X.DecisionMakerEmail & tab)
+                ExportWriter.Write("DECISION_MAKER_FAX" & tab & X.DecisionMakerFax & tab)
+                ExportWriter.Write("REQUESTED_COMPLETION_DATE" & tab & X.RequestedDate & tab)
+                ExportWriter.Write("WORST_CASE_PURCHASE_DATE" & tab & X.WorstCasePurchaseDate & tab)
+                ExportWriter.Write("EDRAWING_NEEDED" & tab & X.EDrawingNeeded & tab)
+                ExportWriter.Write("EDRAWING_NEED_DATE" & tab & X.EdrawingNeededDate & tab)
+                ExportWriter.Write("CUSTOMER_PURCHASE_PROTOTYPES" & tab & X.CustomerPurchaseProto & tab)
+                ExportWriter.Write("PROJECT_RISK" & tab & X.Risk & tab)
+                ExportWriter.Write("MARKET_SIZE" & tab & X.MarketSize & tab)
+                ExportWriter.Write("SCOPE_OF_WORK_EXISTS" & tab & X.ExternalScopeOfWork & tab)
+                ExportWriter.Write("PROJECT_CRITERIA" & tab & X.ProjectCriteria & tab)
+                ExportWriter.Write("PROJECT_TYPE" & tab & X.ProductFamily & tab)
+                ExportWriter.Write("NUMBER" & tab & ProjectNumber & tab)
+                ExportWriter.Write("EXPORT_DATE" & tab & NewNow & tab)
+                ExportWriter.Write("EXPORT_USER" & tab & UserName & tab)
+                ExportWriter.Write("LOG" & tab & X.Log & tab)
+                ExportWriter.Flush()
             End Using
             Success = True
         Catch ex As Exception
@@ -393,7 +393,7 @@ Partial Public Class Form3
     Private Sub Button42_Click(sender As Object, e As EventArgs) Handles Button42.Click
         Dim Error1 As String = ""
         Try
-            Dim NamedIsBad As Boolean
+            Dim GuideCopyFailed As Boolean
             If LoadBySSL Then
                 Try
                     GetFileByIPSSL(PMPath & "\Melvito Project Tracker User Guide.pdf", PTTempDir & "\Melvito Project Tracker User Guide.pdf", True)
@@ -405,14 +405,14 @@ Partial Public Class Form3
                 Try
                     ' A failed IP copy is caught here and shown to no one; the launch below then
                     ' opens whatever copy is already in the temp folder.
-                    NamedIsBad = Not GetFileByIP(PMPath & "\Melvito Project Tracker User Guide.pdf", PTTempDir & "\Melvito Project Tracker User Guide.pdf", True)
+                    GuideCopyFailed = Not GetFileByIP(PMPath & "\Melvito Project Tracker User Guide.pdf", PTTempDir & "\Melvito Project Tracker User Guide.pdf", True)
                 Catch ex As Exception
-                    NamedIsBad = True
+                    GuideCopyFailed = True
                 End Try
             Else
                 ' With neither remote mode, nothing is copied and the existing temp copy is
                 ' opened.
-                NamedIsBad = True
+                GuideCopyFailed = True
             End If
 
             ' Runs in every mode. If no copy exists, the exception is caught and reported below.

@@ -437,10 +437,10 @@ Partial Public Class Form3
 
                 Dim P2GetPath As String = sPath + "\P" + Project(PCurrent).Number + ".DAT"
 
-                Dim Utmp As ProjectType = RequestProjectByTCP(P2GetPath, True)
+                Dim FetchedProject As ProjectType = RequestProjectByTCP(P2GetPath, True)
                 ' The project is replaced only when the server returns a number, so a failed
                 ' request keeps the data already held.
-                If String.IsNullOrEmpty(Utmp.Number) = False Then Project(PCurrent) = Utmp
+                If String.IsNullOrEmpty(FetchedProject.Number) = False Then Project(PCurrent) = FetchedProject
             Else
                 ' CachedPointer 1 selects CachedActive1; any other value selects CachedActive2.
                 ' Entries match on Number, and a project missing from the cache keeps its current

@@ -109,19 +109,19 @@ Partial Public Class Form3
                 'update the database
                 If IEditMode = True Then
 
-                    Dim LLL As String = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "REJECT" & Chr(3)
-                    LLL = LLL & UserName & Chr(3) & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & Chr(3) & sRejectedReason.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4)) & Chr(3)
+                    Dim ServerRequest As String = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "REJECT" & Chr(3)
+                    ServerRequest = ServerRequest & UserName & Chr(3) & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & Chr(3) & sRejectedReason.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4)) & Chr(3)
 
-                    LLL = LLL & sLog.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
+                    ServerRequest = ServerRequest & sLog.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
 
-                    Dim LLLReturn As String = ""
+                    Dim ServerReply As String = ""
                     Try
-                        LLLReturn = GetDataGeneral(LLL, 30)
+                        ServerReply = GetDataGeneral(ServerRequest, 30)
                     Catch ex As Exception
                         MsgBox("Error -41444:  Unable to log project rejection." & CrLf & ex.Message)
                     End Try
-                    If LLLReturn.StartsWith("OK") = False Then
-                        MsgBox("Error -S41445:  Unable to log project rejection." & CrLf & LLLReturn)
+                    If ServerReply.StartsWith("OK") = False Then
+                        MsgBox("Error -S41445:  Unable to log project rejection." & CrLf & ServerReply)
                     End If
                 End If
 
@@ -167,15 +167,15 @@ Partial Public Class Form3
                     '2. Do a directory sweep after moving the PROJECT directory in the calling function MoveTo and UpdateProject using BeginExecute...
 
                     'update the database
-                    Dim LLL As String = "MOVE_PROJECT " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "REJECTED" & Chr(3)
-                    Dim LLLReturn As String = ""
+                    Dim ServerRequest As String = "MOVE_PROJECT " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "REJECTED" & Chr(3)
+                    Dim ServerReply As String = ""
                     Try
-                        LLLReturn = GetDataGeneral(LLL, 30)
+                        ServerReply = GetDataGeneral(ServerRequest, 30)
                     Catch ex As Exception
                         MsgBox("Error -51444:  Unable to execute project approval." & CrLf & ex.Message)
                     End Try
-                    If LLLReturn.StartsWith("OK") = False Then
-                        MsgBox("Error -S51445:  Unable to execute project approval." & CrLf & LLLReturn)
+                    If ServerReply.StartsWith("OK") = False Then
+                        MsgBox("Error -S51445:  Unable to execute project approval." & CrLf & ServerReply)
                     End If
 
                 End If
@@ -230,19 +230,19 @@ Partial Public Class Form3
 
                 If IEditMode = True Then
 
-                    Dim LLL As String = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
+                    Dim ServerRequest As String = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
 
-                    LLL = LLL & "" & ControlChars.Tab
-                    LLL = LLL & Project(PCurrent).HoldReminderDate & "" & ControlChars.Tab & sLog.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
+                    ServerRequest = ServerRequest & "" & ControlChars.Tab
+                    ServerRequest = ServerRequest & Project(PCurrent).HoldReminderDate & "" & ControlChars.Tab & sLog.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
 
-                    Dim LLLReturn As String = ""
+                    Dim ServerReply As String = ""
                     Try
-                        LLLReturn = GetDataGeneral(LLL, 30)
+                        ServerReply = GetDataGeneral(ServerRequest, 30)
                     Catch ex As Exception
                         MsgBox("Error -61444:  Unable to log project hold." & CrLf & ex.Message)
                     End Try
-                    If LLLReturn.StartsWith("OK") = False Then
-                        MsgBox("Error -S61445:  Unable to log project hold." & CrLf & LLLReturn)
+                    If ServerReply.StartsWith("OK") = False Then
+                        MsgBox("Error -S61445:  Unable to log project hold." & CrLf & ServerReply)
                     End If
                 End If
 
@@ -317,19 +317,19 @@ Partial Public Class Form3
                     'update the database
                     If IEditMode = True Then
 
-                        Dim LLL As String = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
-                        LLL += UserName & Chr(3) & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & Chr(3) & sHoldReason.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4)) & Chr(3)
+                        Dim ServerRequest As String = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
+                        ServerRequest += UserName & Chr(3) & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & Chr(3) & sHoldReason.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4)) & Chr(3)
 
-                        LLL = LLL & Project(PCurrent).HoldReminderDate & Chr(3) & Project(PCurrent).Tier & Chr(3) & sLog.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
+                        ServerRequest = ServerRequest & Project(PCurrent).HoldReminderDate & Chr(3) & Project(PCurrent).Tier & Chr(3) & sLog.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
 
-                        Dim LLLReturn As String = ""
+                        Dim ServerReply As String = ""
                         Try
-                            LLLReturn = GetDataGeneral(LLL, 30)
+                            ServerReply = GetDataGeneral(ServerRequest, 30)
                         Catch ex As Exception
                             MsgBox("Error -51444:  Unable to log project hold." & CrLf & ex.Message)
                         End Try
-                        If LLLReturn.StartsWith("OK") = False Then
-                            MsgBox("Error -S51445:  Unable to log project hold." & CrLf & LLLReturn)
+                        If ServerReply.StartsWith("OK") = False Then
+                            MsgBox("Error -S51445:  Unable to log project hold." & CrLf & ServerReply)
                         End If
                     End If
 
@@ -367,15 +367,15 @@ Partial Public Class Form3
                         '2. Do a directory sweep after moving the PROJECT directory in the calling function MoveTo and UpdateProject using BeginExecute...
 
                         'update the database
-                        Dim LLL As String = "MOVE_PROJECT " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
-                        Dim LLLReturn As String = ""
+                        Dim ServerRequest As String = "MOVE_PROJECT " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
+                        Dim ServerReply As String = ""
                         Try
-                            LLLReturn = GetDataGeneral(LLL, 30)
+                            ServerReply = GetDataGeneral(ServerRequest, 30)
                         Catch ex As Exception
                             MsgBox("Error -71444:  Unable to execute project approval." & CrLf & ex.Message)
                         End Try
-                        If LLLReturn.StartsWith("OK") = False Then
-                            MsgBox("Error -S71445:  Unable to execute project approval." & CrLf & LLLReturn)
+                        If ServerReply.StartsWith("OK") = False Then
+                            MsgBox("Error -S71445:  Unable to execute project approval." & CrLf & ServerReply)
                         End If
 
                     End If

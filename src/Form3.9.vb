@@ -23,8 +23,8 @@ Partial Public Class Form3
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
 
     Private Sub Button9_Click(sender As System.Object, e As System.EventArgs) Handles Button9.Click      'Complete Project Button
-        Dim E9 As String
-        Dim Error9pt2 As String
+        Dim ReplyError As String
+        Dim SendError As String
 
         If PCurrent < 0 Then Exit Sub
 
@@ -101,22 +101,22 @@ Partial Public Class Form3
                 Dim MFrom As String = ""
 
                 If IEditMode Then
-                    Dim DataIn9pt1 As String
-                    DataIn9pt1 = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "CLOSE" & Chr(3)
-                    DataIn9pt1 &= UserName & Chr(3) & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & Chr(3)
-                    DataIn9pt1 &= NewNotes.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
+                    Dim ServerRequest As String
+                    ServerRequest = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "CLOSE" & Chr(3)
+                    ServerRequest &= UserName & Chr(3) & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & Chr(3)
+                    ServerRequest &= NewNotes.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
 
-                    Dim ResultData9pt1 As String = ""
+                    Dim ServerReply As String = ""
                     Try
-                        ResultData9pt1 = GetDataGeneral(DataIn9pt1, 30)
+                        ServerReply = GetDataGeneral(ServerRequest, 30)
                     Catch ex As Exception
-                        Error9pt2 = "Error -00446:  Unable to log project completion." & CrLf & ex.Message
-                        MsgBox(Error9pt2)
+                        SendError = "Error -00446:  Unable to log project completion." & CrLf & ex.Message
+                        MsgBox(SendError)
                     End Try
 
-                    If Not ResultData9pt1.StartsWith("OK") Then
-                        E9 = "Error -S00447:  Unable to log project completion." & CrLf & ResultData9pt1
-                        MsgBox(E9)
+                    If Not ServerReply.StartsWith("OK") Then
+                        ReplyError = "Error -S00447:  Unable to log project completion." & CrLf & ServerReply
+                        MsgBox(ReplyError)
                     End If
                 End If
 
@@ -150,20 +150,20 @@ Partial Public Class Form3
                     MoveTo = "\Completed\"
                     Button1_Click(sender, e)
                 Else
-                    Dim DataIn9pt1 As String
-                    DataIn9pt1 = "MOVE_PROJECT " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "COMPLETED" & Chr(3)
+                    Dim ServerRequest As String
+                    ServerRequest = "MOVE_PROJECT " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "COMPLETED" & Chr(3)
 
-                    Dim ResultData9pt1 As String = ""
+                    Dim ServerReply As String = ""
                     Try
-                        ResultData9pt1 = GetDataGeneral(DataIn9pt1, 30)
+                        ServerReply = GetDataGeneral(ServerRequest, 30)
                     Catch ex As Exception
-                        Error9pt2 = "Error -00444:  Unable to execute project closure." & CrLf & ex.Message
-                        MsgBox(Error9pt2)
+                        SendError = "Error -00444:  Unable to execute project closure." & CrLf & ex.Message
+                        MsgBox(SendError)
                     End Try
 
-                    If Not ResultData9pt1.StartsWith("OK") Then
-                        E9 = "Error -S00445:  Unable to execute project closure." & CrLf & ResultData9pt1
-                        MsgBox(E9)
+                    If Not ServerReply.StartsWith("OK") Then
+                        ReplyError = "Error -S00445:  Unable to execute project closure." & CrLf & ServerReply
+                        MsgBox(ReplyError)
                     End If
                 End If
 
@@ -180,8 +180,8 @@ Partial Public Class Form3
     End Sub
 
     Private Sub Button8_Click(sender As System.Object, e As System.EventArgs) Handles Button8.Click      'Resume Project Button 8
-        Dim E9 As String
-        Dim Error9pt2 As String
+        Dim ReplyError As String
+        Dim SendError As String
 
         If DoNotSave Then
             MsgBox("Project Tracker must be updated.")
@@ -257,35 +257,35 @@ Partial Public Class Form3
 
                 Dim datetext As String = NewNow.ToString()
 
-                Dim NewNotes9pt1 As String = "This project was resumed by " & UserName & " on " & datetext & " with notes:  " & TextBox1.Text.Replace("—", "-").Replace(Chr(150), "-") & CrLf
+                Dim LogEntry As String = "This project was resumed by " & UserName & " on " & datetext & " with notes:  " & TextBox1.Text.Replace("—", "-").Replace(Chr(150), "-") & CrLf
                 Dim MSubject As String
                 Dim MBody As String
                 Dim MRecipients As String
                 Dim MFrom As String = ""
 
                 If IEditMode Then
-                    Dim DataIn9pt1 As String
-                    DataIn9pt1 = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
-                    DataIn9pt1 &= ""
-                    DataIn9pt1 &= Chr(3) & Project(PCurrent).Tier & Chr(3) & NewNotes9pt1.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
-                    Dim ResultData9pt1 As String = ""
+                    Dim ServerRequest As String
+                    ServerRequest = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
+                    ServerRequest &= ""
+                    ServerRequest &= Chr(3) & Project(PCurrent).Tier & Chr(3) & LogEntry.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
+                    Dim ServerReply As String = ""
                     Try
-                        ResultData9pt1 = GetDataGeneral(DataIn9pt1, 30)
+                        ServerReply = GetDataGeneral(ServerRequest, 30)
                     Catch ex As Exception
-                        Error9pt2 = "Error -81444:  Unable to log project resumption." & CrLf & ex.Message
-                        MsgBox(Error9pt2)
+                        SendError = "Error -81444:  Unable to log project resumption." & CrLf & ex.Message
+                        MsgBox(SendError)
                     End Try
 
-                    If Not ResultData9pt1.StartsWith("OK") Then
-                        E9 = "Error -S81445:  Unable to log project resumption." & CrLf & ResultData9pt1
-                        MsgBox(E9)
+                    If Not ServerReply.StartsWith("OK") Then
+                        ReplyError = "Error -S81445:  Unable to log project resumption." & CrLf & ServerReply
+                        MsgBox(ReplyError)
                     End If
                 End If
 
                 Project(PCurrent).HoldBy = ""
                 Project(PCurrent).HoldDate = ""
                 Project(PCurrent).HoldReminderDate = ""
-                Project(PCurrent).Log += NewNotes9pt1
+                Project(PCurrent).Log += LogEntry
 
                 MSubject = "Notice of Project " & Project(PCurrent).Number & " Release From Hold"
                 MBody = "Project " & Project(PCurrent).Number & ":  " & Project(PCurrent).Title & CrLf & CrLf
@@ -314,35 +314,35 @@ Partial Public Class Form3
             If ReturnToPending Then
                 If MsgBoxResult.Yes = MsgBox("This will move the project to Pending, which will allow it to be considered for approval.  You will need to reload this in the Pending Projects view to continue editing.  All dates should be reviewed to ensure they are still applicable.  Do you wish to proceed and send the project to Pending now?", vbYesNo, "Return Project to Pending") Then
                     Dim datetext As String = NewNow.ToString
-                    Dim NewNotes9pt1 As String = "This project was returned to Pending by " & UserName & " on " & datetext & " with notes:  " & TextBox1.Text.Replace("—", "-").Replace(Chr(150), "-") & CrLf
+                    Dim LogEntry As String = "This project was returned to Pending by " & UserName & " on " & datetext & " with notes:  " & TextBox1.Text.Replace("—", "-").Replace(Chr(150), "-") & CrLf
                     Dim MSubject As String
                     Dim MBody As String
                     Dim MRecipients As String
                     Dim MFrom As String = ""
 
                     If IEditMode Then
-                        Dim DataIn9pt1 As String
-                        DataIn9pt1 = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
-                        DataIn9pt1 &= ""
-                        DataIn9pt1 &= Chr(3) & Project(PCurrent).Tier & Chr(3) & NewNotes9pt1.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
-                        Dim ResultData9pt1 As String = ""
+                        Dim ServerRequest As String
+                        ServerRequest = "UPDATE_APPROVAL " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & "HOLD" & Chr(3)
+                        ServerRequest &= ""
+                        ServerRequest &= Chr(3) & Project(PCurrent).Tier & Chr(3) & LogEntry.Replace(vbCr, "").Replace(ControlChars.Lf, Chr(4))
+                        Dim ServerReply As String = ""
                         Try
-                            ResultData9pt1 = GetDataGeneral(DataIn9pt1, 30)
+                            ServerReply = GetDataGeneral(ServerRequest, 30)
                         Catch ex As Exception
-                            Error9pt2 = "Error -91444:  Unable to log project resumption." & CrLf & ex.Message
-                            MsgBox(Error9pt2)
+                            SendError = "Error -91444:  Unable to log project resumption." & CrLf & ex.Message
+                            MsgBox(SendError)
                         End Try
 
-                        If Not ResultData9pt1.StartsWith("OK") Then
-                            E9 = "Error -S91445:  Unable to log project resumption." & CrLf & ResultData9pt1
-                            MsgBox(E9)
+                        If Not ServerReply.StartsWith("OK") Then
+                            ReplyError = "Error -S91445:  Unable to log project resumption." & CrLf & ServerReply
+                            MsgBox(ReplyError)
                         End If
                     End If
 
                     Project(PCurrent).HoldBy = ""
                     Project(PCurrent).HoldDate = ""
                     Project(PCurrent).HoldReminderDate = ""
-                    Project(PCurrent).Log += NewNotes9pt1
+                    Project(PCurrent).Log += LogEntry
 
                     MSubject = "Notice of Project " & Project(PCurrent).Number & " Release From Hold"
                     MBody = "Project " & Project(PCurrent).Number & ":  " & Project(PCurrent).Title & CrLf & CrLf
@@ -368,20 +368,20 @@ Partial Public Class Form3
             MoveTo = "\" & newstatus & "\"
             Button1_Click(sender, e)
         Else
-            Dim DataIn9pt1 As String
-            DataIn9pt1 = "MOVE_PROJECT " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & newstatus.ToUpper & Chr(3)
+            Dim ServerRequest As String
+            ServerRequest = "MOVE_PROJECT " & Project(PCurrent).Number & Chr(3) & GetUpdateType() & Chr(3) & newstatus.ToUpper & Chr(3)
 
-            Dim ResultData9pt1 As String = ""
+            Dim ServerReply As String = ""
             Try
-                ResultData9pt1 = GetDataGeneral(DataIn9pt1, 30)
+                ServerReply = GetDataGeneral(ServerRequest, 30)
             Catch ex As Exception
-                Error9pt2 = "Error -01444:  Unable to execute project release." & CrLf & ex.Message
-                MsgBox(Error9pt2)
+                SendError = "Error -01444:  Unable to execute project release." & CrLf & ex.Message
+                MsgBox(SendError)
             End Try
 
-            If Not ResultData9pt1.StartsWith("OK") Then
-                E9 = "Error -S01445:  Unable to execute project release." & CrLf & ResultData9pt1
-                MsgBox(E9)
+            If Not ServerReply.StartsWith("OK") Then
+                ReplyError = "Error -S01445:  Unable to execute project release." & CrLf & ServerReply
+                MsgBox(ReplyError)
             End If
         End If
 

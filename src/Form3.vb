@@ -690,11 +690,11 @@ Partial Public Class Form3
             GFTResult = PathDest
 
             InGFT = True
-            Dim PFTT28 As New Thread(AddressOf GetFileThread) With {
+            Dim FetchThread As New Thread(AddressOf GetFileThread) With {
                 .IsBackground = True
                         }
 
-            PFTT28.Start()
+            FetchThread.Start()
 
             Do While InGFT
                 Application.DoEvents()
@@ -734,11 +734,11 @@ Partial Public Class Form3
             If File.Exists(PathDest) Then File.Delete(PathDest)
             InGFT = True
             Silentize = True
-            Dim PFTT As New Thread(AddressOf GetFileThread) With {
+            Dim FetchThread As New Thread(AddressOf GetFileThread) With {
                 .IsBackground = True
                         }
 
-            PFTT.Start()
+            FetchThread.Start()
 
             ' This loop ends only when InGFT becomes False. DoEvents keeps the window responsive,
             ' but other event handlers can run inside the wait.

@@ -400,20 +400,20 @@ Partial Public Class Form5
     Private Sub ScanPending()
 
         Dim num As Integer
-        Dim Looker As Boolean = True
+        Dim CountFiles As Boolean = True
         num = 0
         On Error Resume Next
         ' Remote modes count loaded pending projects. Local mode counts files in the Pending
         ' folder whose text after the first dot is exactly "DAT", which is case-sensitive.
         If LoadByIP Or LoadBySSL Then
             num = PProject.Length
-            Looker = False
+            CountFiles = False
         Else
             If Not LoadBySSL Then
-                Looker = True
+                CountFiles = True
             End If
         End If
-        If Looker Then
+        If CountFiles Then
             For Each foundfile As String In My.Computer.FileSystem.GetFiles(PMPath & "\Pending\")
                 Dim a As Integer = InStr(foundfile, ".")
                 If foundfile.Substring(a, foundfile.Length - a) = "DAT" Then

@@ -378,18 +378,18 @@ Partial Public Class Form5
                         TotalComplete += 1
                     End If
                 End If
-                Dim Something As String
+                Dim OverdueSummary As String
                 ' Every entry ends in " / " or in two spaces, so dropping the last two characters
                 ' strips the final separator: "Task # 1: Ann / " becomes "Task # 1: Ann ". A
                 ' project with no entries shows "All OK".
                 If OverDueTasks.Length > 2 Then
-                    Something = OverDueTasks.Substring(0, OverDueTasks.Length - 2)
+                    OverdueSummary = OverDueTasks.Substring(0, OverDueTasks.Length - 2)
                 Else
-                    Something = "All OK"
+                    OverdueSummary = "All OK"
                 End If
                 Application.DoEvents()
                 Threading.Thread.Sleep(0)
-                ListBox3.Items.Add(PString & Something)
+                ListBox3.Items.Add(PString & OverdueSummary)
             End If
 
             Application.DoEvents()

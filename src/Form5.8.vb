@@ -371,17 +371,17 @@ Partial Public Class Form5
 
 
     Private Sub Button45_Click(sender As Object, e As EventArgs) Handles Button45.Click
-        Dim Find300 As String
+        Dim SearchText As String
         'Search for item based on text box contents
-        Find300 = CleanInputAll(TextBox14.Text.Trim)
+        SearchText = CleanInputAll(TextBox14.Text.Trim)
         ' Text that is empty after cleaning does nothing, with no message.
-        If Not String.IsNullOrEmpty(Find300) Then
-            Find300 = Find300.Trim.ToUpper
+        If Not String.IsNullOrEmpty(SearchText) Then
+            SearchText = SearchText.Trim.ToUpper
             Dim found As Boolean = False
             For A = 0 To ListBox7.Items.Count - 1
                 ' The search matches anywhere in the stored item, including id, dates, user and
                 ' Chr(4) separators, case-insensitively.
-                If NewsData(A).ToUpper.Contains(Find300) Then
+                If NewsData(A).ToUpper.Contains(SearchText) Then
                     'Found
                     ListBox7.SelectedIndex = A
                     ListBox7.TopIndex = A

@@ -107,16 +107,16 @@ Partial Public Module Module1
         End Sub
 
         Private Sub doChat()
-            Dim chec As Integer = 0
+            Dim ReadsSoFar As Integer = 0
             Dim DataFromClient As String = ""
             Dim responseMsg As String
             Dim n As Integer
             Using tb1 As New TextBox With {.Text = ""}
                 Do While (1)
                     Try
-                        If chec = 0 Then DataFromClient = ""
+                        If ReadsSoFar = 0 Then DataFromClient = ""
                         System.Threading.Thread.Sleep(1)
-                        chec = chec + 1
+                        ReadsSoFar = ReadsSoFar + 1
                         Dim networkStream As NetworkStream = clientSocket.GetStream()
                         Dim bytesFrom(clientSocket.ReceiveBufferSize) As Byte
 
@@ -131,7 +131,7 @@ Partial Public Module Module1
                         n = InStr(DataFromClient, CrLf)
                         If n > 0 Then
                             DataFromClient = DataFromClient.Substring(0, n - 1)
-                            chec = 0
+                            ReadsSoFar = 0
                             Dim ss As Integer = InStr(DataFromClient, " ")
                             Dim reqCom As String
                             Dim reqVar As String

@@ -24,7 +24,7 @@ Partial Public Module Module1
         Dim SpecialControlItem As String = "" 'needed to avoid duplicate multi-edit results
         Dim UpdateType As String
         Dim Revisions As Integer = 0
-        Dim WutCancellation As Boolean = False
+        Dim RedateLogged As Boolean = False
         Dim NewLoop As String = "/"
 
         Dim DelayedTasks() As DelayedTaskUpdate = Nothing
@@ -215,15 +215,15 @@ Partial Public Module Module1
                 Try
                     If String.IsNullOrEmpty(ReportOnly) Then
                         Dim STD As String = "UPDATE_TIMELINE " & PRJ.Number & Chr(3) & UpdateType & Chr(3)
-                        Dim SNEW1 As String = UserName & " triggered timeline re-date on " & NewNow & "." & CrLf
-                        If Not WutCancellation Then
-                            WutCancellation = True
+                        Dim RedateLogLine As String = UserName & " triggered timeline re-date on " & NewNow & "." & CrLf
+                        If Not RedateLogged Then
+                            RedateLogged = True
                         Else
-                            SNEW1 = ""
+                            RedateLogLine = ""
                         End If
                         If IEditMode And Not String.IsNullOrEmpty(TimelineNote) Then
                             Dim ThisData As String = ""
-                            STD &= "MULTI_EDIT" & Chr(3) & TimelineNote.Replace(vbCr, "").Replace(Chr(10), Chr(4)) & Chr(3) & ControlRecord.Replace(vbCr, "").Replace(Chr(10), Chr(4)) & Chr(3) & SNEW1.Replace(vbCr, "").Replace(Chr(10), Chr(4))
+                            STD &= "MULTI_EDIT" & Chr(3) & TimelineNote.Replace(vbCr, "").Replace(Chr(10), Chr(4)) & Chr(3) & ControlRecord.Replace(vbCr, "").Replace(Chr(10), Chr(4)) & Chr(3) & RedateLogLine.Replace(vbCr, "").Replace(Chr(10), Chr(4))
                             ThisData = GetDataGeneral(STD, 30)
                             If Not ThisData.StartsWith("OK") Then
                                 ReportString &= ThisData & CrLf
@@ -356,15 +356,15 @@ Partial Public Module Module1
             If Not String.IsNullOrEmpty(TimelineNote) Then
                 Try
                     Dim STD As String = "UPDATE_TIMELINE " & PRJ.Number & Chr(3) & UpdateType & Chr(3)
-                    Dim SNEW1 As String = UserName & " triggered timeline re-date on " & NewNow & "." & CrLf
-                    If Not WutCancellation Then
-                        WutCancellation = True
+                    Dim RedateLogLine As String = UserName & " triggered timeline re-date on " & NewNow & "." & CrLf
+                    If Not RedateLogged Then
+                        RedateLogged = True
                     Else
-                        SNEW1 = ""
+                        RedateLogLine = ""
                     End If
                     If IEditMode Then
                         Dim ThisData As String = ""
-                        STD &= "MULTI_EDIT" & Chr(3) & TimelineNote.Replace(vbCr, "").Replace(Chr(10), Chr(4)) & Chr(3) & ControlRecord.Replace(vbCr, "").Replace(Chr(10), Chr(4)) & Chr(3) & SNEW1.Replace(vbCr, "").Replace(Chr(10), Chr(4))
+                        STD &= "MULTI_EDIT" & Chr(3) & TimelineNote.Replace(vbCr, "").Replace(Chr(10), Chr(4)) & Chr(3) & ControlRecord.Replace(vbCr, "").Replace(Chr(10), Chr(4)) & Chr(3) & RedateLogLine.Replace(vbCr, "").Replace(Chr(10), Chr(4))
                         ThisData = GetDataGeneral(STD, 30)
                         If Not ThisData.StartsWith("OK") Then
                             ReportString &= ThisData & CrLf

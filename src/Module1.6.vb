@@ -373,15 +373,15 @@ Partial Public Module Module1
         If Not Environment.UserName.ToUpper.Contains("DOE") And Not Environment.UserName.ToUpper.Contains("ROE") Then
             If Application.ProductName.ToUpper.Contains("DEV") Then
 
-                Dim dummy As String = "You are running a Development/Test version of Project Tracker." & CrLf & CrLf &
+                Dim TestVersionNotice As String = "You are running a Development/Test version of Project Tracker." & CrLf & CrLf &
                 "YOU MUST CLOSE REGULAR PROJECT TRACKER BEFORE PROCEEDING" & CrLf & CrLf
-                dummy &= "By default, you will connect to a test database that is relatively filled with crap, but you can change whatever you want.  " & CrLf & CrLf
-                dummy &= "You should not open Setup unless instructed otherwise, as settings for the regular PT client may be unintentionally altered.  "
-                dummy &= "If you are unable to connect to the test database, notify John Doe (it runs on his development computer).  "
-                dummy &= "Nothing you do in the test database will appear in the live database.  " & CrLf & CrLf &
+                TestVersionNotice &= "By default, you will connect to a test database that is relatively filled with crap, but you can change whatever you want.  " & CrLf & CrLf
+                TestVersionNotice &= "You should not open Setup unless instructed otherwise, as settings for the regular PT client may be unintentionally altered.  "
+                TestVersionNotice &= "If you are unable to connect to the test database, notify John Doe (it runs on his development computer).  "
+                TestVersionNotice &= "Nothing you do in the test database will appear in the live database.  " & CrLf & CrLf &
                                             "Do you wish to connect with the test database?"
 
-                If vbNo = MsgBox(dummy, MsgBoxStyle.YesNo) Then
+                If vbNo = MsgBox(TestVersionNotice, MsgBoxStyle.YesNo) Then
                     MsgBox("Program will now terminate.")
                     End
                 End If

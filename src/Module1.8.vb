@@ -579,10 +579,10 @@ Partial Public Module Module1
 
                                 'Maybe It's An Error Message
                                 Dim EncodingUTF8 As New System.Text.UTF8Encoding
-                                Dim Tempis As String = EncodingUTF8.GetString(ProjectReceived)
+                                Dim ReplyText As String = EncodingUTF8.GetString(ProjectReceived)
 
                                 'Not A Server Error Message, Record It And Retry
-                                If Tempis.StartsWith("-BUPKIS") = False Then
+                                If ReplyText.StartsWith("-BUPKIS") = False Then
                                     Throw
                                 End If
 
