@@ -357,9 +357,7 @@ Partial Public Class Form3
             Dim T As String = Project(PCurrent).Description.Replace(Chr(13), "").Replace(Chr(10), "<br>")
             ' Carriage returns are dropped and line feeds become <br>, e.g. "a" CrLf "b" becomes
             ' "a<br>b".
-            Dim blah As String = "<html><body>" & T & "</body></html>"
-
-            Editor1.BodyHtml = (blah)
+            Editor1.BodyHtml = "<html><body>" & T & "</body></html>"
 
         End If
 

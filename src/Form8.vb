@@ -140,8 +140,7 @@ Public Class Form8
         CheckBox8.Checked = Filter.ByActiveDepartment
         CheckBox9.Checked = Filter.ByPriority
         CheckedListBox2.Items.Clear()
-        Dim ProgT As String = ProgramTypes
-        For Each Item In ProgT.Split("\"c)
+        For Each Item In ProgramTypes.Split("\"c)
             If Not String.IsNullOrWhiteSpace(Item) Then CheckedListBox2.Items.Add(Item)
         Next
         For m = 0 To CheckedListBox2.Items.Count - 1
@@ -154,8 +153,7 @@ Public Class Form8
             End If
         Next m
         CheckedListBox3.Items.Clear()
-        Dim Initiat As String = Initiatives
-        For Each Item In Initiat.Split("\"c)
+        For Each Item In Initiatives.Split("\"c)
             If Not String.IsNullOrWhiteSpace(Item) Then CheckedListBox3.Items.Add(Item)
         Next
         For m = 0 To CheckedListBox3.Items.Count - 1

@@ -579,14 +579,12 @@ Label1234:
 
 					Using streamwrite As Stream = New MemoryStream(fullstream)
 						If Secure = False Then
-							Dim tempobject As ProjectType = CType(bf.Deserialize(streamwrite, Handler), ProjectType)
-							TPR1 = tempobject
+							TPR1 = CType(bf.Deserialize(streamwrite, Handler), ProjectType)
 						Else
 							Dim Project1 As String = ""
 							Dim Project2 As String = ""
 							Try
-								Dim tempobject As SecureProjectStructure = CType(bf.Deserialize(streamwrite, Handler), SecureProjectStructure)
-								Dim SPS As SecureProjectStructure = tempobject
+								Dim SPS As SecureProjectStructure = CType(bf.Deserialize(streamwrite, Handler), SecureProjectStructure)
 								BF2 = New BinaryFormatter With {
 									.Binder = New BinderUniversal()
 								}
