@@ -160,7 +160,7 @@ Public Class Form1
         OutsideGroupList = ListOf("OUTG")
         CacheServerList = ListOf("SRVR")
 
-        ' AltApp holds "FAMILY\NAME" entries and one empty slot more than AltAppCount (Form6.3.vb).
+        ' AltApp holds "FAMILY\NAME" entries and one empty slot more than AltAppCount (Form6.AdminSetup.vb).
         AltAppCount = Entries(14).Count
         AltApp = Entries(14).Concat(New String() {Nothing}).ToArray
 
@@ -199,7 +199,7 @@ Public Class Form1
         Try
             SetMeetingProperties(Meeting)
         Catch ex As Exception
-            ' A missing or short code gives the code a new database starts with (Form6.3.vb).
+            ' A missing or short code gives the code a new database starts with (Form6.AdminSetup.vb).
             SetMeetingProperties("W A010 P111 H111")
         End Try
     End Sub

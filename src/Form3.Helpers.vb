@@ -511,7 +511,7 @@ Partial Public Class Form3
 
     ''' <summary>
     ''' Form3_Load always removes the costing page (TabPage16, with the cost table DataGridView3 and
-    ''' the transition plan DataGridView4), so of the costing calls (Form3.4.vb) only this one has
+    ''' the transition plan DataGridView4), so of the costing calls (Form3.UpdateProject.vb) only this one has
     ''' work left: the pricing tab shows the project's prices. The others have no table to fill.
     ''' </summary>
     Private Sub DisplayCosting(ByVal PrjIndex As Integer, ByVal Editable As Boolean)

@@ -44,7 +44,7 @@ Partial Public Class ProjectServer
                         Item.DescriptionFormatted = Unescape(F(4))
                     Case "ATTACH" ' the attachment list
                         Item.Attachments = F(3)
-                    Case "FIELDS" ' "Field" Chr(2) "value", pairs joined by Chr(2) (Form3.22.vb)
+                    Case "FIELDS" ' "Field" Chr(2) "value", pairs joined by Chr(2) (Form3.SaveHandlers.vb)
                         Dim Pairs() As String = F(3).Split(ChrW(2))
                         Dim Boxed As ValueType = Item ' a ValueType variable keeps one box (an Object one is copied on each call)
                         For I As Integer = 0 To Pairs.Length - 2 Step 2
@@ -110,7 +110,7 @@ Partial Public Class ProjectServer
                     Assign(Boxed, Names(I), F(3 + I))
                 Next
                 Item = Boxed
-            Case "UPDATE_MEETING" ' index, date, subject, attendees, notes, log (Form3.22.vb)
+            Case "UPDATE_MEETING" ' index, date, subject, attendees, notes, log (Form3.SaveHandlers.vb)
                 Dim Index As Integer = CInt(Val(F(2)))
                 If Index < 0 OrElse Index > Item.MeetingTotal Then Return "ERROR: Meeting #" & Index + 1 & " does not exist."
                 If Index = Item.MeetingTotal Then Item.MeetingTotal += 1
@@ -277,7 +277,7 @@ Partial Public Class ProjectServer
                     Next
                     Rows(R) = String.Join(ChrW(2), Cells)
                 Next
-            Case "DELETE" ' "/id/id/", log (Form3.21.vb)
+            Case "DELETE" ' "/id/id/", log (Form3.Helpers.vb)
                 Rows.RemoveAll(Function(R) RowId(R) <> "" AndAlso F(3).Contains("/" & RowId(R) & "/"))
             Case "MULTI_EDIT" ' re-dated rows Chr(8)-separated, task "index Chr(2) requested finish" Chr(8)..., log
                 For Each Row As String In F(3).Split({ChrW(8)}, StringSplitOptions.RemoveEmptyEntries)

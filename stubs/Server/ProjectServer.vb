@@ -33,7 +33,7 @@ Public Class ProjectServer
         For Each Folder As String In Folders
             Directory.CreateDirectory(Resolve(Folder))
         Next
-        ' A new folder gets the settings Setup writes for a new database (Form6.3.vb), with this machine
+        ' A new folder gets the settings Setup writes for a new database (Form6.AdminSetup.vb), with this machine
         ' as the server and the user who starts the program as administrator.
         If Not File.Exists(Resolve("MasterSettings.dat")) Then
             If String.IsNullOrEmpty(adminUser) Then adminUser = Environment.UserName

@@ -1,5 +1,5 @@
 ' Stand-in for the wire types of the PrivoLia project server: copies, field for field, of the client's
-' own serialized structures (src/Module1.15.vb ProjectType and SecureProjectStructure, src/Module1.14.vb
+' own serialized structures (src/Module1.DataTypes.vb ProjectType and SecureProjectStructure, src/Module1.HelperClasses.vb
 ' CalendarItemStructure). WireBinder reads the client's files and requests by type keyword, as the
 ' client's BinderUniversal does, and writes these types under the client's names, so the client reads
 ' them with or without its binder.

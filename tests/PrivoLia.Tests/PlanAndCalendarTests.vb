@@ -456,8 +456,8 @@ Public Class PlanTests
     End Sub
 End Class
 
-' The rules the plan rests on: business-day arithmetic with the calendar (Module1, Module1.2),
-' date text (Module1.7), dependency loops (Module1) and re-dating (Module1.2).
+' The rules the plan rests on: business-day arithmetic with the calendar (Module1, Module1.Scheduling),
+' date text (Module1.Setup), dependency loops (Module1) and re-dating (Module1.Scheduling).
 <Collection("Program")>
 Public Class PlanRuleTests
     Public Sub New(Program As ProgramFixture)
@@ -503,7 +503,7 @@ Public Class PlanRuleTests
             End Sub)
     End Sub
 
-    ' Module1.7: CCDate reads M/d/yyyy (a time part is dropped; empty or other text gives NewNow);
+    ' Module1.Setup: CCDate reads M/d/yyyy (a time part is dropped; empty or other text gives NewNow);
     ' DateToString writes a 12-hour time with zero-padded minutes and seconds.
     <Fact>
     Public Sub DatesAreReadAndWrittenAsTheServerKeepsThem()
@@ -530,7 +530,7 @@ Public Class PlanRuleTests
                       TestCircularDependency({PlanRow("1", "2"), PlanRow("2", "3"), PlanRow("3", "2")}, "1")})
     End Sub
 
-    ' Module1.2: re-dating moves each dependent row to the business day after its latest
+    ' Module1.Scheduling: re-dating moves each dependent row to the business day after its latest
     ' predecessor ends and keeps its length in business days; completed rows stay; a loop is
     ' reported.
     <Fact>

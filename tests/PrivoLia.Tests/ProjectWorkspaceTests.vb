@@ -688,7 +688,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Form3.7/3.8): who may approve, hold or reject each tier; approval needs a validation plan and notes.
+    ' Rule (Form3.ApproveProject/RejectAndHold): who may approve, hold or reject each tier; approval needs a validation plan and notes.
     <Fact>
     Public Sub StatusButtonsFollowTheTierRules()
         Dim Numbers() As String = {SubmitProject("Rule tier one", 1), SubmitProject("Rule tier two", 2), SubmitProject("Rule tier three", 3)}
@@ -729,7 +729,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Form3.22/3.20): money and hours boxes take digits, Backspace and one '.'; TextBox125 digits only.
+    ' Rule (Form3.SaveHandlers/GanttMilestones): money and hours boxes take digits, Backspace and one '.'; TextBox125 digits only.
     <Fact>
     Public Sub NumberBoxesTakeOnlyWhatValReads()
         Dim P As String = SubmitProject("Rule keys", 1)
@@ -757,7 +757,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Form3.12/3.21/3.22): a journal cancel restores its box from the snapshot a save renews; pending edits block.
+    ' Rule (Form3.JournalsAndExport/Helpers/SaveHandlers): a journal cancel restores its box from the snapshot a save renews; pending edits block.
     <Fact>
     Public Sub JournalEditsFollowTheSnapshot()
         Dim P As String = SubmitProject("Rule journals", 1)
@@ -842,7 +842,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Module1.5 SendEmail): the addresses sent to the server (EmailDomain, '|', Chr(3)), or the names to Outlook.
+    ' Rule (Module1.Messaging SendEmail): the addresses sent to the server (EmailDomain, '|', Chr(3)), or the names to Outlook.
     <Fact>
     Public Sub SendEmailBuildsTheRecipientAddresses()
         Dim Before As (Outlook As Boolean, Domain As String, Server As String)
