@@ -117,19 +117,19 @@ Public Class LoginForm1
     Private Sub LoginForm1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim fontName As String = Label1.Font.Name
-        Dim fontSize As Integer = CInt(8.25 * DPIScale)
+        Dim boxFontSize As Integer = CInt(8.25 * DPIScale)
         If DPIScale > 1 Then
         End If
-        Dim textboxfontsize As Single = 8.25!
-        Dim texboxfont As New Drawing.Font(fontName, fontSize, FontStyle.Regular)
-        Dim labelFont As New Drawing.Font(fontName, textboxfontsize, FontStyle.Regular)
+        Dim labelFontSize As Single = 8.25!
+        Dim boxFont As New Drawing.Font(fontName, boxFontSize, FontStyle.Regular)
+        Dim labelFont As New Drawing.Font(fontName, labelFontSize, FontStyle.Regular)
 
         Label1.Font = labelFont
         UsernameLabel.Font = labelFont
         PasswordLabel.Font = labelFont
-        DomainNameTextbox.Font = texboxfont
-        UsernameTextBox.Font = texboxfont
-        PasswordTextBox.Font = texboxfont
+        DomainNameTextbox.Font = boxFont
+        UsernameTextBox.Font = boxFont
+        PasswordTextBox.Font = boxFont
 
         ErrorCount = 0
         If Not String.IsNullOrEmpty(SavedUsername) Then
