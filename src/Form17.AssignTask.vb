@@ -169,16 +169,7 @@ Partial Public Class Form17
             ' TaskTotal is a count, and arrays are sized to it as an upper bound. For example,
             ' going from 3 to 4 gives five slots, and the new task sits at PT2 = 3.
             Project(PCurrent).TaskTotal += 1
-            ReDim Preserve Project(PCurrent).TaskRequestFinish(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskNote(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskAssignedOn(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskDescription(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskAssignedTo(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskAssignedBy(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskActualFinish(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskHours(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
+            SizeTaskArrays()
             Dim PT2 As Integer = Project(PCurrent).TaskTotal - 1
             ' Month/day/year with no zero padding, unlike the DateIze format used elsewhere.
             Dim AssignedOn As String = NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year
@@ -221,18 +212,23 @@ Partial Public Class Form17
             Else
                 MsgBox("Error -S86935:  Unable to assign task." & CrLf & GDResult)
                 Project(PCurrent).TaskTotal -= 1
-                ReDim Preserve Project(PCurrent).TaskRequestFinish(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskNote(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskAssignedOn(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskDescription(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskAssignedTo(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskAssignedBy(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskActualFinish(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskHours(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
+                SizeTaskArrays()
             End If
         End If
+    End Sub
+
+    ''' <summary>Sizes the current project's task arrays to TaskTotal as their upper bound, keeping their values.</summary>
+    Private Sub SizeTaskArrays()
+        ReDim Preserve Project(PCurrent).TaskRequestFinish(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskNote(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskAssignedOn(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskDescription(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskAssignedTo(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskAssignedBy(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskActualFinish(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskHours(Project(PCurrent).TaskTotal)
+        ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
     End Sub
 
     Private Sub TabControl1_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TabControl1.GotFocus

@@ -73,16 +73,7 @@ Partial Class Form17
 
             'Get ready to add the task
             Project(PCurrent).TaskTotal += 1
-            ReDim Preserve Project(PCurrent).TaskRequestFinish(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskNote(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskAssignedOn(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskDescription(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskAssignedTo(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskAssignedBy(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskActualFinish(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskHours(Project(PCurrent).TaskTotal)
-            ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
+            SizeTaskArrays()
             ArrayRow = Project(PCurrent).TaskTotal - 1
             Project(PCurrent).TaskAssignedOn(ArrayRow) = DateIze(NewNow)
             TaskID = Guid.NewGuid.ToString
@@ -128,16 +119,7 @@ Partial Class Form17
             Else
                 MsgBox("Unable to assign task.  Please try again later." & CrLf & MQueryResult)
                 Project(PCurrent).TaskTotal -= 1
-                ReDim Preserve Project(PCurrent).TaskRequestFinish(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskNote(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskAssignedOn(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskDescription(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskAssignedTo(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskAssignedBy(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskActualFinish(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskTimePhase(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskHours(Project(PCurrent).TaskTotal)
-                ReDim Preserve Project(PCurrent).TaskID(Project(PCurrent).TaskTotal)
+                SizeTaskArrays()
                 Exit Sub
             End If
 

@@ -351,15 +351,8 @@ Partial Public Class Form3
                 ' Only starting a new meeting asks for confirmation; the edit path was confirmed
                 ' above.
                 If Not EMCheck Then If MsgBoxResult.No = MsgBox("This will start this scheduled project meeting right now.  If all attendees are ready, then please proceed.  Do you wish to proceed and start the meeting now?", MsgBoxStyle.YesNo, "Start Meeting") Then Exit Sub
-                Dim StartMinute As String = NewNow.Minute.ToString
-                ' Pads the minute to two digits. For example, 14:07 gives "2:07 PM".
-                If StartMinute.Length < 2 Then StartMinute = "0" & StartMinute
-                Dim StartTime As String
-                If NewNow.Hour >= 12 Then
-                    StartTime = ((NewNow.Hour + 11) Mod 12 + 1) & ":" & StartMinute & " PM"
-                Else
-                    StartTime = ((NewNow.Hour + 11) Mod 12 + 1) & ":" & StartMinute & " AM"
-                End If
+                ' TimeNow's 12-hour time with a colon. For example, 14:07 gives "2:07 PM".
+                Dim StartTime As String = TimeNow().Replace("_", ":")
                 Dim TempDataLog2 As String = ""
                 If Not EMCheck Then
                     TempDataLog2 &= UserName & " Started a scheduled project meeting on " & NewNow.Month & "/" & NewNow.Day & "/" & NewNow.Year & " at " & StartTime & "." & CrLf

@@ -61,19 +61,8 @@ Partial Public Class Form3
                 Exit Sub
             End If
 
-            Dim ThisMin As String
-            ThisMin = NewNow.Minute.ToString
-            ' Single-digit minutes are padded, so 5 becomes "05". Hours are not padded.
-            If ThisMin.Length < 2 Then ThisMin = "0" & ThisMin
-            Dim ThisTime As String
-            ' This is a 12-hour conversion: 13:07 becomes "1:07 PM", 12:30 "12:30 PM" and 0:05 "12:05 AM".
-            If NewNow.Hour > 12 Then
-                ThisTime = CStr(NewNow.Hour - 12) & ":" & ThisMin & " PM"
-            ElseIf NewNow.Hour = 12 Then
-                ThisTime = "12:" & ThisMin & " PM"
-            Else
-                ThisTime = CStr(If(NewNow.Hour = 0, 12, NewNow.Hour)) & ":" & ThisMin & " AM"
-            End If
+            ' TimeNow's 12-hour time with a colon: 13:07 becomes "1:07 PM", 12:30 "12:30 PM" and 0:05 "12:05 AM".
+            Dim ThisTime As String = TimeNow().Replace("_", ":")
 
             ' Month and day are not zero-padded. The log line ends with CrLf so later entries
             ' start on a new line.

@@ -197,14 +197,12 @@ Partial Public Module Module1
                     If lngFileSize - lngBytesWritten <= 1 And lngFileSize > 0 Or lngFileSize < 1 Then '000-523-i - changed from lngBytesWriten to lngBytesWritten
                         blnFileOK = True
                     Else
-                        ' When the size check fails but nothing at all was written, the result is
-                        ' also reported as failed.
+                        ' A failed size check fails the download; the error text shows only when
+                        ' some bytes were written.
+                        blnFileOK = False
                         If lngBytesWritten > 0 Then
-                            blnFileOK = False
                             Dialog4.Label2.Text = "Error reading file"
                             System.Threading.Thread.Sleep(2)
-                        Else
-                            blnFileOK = False
                         End If
                     End If
                     If Silent = False Then
@@ -872,12 +870,10 @@ SkipThisShit:
                     If lngFileSize - lngBytesWritten <= 1 And lngFileSize > 0 Or lngFileSize < 1 Then
                         blnFileOK = True
                     Else
+                        blnFileOK = False
                         If lngBytesWritten > 0 Then
-                            blnFileOK = False
                             Dialog4.Label2.Text = "Error reading file"
                             System.Threading.Thread.Sleep(2)
-                        Else
-                            blnFileOK = False
                         End If
                     End If
                     If Silent = False Then
