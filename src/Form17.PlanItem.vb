@@ -37,6 +37,7 @@ Partial Class Form17
                 Exit Sub
             Else
                 CloseAfterSave = False 'Since the user just said not to assign
+                If Not String.IsNullOrWhiteSpace(ErrorString) Then MsgBox("The following errors must be corrected before proceeding:" & CrLf & CrLf & ErrorString) : Exit Sub
                 StartDate = "" & Now.Month & "/" & Now.Day & "/" & Now.Year
                 If CCDate(StartDate) < CCDate(FinishDate) Then FinishDate = DateIze(CCDate(StartDate).AddDays(-1 * CCInt(TextBox7.Text)))
             End If
@@ -189,9 +190,9 @@ Partial Class Form17
                 ElseIf EditTalk.Contains(Chr(5)) Then
                     If Not String.IsNullOrEmpty(EditTalk.Split(Chr(5))(1)) Then OutMessage = EditTalk.Split(Chr(5))(1)
                 End If
-                Project(PCurrent).Timeline(UpdateValue) = OutMessage.Replace(vbCr, "").Replace(vbLf, " ")
-                Project(PCurrent).Log &= TimelineLog
             End If
+            Project(PCurrent).Timeline(UpdateValue) = OutMessage.Replace(vbCr, "").Replace(vbLf, " ")
+            Project(PCurrent).Log &= TimelineLog
         End If
 
         If DateTimePicker2.Value.ToShortDateString & Chr(2) & DateTimePicker3.Value.ToShortDateString <> TrackWhatChangedTLItem Then

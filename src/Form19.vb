@@ -484,9 +484,9 @@ Public Class Form19
             TempString = "Error -12321:  " & ex.Message
         End Try
 
-        ' A reply starting with "E", including the local error text above, leaves SavedTemplates
-        ' unchanged. Any other reply replaces it.
-        If Not TempString.StartsWith("E") Then
+        ' A reply starting with "E" that holds no Chr(6) (no template list), including the local error
+        ' text above, leaves SavedTemplates unchanged. Any other reply replaces it.
+        If Not TempString.StartsWith("E") OrElse TempString.Contains(Chr(6)) Then
             SavedTemplates = TempString
             Try
                 ' The template list on Form3 is refreshed only when InEditForm is set.

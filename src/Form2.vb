@@ -436,7 +436,7 @@ Partial Public Class Form2
                         ModDraft = True
 
                         Using fstream As FileStream = New FileStream(PMPath & "\Drafts\" & UserName & "-Draft" & ".DAT", FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                            Dim bFormatter As New BinaryFormatter
+                            Dim bFormatter As New BinaryFormatter With {.Binder = New BinderUniversal}
                             Dim theObj As Object
                             theObj = bFormatter.Deserialize(fstream, DraftHeaders)
                             TProject = CType(theObj, ProjectType)

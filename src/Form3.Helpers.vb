@@ -486,7 +486,7 @@ Partial Public Class Form3
         AddingAttachments = True
         For Each Source As String In Files
             Dim Name As String = Path.GetFileName(Source)
-            Dim Listed() As TreeNode = TreeView1.Nodes.Find("", True).Where(Function(N) N.ImageIndex = 1 AndAlso N.Text.ToUpper = Name.ToUpper).ToArray
+            Dim Listed() As TreeNode = AllNodes(TreeView1.Nodes).Where(Function(N) N.ImageIndex = 1 AndAlso N.Text.ToUpper = Name.ToUpper).ToArray
             If Listed.Length > 0 AndAlso MsgBoxResult.No = MsgBox("An attachment named " & Name & " already exists.  Do you want to replace it?", MsgBoxStyle.YesNo) Then Continue For
             Try
                 If LoadBySSL Then
@@ -638,8 +638,14 @@ Partial Public Class Form3
     ''' that are not plan rows, and completed ones under "Hide Completed Items", stay hidden so the
     ''' index holds), then with "Show Other Tasks" the tasks no plan row points to, then the
     ''' ">End" row with the requested completion date. FillGantt draws the phases (and with
-    ''' "Show Tasks" the tasks) as bars in GanttChart1.
+    ''' "Show Tasks" the tasks) as bars in GanttChart1. A planned resource is shown in parentheses, an
+    ''' assigned task's (a row linked to a task, or another task) without.
     ''' </summary>
+    ''' <summary>Every node of the tree, each level before its children (Nodes.Find does not take an empty key).</summary>
+    Private Function AllNodes(Nodes As TreeNodeCollection) As TreeNode()
+        Return Nodes.Cast(Of TreeNode).Concat(Nodes.Cast(Of TreeNode).SelectMany(Function(N) AllNodes(N.Nodes))).ToArray
+    End Function
+
     Private Sub SetupTimeline(ByVal FillTable As Boolean, ByVal FillGantt As Boolean)
         If PCurrent < 0 Then Exit Sub
         Dim Lines() As String = If(Project(PCurrent).Timeline, New String() {})
@@ -659,7 +665,7 @@ Partial Public Class Form3
                     TaskNo = ">" & (CCInt(f(0).Substring(1)) + 1)
                     Linked.Add(f(0))
                 End If
-                DataGridView6.Rows.Add(f(0), If(f(2) = "Phase", f(1), Phase), If(f(2) = "Phase", "", f(1)), f(2), f(3), f(4), f(5), If(f(6) = "", "", "(" & f(6) & ")"), TaskNo, f(7), f(8), f(9), f(10))
+                DataGridView6.Rows.Add(f(0), If(f(2) = "Phase", f(1), Phase), If(f(2) = "Phase", "", f(1)), f(2), f(3), f(4), f(5), If(f(6) = "" OrElse f(0).StartsWith(">"), f(6), "(" & f(6) & ")"), TaskNo, f(7), f(8), f(9), f(10))
                 If Not f(0).StartsWith(">") AndAlso f(0) <> "" Then DataGridView6.Rows(i).Cells(0).Style.BackColor = GetColorByName(f(0))
                 If Not Shows(i) Then Hidden.Add(i)
             Next
@@ -669,7 +675,7 @@ Partial Public Class Form3
                         If Linked.Contains(">" & t) OrElse StringSafe(.TaskNote(t)).Contains(Chr(8)) Then Continue For
                         Dim Owner As String = (StringSafe(.TaskAssignedTo(t)) & Chr(3)).Split(Chr(3))(0)
                         DataGridView6.Rows.Add("", "Other", StringSafe(.TaskDescription(t)).Split(ChrW(10))(0).Trim, "Task", .TaskAssignedOn(t), .TaskRequestFinish(t),
-                            If(.TaskHours Is Nothing OrElse t >= .TaskHours.Length, "", .TaskHours(t).ToString), If(Owner = "", "", "(" & Owner & ")"), ">" & (t + 1), "", "", "",
+                            If(.TaskHours Is Nothing OrElse t >= .TaskHours.Length, "", .TaskHours(t).ToString), Owner, ">" & (t + 1), "", "", "",
                             If(String.IsNullOrEmpty(.TaskActualFinish(t)), "", "Complete"))
                     Next
                 End With

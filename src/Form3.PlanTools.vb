@@ -42,10 +42,11 @@ Partial Public Class Form3
         Dim Money As String = ""
         Dim ThisName As String = ""
         If MsgBoxResult.Yes <> MsgBox(MsgString1, MsgBoxStyle.YesNo, "Rebuild Attachment List") Then Exit Sub
+        If Not IO.Directory.Exists(FS) Then MsgBox("Unable to read the attachment folder " & FS & ".") : Exit Sub
         Dim Foundnode As Boolean
         For Each FoundFile As String In My.Computer.FileSystem.GetFiles(FS, FileIO.SearchOption.SearchTopLevelOnly)
             Foundnode = False
-            For Each F As TreeNode In TreeView1.Nodes.Find("", True)
+            For Each F As TreeNode In AllNodes(TreeView1.Nodes)
                 ' The file name alone, whichever separator the system puts in the path.
                 ThisName = IO.Path.GetFileName(FoundFile)
                 ' A file counts as already listed when its name appears anywhere in an attachment
@@ -73,10 +74,10 @@ Partial Public Class Form3
         ' This trims the trailing "; ", so "a.pdf; b.doc; " becomes "a.pdf; b.doc".
         If NewNames.Length > 2 Then NewNames = NewNames.Substring(0, NewNames.Length - 2)
 
-        ' Find returns an array, so removing nodes inside this loop does not disturb the
+        ' AllNodes returns an array, so removing nodes inside this loop does not disturb the
         ' iteration. A node is removed only when no file with exactly its text exists in the
         ' project folder.
-        For Each Ftoremove As TreeNode In TreeView1.Nodes.Find("", True)
+        For Each Ftoremove As TreeNode In AllNodes(TreeView1.Nodes)
             If Ftoremove.ImageIndex = 1 And Not File.Exists(FS & "\" & Ftoremove.Text) Then
                 Money &= Ftoremove.Text & "; "
                 Ftoremove.Remove()
@@ -223,9 +224,9 @@ Partial Public Class Form3
         Catch ex As Exception
             ReSp = "Error:  " & ex.Message
         End Try
-        ' Any reply starting with "E" is shown as an error, including the caught exception text.
-        ' Any other reply replaces SavedTemplates as the new list.
-        If ReSp.StartsWith("E") Then MsgBox(ReSp) : Exit Sub
+        ' A reply starting with "E" that holds no Chr(6) (no template list) is shown as an error,
+        ' including the caught exception text. Any other reply replaces SavedTemplates as the new list.
+        If ReSp.StartsWith("E") AndAlso Not ReSp.Contains(Chr(6)) Then MsgBox(ReSp) : Exit Sub
         SavedTemplates = ReSp
         SetUpTimelineTemplates(False)
     End Sub

@@ -277,7 +277,7 @@ Partial Public Class Form3
             Case 0
                 If Not String.IsNullOrEmpty(NowFile) Then
                     Dim FoundNodes() As TreeNode
-                    FoundNodes = TreeView1.Nodes.Find("", True)
+                    FoundNodes = AllNodes(TreeView1.Nodes)
                     For Each ActNode In FoundNodes
                         If ActNode.Text.Trim.ToUpper = NowFile.Trim.ToUpper Then
                             ActNode.BackColor = Color.Yellow

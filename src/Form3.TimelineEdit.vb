@@ -235,7 +235,7 @@ Partial Public Class Form3
                             disqualifyList = disqualifyList & "(" & Stringize(cA.Cells(8).Value).Replace(">", "").Trim & "):  Non-associated task" & CrLf
                         End If
                     End If
-                    If Stringize(cA.Cells(2).Value) = "Task" And Not Stringize(cA.Cells(6).Value).Contains("(") Then
+                    If Stringize(cA.Cells(3).Value) = "Task" And Not Stringize(cA.Cells(7).Value).Contains("(") Then
                         'disqualify. assigned task.
                         If Not disqualify.Contains("/" & cA.Index & "/") Then
                             disqualify = disqualify & cA.Index & "/"

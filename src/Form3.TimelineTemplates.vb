@@ -29,9 +29,9 @@ Partial Public Class Form3
             End Try
 
 
-            ' Any reply starting with "E", including the caught-exception text, leaves
-            ' SavedTemplates unchanged.
-            If ret.StartsWith("E") Then
+            ' A reply starting with "E" that holds no Chr(6) (no template list), including the
+            ' caught-exception text, leaves SavedTemplates unchanged.
+            If ret.StartsWith("E") AndAlso Not ret.Contains(Chr(6)) Then
             Else
                 SavedTemplates = ret
             End If

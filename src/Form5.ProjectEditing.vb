@@ -246,7 +246,7 @@ Partial Public Class Form5
                     Else
                         Try
                             Using file As New System.IO.FileStream(spcl, IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
-                                Dim binary As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                                Dim binary As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New BinderUniversal}
                                 AProject(PrjNo) = CType(binary.Deserialize(file, spclHeaderHandler), ProjectType)
                             End Using
                         Catch ex As Exception

@@ -165,7 +165,7 @@ Public Class Form9
 
                         End If
 
-                        Result = Result + System.Text.Encoding.UTF8.GetString(tempBuffer)
+                        Result = Result + System.Text.Encoding.UTF8.GetString(tempBuffer, 0, i)
 
                         'Extend Buffer Space
                         ReDim Preserve ResultBuffer(ResultBufferBufferCount + i)
@@ -179,7 +179,6 @@ Public Class Form9
                             Exit While
                         End If
                     End While
-                    Result = Result.Substring(0, Result.Length - 1)
                 Else
                     ' Server was not active.
                     If ((Not LoadBySSL) AndAlso Not stream.CanRead) OrElse ((LoadBySSL) AndAlso Not sslStream.CanRead) Then

@@ -565,6 +565,11 @@ Friend NotInheritable Class BinderUniversal
             typeToDeserialize = Type.GetType(String.Format("{0}, {1}", typeName, currentAssembly))
         End If
 
+        ' Only the program's own types are read. Any other type the data names is refused instead of
+        ' being loaded from the assembly the data names.
+        If typeToDeserialize Is Nothing OrElse typeToDeserialize.Assembly IsNot GetType(BinderUniversal).Assembly Then
+            Throw New SerializationException("Type not allowed: " & typeName)
+        End If
         Return typeToDeserialize
     End Function
 End Class

@@ -192,7 +192,7 @@ Partial Module Module1
             Else
                 Do Until CommaFirst <= 0
                     SingleRecip = Trim(RecipString.Substring(0, CommaFirst - 1))
-                    RecipString = RecipString.Substring(CommaFirst + 1, RecipString.Length - CommaFirst - 1)
+                    RecipString = RecipString.Substring(CommaFirst, RecipString.Length - CommaFirst)
                     CommaFirst = InStr(RecipString, ",")
                     Try
                         oneRecipient = RecipientCollection.Add(SingleRecip)
@@ -346,7 +346,7 @@ Partial Module Module1
                     Do Until Slot <= 0
                         Try
                             SingleRecip = Trim(ListString.Substring(0, Slot - 1))
-                            ListString = ListString.Substring(Slot + 1, ListString.Length - Slot - 1)
+                            ListString = ListString.Substring(Slot, ListString.Length - Slot)
                             Slot = InStr(ListString, ",")
                         Catch
                             Exit Do

@@ -384,6 +384,7 @@ Partial Public Module Module1
             Next
         End If
 
+        If Not String.IsNullOrEmpty(ReportString) Then MsgBox("Unable to save the timeline re-date:" & CrLf & CrLf & ReportString)
         Return NewTimeline
     End Function
 

@@ -97,7 +97,7 @@ Partial Public Module Module1
             Day1 = Day2
             Day2 = TempDate
         End If
-        Dim RelevantCalendarItems As List(Of CalendarItemStructure) = DetermineRelevantCalendarItems(Day1.AddDays(-10), Day2.AddDays(10))
+        Dim RelevantCalendarItems As List(Of CalendarItemStructure) = DetermineRelevantCalendarItems(Day2.AddDays(-10), Day1.AddDays(10))
         Day1 = FixBusinessDate(Day1, False)
 
         Dim counter As Integer = 0

@@ -16,7 +16,8 @@ Public Class PlanTests
 
     ' Plan rows added in Form17 (business-day dates; a dependent row starts the
     ' business day after its predecessor ends), edited (the dependent row follows) and deleted
-    ' with Form17's Delete (Form3's Timer13 and Delete button).
+    ' with Form17's Delete (Form3's Timer13 and Delete button); a task marked complete
+    ' instead of assigned still needs its description.
     <Fact>
     Public Sub PlanRowsAreAddedEditedAndDeleted()
         Dim Num As String = ActiveProject()
@@ -41,11 +42,23 @@ Public Class PlanTests
         End Sub)
         Wait(Function() Row(Num, Part) Is Nothing)
         Assert.NotNull(Row(Num, Phase))
+        Dim Count As Integer = Rows(Num).Length
+        UI.Run(Sub()
+            Press(F3.Button78)
+            F17.ComboBox2.Text = "Task"
+            F17.ComboBox1.Text = "Complete"
+            UI.Answers.Enqueue("Yes")
+            Press(F17.Button16)
+            Assert.Contains("The Item Description cannot be blank.", UI.Messages.Last)
+            F17.Close()
+        End Sub)
+        Assert.Equal(Count, Rows(Num).Length)
         CloseForm3()
     End Sub
 
     ' Rows moved up, copied and pasted at the end, cut and pasted at the top, and
-    ' several rows edited at once (only the field the user changed is marked).
+    ' several rows edited at once (only the field the user changed is marked); an assigned task
+    ' is left out of a multi-edit.
     <Fact>
     Public Sub PlanRowsAreMovedCopiedAndMultiEdited()
         Dim Num As String = ActiveProject()
@@ -88,6 +101,24 @@ Public Class PlanTests
             Press(F17.Button5)
         End Sub)
         Assert.Equal({"7", "7", "0"}, {Row(Num, First)(5), Row(Num, Second)(5), Row(Num, Copy(8))(5)})
+        UI.Run(Sub()
+            Press(F3.Button78)
+            F17.ComboBox2.Text = "Task"
+            F17.TextBox5.Text = "Pack"
+            F17.ComboBox4.SelectedItem = "ENG2"
+            F17.DateTimePicker2.Value = Monday
+            F17.TextBox8.Text = "2"
+            UI.Answers.Enqueue("Yes")
+            Press(F17.Button16)
+        End Sub)
+        Dim Packed() As String = Rows(Num).Last
+        Assert.StartsWith(">", Packed(0))
+        UI.Run(Sub()
+            SelectRows(First, Packed(8))
+            UI.Answers.Enqueue("No")
+            Press(F3.Button79)
+            Assert.Contains(Packed(8) & ":  Assigned task", UI.Messages.Last)
+        End Sub)
         CloseForm3()
     End Sub
 
@@ -495,10 +526,10 @@ Public Class PlanRuleTests
                               Added(M(11), 1, "BOB"), Added(M(11), 1, "ANN"), Added(M(18), -8, "ANN")})
                 Assert.Equal({M(6), M(1), M(4), M(9), M(19), M(21)},
                              {FixBusinessDate(M(6)), FixBusinessDate(M(3)), FixBusinessDate(M(3), True), FixBusinessDate(M(9)), FixBusinessDate(M(20)), FixBusinessDate(M(20), True)})
-                Assert.Equal({5, 5, 4, 4, 6, 5},
+                Assert.Equal({5, 5, 4, 4, 6, 5, 19},
                              {BusinessDaysBetweenDates(M(25), New Date(2030, 4, 1), "ANN"), BusinessDaysBetweenDates(New Date(2030, 4, 1), M(25), "ANN"),
                               BusinessDaysBetweenDates(M(18), M(25), "ANN"), BusinessDaysBetweenDates(M(25), M(30), "ANN"),
-                              BusinessDaysBetweenDates(M(4), M(11), "BOB"), BusinessDaysBetweenDates(M(4), M(11), "ANN")})
+                              BusinessDaysBetweenDates(M(4), M(11), "BOB"), BusinessDaysBetweenDates(M(4), M(11), "ANN"), BusinessDaysBetweenDates(M(1), M(29), "ANN")})
                 Assert.Equal({True, False, True, False}, {IsTodayABusinessDay(M(21), "ANN"), IsTodayABusinessDay(M(20), "ANN"), IsTodayABusinessDay(M(9), "BOB"), IsTodayABusinessDay(M(10), "BOB")})
             End Sub)
     End Sub
@@ -532,7 +563,7 @@ Public Class PlanRuleTests
 
     ' Module1.Scheduling: re-dating moves each dependent row to the business day after its latest
     ' predecessor ends and keeps its length in business days; completed rows stay; a loop is
-    ' reported.
+    ' reported, and so is a re-date the server refuses.
     <Fact>
     Public Sub RedatingMovesDependentRowsAfterTheirPredecessors()
         WithCalendar({}, Sub()
@@ -545,6 +576,8 @@ Public Class PlanRuleTests
             Dim Looped() As String = {PlanRow("1", "2", Days:="1"), PlanRow("2", "1", Days:="1")}
             RedateTimeline(Looped, Report, New ProjectType With {.Number = "1", .Timeline = Looped})
             Assert.Equal("There is a circular loop in dependencies.", Report)
+            RedateTimeline(Plan, "", New ProjectType With {.Number = "999999", .Timeline = Plan})
+            Assert.Contains("Unable to save the timeline re-date", UI.Messages.Last)
         End Sub)
     End Sub
 End Class

@@ -313,11 +313,12 @@ Public Class ProjectWorkspaceTests
                        Assert.Contains("The meeting cannot end before it begins.", UI.Messages.Last)
                        F3.DateTimePicker2.Value = Day.AddHours(14)
                        F3.DateTimePicker3.Value = Day.AddHours(15)
+                       F3.TextBox9.Text = "JANE" & M & ",KIM"
                        Click(F3.Button22)
                    End Sub)
             Assert.Equal(2, Invites().Count)
             Assert.Equal(3, Saved("Pending", M).MeetingTotal)
-            Assert.Contains(Invites(), Function(T) T.Contains("Start: " & Day.AddHours(14).ToString("yyyy-MM-dd'T'HH:mm")))
+            Assert.Contains(Invites(), Function(T) T.Contains("Start: " & Day.AddHours(14).ToString("yyyy-MM-dd'T'HH:mm")) AndAlso T.Contains("To: JANE" & M & "; KIM" & vbCrLf))
         Finally
             CloseWorkspace()
         End Try
@@ -386,7 +387,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Folder and file added (Button86/17, Dialog4), list rebuilt (47), scope of work named (57, Dialog7).
+    ' Folder and file added (Button86/17, Dialog4), list rebuilt (47; not while its folder cannot be read), scope of work named (57, Dialog7).
     <Fact>
     Public Sub AttachmentsAreAddedRebuiltAndNamedScopeOfWork()
         Dim A As String = SubmitProject("Attached bracket", 1), Progress As String = ""
@@ -412,6 +413,11 @@ Public Class ProjectWorkspaceTests
             File.WriteAllText(Path.Combine(Share, "notes.txt"), "found on the share")
             Act("Yes", Sub() Click(F3.Button47))
             Assert.Contains("added to the attachment list:" & vbCrLf & vbCrLf & "notes.txt", UI.Messages.Last)
+            Assert.Equal("Drawings" & ChrW(2) & "bracket.txt/notes.txt", Saved("Pending", A).Attachments)
+            Directory.Move(Share, Share & "-away")
+            Act("Yes", Sub() Click(F3.Button47))
+            Directory.Move(Share & "-away", Share)
+            Assert.Contains("Unable to read the attachment folder", UI.Messages.Last)
             Assert.Equal("Drawings" & ChrW(2) & "bracket.txt/notes.txt", Saved("Pending", A).Attachments)
             OnDialog(Sub(F)
                          Dim D As Dialog7 = F
@@ -866,10 +872,10 @@ Public Class ProjectWorkspaceTests
             Dim Relayed As Integer = Directory.GetFiles(Outbox).Length
             UI.Run(Sub()
                        DoNotUseOutlook = False
-                       SendEmail("Rule mail Outlook", "Body", "", "JANE, KIM", "", False)
+                       SendEmail("Rule mail Outlook", "Body", "", "JANE,KIM, AL", "", False)
                    End Sub)
             Assert.Equal(Relayed, Directory.GetFiles(Outbox).Length)
-            Assert.Contains(Directory.GetFiles(Outlook, "Mail-*.txt").Select(AddressOf File.ReadAllText), Function(T) T.Contains("Subject: Rule mail Outlook" & vbCrLf & "To: JANE; KIM"))
+            Assert.Contains(Directory.GetFiles(Outlook, "Mail-*.txt").Select(AddressOf File.ReadAllText), Function(T) T.Contains("Subject: Rule mail Outlook" & vbCrLf & "To: JANE; KIM; AL"))
         Finally
             UI.Run(Sub()
                        DoNotUseOutlook = Before.Outlook : EmailDomain = Before.Domain : MailServer = Before.Server

@@ -528,8 +528,8 @@ Public Class RequestRuleTests
     End Sub
 
     ' A type name from another program version or from the server maps onto the program's own
-    ' type; the training and maintenance types of other programs map to none, anything else to the
-    ' name in this assembly.
+    ' type, anything else to the name in this assembly; the training and maintenance types of other
+    ' programs, and any type outside this assembly, are refused (so is data holding one).
     <Fact>
     Public Sub BinderMapsTypeNamesOntoTheProgramsTypes()
         Dim Binder As New BinderUniversal
@@ -538,10 +538,12 @@ Public Class RequestRuleTests
             {"Tracker.Module1+ProtoStatusStructure", GetType(ProtoStatusStructure)}, {"Old.MEETING_TYPE", GetType(Meeting_Type)},
             {"PrivoLiaServer.SecureProjectStructure", GetType(SecureProjectStructure)}, {"X.SOT+SendObjectType", GetType(SOT.SendObjectType)},
             {"X.TransitionStructure", GetType(TransitionStructure)}, {"PrivoLiaServer.CalendarItemStructure", GetType(CalendarItemStructure)},
-            {"Safety.TrainingRecordType", Nothing}, {"Safety.MsdsRecordType", Nothing}, {"Plant.MaintenanceRequestStructure", Nothing},
-            {"PrivoLia.Form2", GetType(Form2)}, {"System.String", Nothing}}
+            {"PrivoLia.Form2", GetType(Form2)}}
         For Each Item In Cases
             Assert.Equal(Item.Value, Binder.BindToType("Other, Version=1.0.0.0", Item.Key))
+        Next
+        For Each Refused As String In {"Safety.TrainingRecordType", "Safety.MsdsRecordType", "Plant.MaintenanceRequestStructure", "System.String"}
+            Assert.Throws(Of Runtime.Serialization.SerializationException)(Function() Binder.BindToType("Other, Version=1.0.0.0", Refused))
         Next
         Dim Original As ProjectType = NewProject("Round trip", 5)
         AddTask(Original, "ANN", 2, 1.5)
@@ -553,6 +555,10 @@ Public Class RequestRuleTests
             Dim Copy As ProjectType = Formatter.Deserialize(Stream)
             Assert.Equal({Original.Title, Original.RequestedDate, "ANN"}, {Copy.Title, Copy.RequestedDate, Copy.TaskAssignedTo(0)})
             Assert.Equal(1.5, Copy.TaskHours(0))
+            Stream.SetLength(0)
+            Formatter.Serialize(Stream, New List(Of String) From {"Round trip"})
+            Stream.Position = 0
+            Assert.Throws(Of Runtime.Serialization.SerializationException)(Function() Formatter.Deserialize(Stream))
         End Using
     End Sub
 
