@@ -633,6 +633,11 @@ Partial Public Class Form3
         If TopRow > 0 AndAlso TopRow < DataGridView1.Rows.Count Then DataGridView1.FirstDisplayedScrollingRowIndex = TopRow
     End Sub
 
+    ''' <summary>Every node of the tree, each level before its children (Nodes.Find does not take an empty key).</summary>
+    Private Function AllNodes(Nodes As TreeNodeCollection) As TreeNode()
+        Return Nodes.Cast(Of TreeNode).Concat(Nodes.Cast(Of TreeNode).SelectMany(Function(N) AllNodes(N.Nodes))).ToArray
+    End Function
+
     ''' <summary>
     ''' Shows the project plan. FillTable rebuilds DataGridView6: grid row i is Timeline(i) (rows
     ''' that are not plan rows, and completed ones under "Hide Completed Items", stay hidden so the
@@ -641,11 +646,6 @@ Partial Public Class Form3
     ''' "Show Tasks" the tasks) as bars in GanttChart1. A planned resource is shown in parentheses, an
     ''' assigned task's (a row linked to a task, or another task) without.
     ''' </summary>
-    ''' <summary>Every node of the tree, each level before its children (Nodes.Find does not take an empty key).</summary>
-    Private Function AllNodes(Nodes As TreeNodeCollection) As TreeNode()
-        Return Nodes.Cast(Of TreeNode).Concat(Nodes.Cast(Of TreeNode).SelectMany(Function(N) AllNodes(N.Nodes))).ToArray
-    End Function
-
     Private Sub SetupTimeline(ByVal FillTable As Boolean, ByVal FillGantt As Boolean)
         If PCurrent < 0 Then Exit Sub
         Dim Lines() As String = If(Project(PCurrent).Timeline, New String() {})
