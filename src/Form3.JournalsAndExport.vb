@@ -195,6 +195,7 @@ Partial Public Class Form3
     ''' </summary>
     Private Sub Button27_Click_1(sender As Object, e As EventArgs) Handles Button27.Click
         Form8.ShowDialog()
+        Form8.Dispose()
         System.Windows.Forms.Application.DoEvents()
         SetButtonColor()
         System.Windows.Forms.Application.DoEvents()

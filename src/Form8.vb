@@ -372,6 +372,6 @@ Public Class Form8
     ''' Disposes the form once closed, so it cannot be shown again.
     ''' </summary>
     Private Sub Form8_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
-        MyBase.Dispose()
+        If Not Modal Then MyBase.Dispose() ' as a dialog it is disposed by its caller; Mono never ends a dialog disposed while closing
     End Sub
 End Class
