@@ -209,7 +209,7 @@ Partial Public Class Form3
 
         Dim Permit As Boolean = False
         Dim ReturnToPending As Boolean = False
-        If Project(PCurrent).Tier = 1 Then
+        If Project(PCurrent).Tier = 1 Or Project(PCurrent).Tier = 4 Then
             If IsEng Or IsAdmin Then
                 Permit = True
             Else
@@ -218,7 +218,7 @@ Partial Public Class Form3
             End If
         End If
 
-        If Project(PCurrent).Tier = 2 Then
+        If Project(PCurrent).Tier = 2 Or Project(PCurrent).Tier = 5 Then
             If IsAdmin Then
                 Permit = True
             Else
@@ -227,7 +227,7 @@ Partial Public Class Form3
             End If
         End If
 
-        If Project(PCurrent).Tier = 3 Then
+        If Project(PCurrent).Tier = 3 Or Project(PCurrent).Tier = 6 Then
             If IsAdmin Then
                 Permit = True
             Else

@@ -54,6 +54,7 @@ Partial Public Class Form5
                         FileExists = ex.Message
                     End Try
                 End If
+                If Not FileExists.StartsWith("TRUE") Then Throw New Exception(FileExists)
             Catch ex As Exception
                 If LoadBySSL = True Then
                     Cursor = System.Windows.Forms.Cursors.Default

@@ -188,8 +188,8 @@ Public Class Form7
                                         End If
                                     End If
                                 Next
-                                If Not Found Then AddProject(AProject, LPT)
                             End If
+                            If Not Found Then AddProject(AProject, LPT)
                         Case "PENDING"
                             If PProject.Length > 0 Then
                                 For i As Integer = 0 To PProject.Length - 1
@@ -201,8 +201,8 @@ Public Class Form7
                                         End If
                                     End If
                                 Next
-                                If Not Found Then AddProject(PProject, LPT)
                             End If
+                            If Not Found Then AddProject(PProject, LPT)
                         Case "REJECTED"
                             If RProject.Length > 0 Then
                                 For i As Integer = 0 To RProject.Length - 1
@@ -214,8 +214,8 @@ Public Class Form7
                                         End If
                                     End If
                                 Next
-                                If Not Found Then AddProject(RProject, LPT)
                             End If
+                            If Not Found Then AddProject(RProject, LPT)
                         Case "COMPLETED"
                             If FProject.Length > 0 Then
                                 For i As Integer = 0 To FProject.Length - 1
@@ -227,8 +227,8 @@ Public Class Form7
                                         End If
                                     End If
                                 Next
-                                If Not Found Then AddProject(FProject, LPT)
                             End If
+                            If Not Found Then AddProject(FProject, LPT)
                         Case "HOLD"
                             If HProject.Length > 0 Then
                                 For i As Integer = 0 To HProject.Length - 1
@@ -240,8 +240,8 @@ Public Class Form7
                                         End If
                                     End If
                                 Next
-                                If Not Found Then AddProject(HProject, LPT)
                             End If
+                            If Not Found Then AddProject(HProject, LPT)
                     End Select
                     ' The project is new or has changed status, so it is removed from the other
                     ' lists. For status PENDING the list becomes

@@ -24,7 +24,7 @@ Partial Module Module1
         Else
             If System.Environment.UserName.ToUpper = "JDOE" Then Exit Sub
             Try
-                Dim MessageFields As String = DueDate & Chr(2) & DueDate & Chr(2) & Subject & Chr(2) & Message.Replace(vbCr, "").Replace(vbLf, Chr(4)) & "" & Recipient & Chr(2) & Chr(2) & UserName & "@" & EmailDomain & Chr(2) & TaskID & Chr(2) & "1" & Chr(2) & "N"
+                Dim MessageFields As String = DueDate & Chr(2) & DueDate & Chr(2) & Subject & Chr(2) & Message.Replace(vbCr, "").Replace(vbLf, Chr(4)) & Chr(2) & Recipient & Chr(2) & Chr(2) & UserName & "@" & EmailDomain & Chr(2) & TaskID & Chr(2) & "1" & Chr(2) & "N"
                 Dim ResponseInfo As String = GetDataGeneral("SEND_TASK " & MessageFields & CrLf, 30)
                 If ResponseInfo <> "OK" Then Throw New Exception(ResponseInfo)
             Catch ex As Exception
@@ -46,7 +46,7 @@ Partial Module Module1
             If NeedRoom Then Rooms = "\"
             Dim email As String
             Dim pos_chevron As Integer
-            For I As Integer = 1 To GalForCurrentUser.AddressEntries.Count - 1
+            For I As Integer = 1 To GalForCurrentUser.AddressEntries.Count
                 email = GalForCurrentUser.AddressEntries(I).Address
                 pos_chevron = InStrRev(email, "=")
                 email = Trim(UCase(email.Substring(pos_chevron, email.Length - pos_chevron)))
@@ -70,7 +70,7 @@ Partial Module Module1
             Dim OutlookNamespace As Outlook.NameSpace
             Dim ContDef As Outlook.MAPIFolder
             Dim ContItms As Outlook.Items
-            Dim ContEntry As Outlook.ContactItem
+            Dim ContEntry As Object
             Dim ContCount As Short
             OutlookApp = New Outlook.Application
             OutlookNamespace = OutlookApp.GetNamespace("MAPI")
@@ -81,7 +81,7 @@ Partial Module Module1
             Do While Not ContEntry Is Nothing
                 ContCount = ContCount + 1
                 EmailAdd = ""
-                EmailAdd = Trim(UCase(ContEntry.Email1Address))
+                If TypeOf ContEntry Is Outlook.ContactItem Then EmailAdd = Trim(UCase(ContEntry.Email1Address))
                 If Not String.IsNullOrEmpty(EmailAdd) Then
                     Dim Where As Integer = InStr(EmailAdd, "@")
                     If EmailAdd.Substring(Where, EmailAdd.Length - Where) = Trim(UCase(Form6.TextBox2.Text)) Then
@@ -479,7 +479,7 @@ Partial Module Module1
                 Recipient = Recipient & "@" & EmailDomain
             End If
             Try
-                Dim MessageFields As String = DueDate & Chr(2) & DueDate & Chr(2) & Subject & Chr(2) & Message.Replace(vbCr, "").Replace(vbLf, Chr(4)) & "" & Recipient & Chr(2) & Chr(2) & OverrideUserName & Chr(2) & TaskID & Chr(2) & "1" & Chr(2) & "U"
+                Dim MessageFields As String = DueDate & Chr(2) & DueDate & Chr(2) & Subject & Chr(2) & Message.Replace(vbCr, "").Replace(vbLf, Chr(4)) & Chr(2) & Recipient & Chr(2) & Chr(2) & OverrideUserName & Chr(2) & TaskID & Chr(2) & "1" & Chr(2) & "U"
                 Dim ResponseInfo As String = GetDataGeneral("SEND_TASK " & MessageFields & CrLf, 30)
                 If ResponseInfo <> "OK" Then Throw New Exception(ResponseInfo)
             Catch ex As Exception

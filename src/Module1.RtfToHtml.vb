@@ -25,7 +25,7 @@ Partial Module Module1
         If String.IsNullOrEmpty(TaskID) Or String.IsNullOrWhiteSpace(Recipient) Then Exit Sub
         If Not Recipient.Contains("@") Then Recipient = Recipient & "@" & EmailDomain
         Try
-            Dim MessageFields As String = DueDate & Chr(2) & DueDate & Chr(2) & Subject & Chr(2) & Message.Replace(vbCr, "").Replace(vbLf, Chr(4)) & "" & Recipient & Chr(2) & Chr(2) & UserName & "@" & EmailDomain & Chr(2) & TaskID & Chr(2) & "1" & Chr(2) & "C"
+            Dim MessageFields As String = DueDate & Chr(2) & DueDate & Chr(2) & Subject & Chr(2) & Message.Replace(vbCr, "").Replace(vbLf, Chr(4)) & Chr(2) & Recipient & Chr(2) & Chr(2) & UserName & "@" & EmailDomain & Chr(2) & TaskID & Chr(2) & "1" & Chr(2) & "C"
             Dim ResponseInfo As String = GetDataGeneral("SEND_TASK " & MessageFields & CrLf, 30)
             If ResponseInfo <> "OK" Then Throw New Exception(ResponseInfo)
         Catch ex As Exception

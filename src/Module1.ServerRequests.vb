@@ -335,7 +335,7 @@ Public Module Module1
                     Loop
 
                     'Resize collect array down to actual bytes used before converting result to string:
-                    ReDim Preserve MyData(TotalCount)
+                    ReDim Preserve MyData(TotalCount - 1)
 
                     Dim MyResult As String = Encoding.UTF8.GetString(MyData)
                     ' A reply starting with -BUPKIS is returned as an empty list.

@@ -211,7 +211,7 @@ Public Class ProjectServer
                 Return Text(If(File.Exists(FileName), New FileInfo(FileName).Length, 0).ToString)
             Case "REQUEST_LIST"
                 ' Meetings: names without extension joined by "|"; other folders (Logon): one
-                ' "\Folder\file" per line. A trailing separator keeps the client's zero tail apart.
+                ' "\Folder\file" per line, each followed by its separator.
                 Dim Folder As String = Resolve(Argument.Split(ChrW(2))(0))
                 Dim Names As List(Of String) = If(Directory.Exists(Folder), Directory.GetFiles(Folder).Select(AddressOf Path.GetFileName).OrderBy(Function(N) N).ToList(), New List(Of String))
                 If Names.Count = 0 Then Return Text("-BUPKIS")
@@ -294,10 +294,9 @@ Public Class ProjectServer
                 Post("mail", {"From: " & F(2), "To: " & F(3).Replace(ChrW(3), ", "), "Subject: " & F(0), "Type: " & F(4), "Mail server: " & F(5), "", Unescape(F(1))})
                 Return Text("OK")
             Case "SEND_TASK"
-                ' due, due, subject, message glued to the recipient, "", from, task id, "1", N(ew), U(pdate) or C(lose)
+                ' due, due, subject, message, recipient, "", from, task id, "1", N(ew), U(pdate) or C(lose)
                 Dim F() As String = Argument.Split(ChrW(2))
-                Dim Cut As Integer = F(3).LastIndexOf(ChrW(4)) + 1
-                Post("task", {"From: " & F(5), "To: " & F(3).Substring(Cut), "Subject: " & F(2), "Due: " & F(0), "Task ID: " & F(6), "Kind: " & If(F(8) = "U", "Update", If(F(8) = "C", "Close", "New")), "", Unescape(F(3).Substring(0, Cut))})
+                Post("task", {"From: " & F(6), "To: " & F(4), "Subject: " & F(2), "Due: " & F(0), "Task ID: " & F(7), "Kind: " & If(F(9) = "U", "Update", If(F(9) = "C", "Close", "New")), "", Unescape(F(3))})
                 Return Text("OK")
             Case "UPDATE_SETTINGS"
                 Return Text(UpdateSettings(Argument))

@@ -532,6 +532,9 @@ Public Class PlanRuleTests
                               BusinessDaysBetweenDates(M(4), M(11), "BOB"), BusinessDaysBetweenDates(M(4), M(11), "ANN"), BusinessDaysBetweenDates(M(1), M(29), "ANN")})
                 Assert.Equal({True, False, True, False}, {IsTodayABusinessDay(M(21), "ANN"), IsTodayABusinessDay(M(20), "ANN"), IsTodayABusinessDay(M(9), "BOB"), IsTodayABusinessDay(M(10), "BOB")})
             End Sub)
+        ' A holiday on Sunday the 24th is kept on Monday from 8 o'clock; a closure runs from the 12th into the 14th.
+        WithCalendar({Item(20, M(24), 0, "Holiday"), Item(1, M(12), 2, "Closure")},
+            Sub() Assert.Equal({M(22), M(11)}, {FixBusinessDate(M(25)), FixBusinessDate(M(13))}))
     End Sub
 
     ' Module1.Setup: CCDate reads M/d/yyyy (a time part is dropped; empty or other text gives NewNow);
@@ -563,7 +566,7 @@ Public Class PlanRuleTests
 
     ' Module1.Scheduling: re-dating moves each dependent row to the business day after its latest
     ' predecessor ends and keeps its length in business days; completed rows stay; a loop is
-    ' reported, and so is a re-date the server refuses.
+    ' reported, and so is a re-date the server refuses; a moved task's assignee is told.
     <Fact>
     Public Sub RedatingMovesDependentRowsAfterTheirPredecessors()
         WithCalendar({}, Sub()
@@ -578,6 +581,13 @@ Public Class PlanRuleTests
             Assert.Equal("There is a circular loop in dependencies.", Report)
             RedateTimeline(Plan, "", New ProjectType With {.Number = "999999", .Timeline = Plan})
             Assert.Contains("Unable to save the timeline re-date", UI.Messages.Last)
+            ' A row linked to an open task (">1") sends the task's new due date to its assignee.
+            Dim Linked() As String = {Plan(0), PlanRow("2", "1", Days:="2").Replace("Black", ">1")}
+            RedateTimeline(Linked, "", New ProjectType With {.Number = "1", .Timeline = Linked, .TaskRequestFinish = {"", ""}, .TaskActualFinish = {"", ""},
+                           .TaskDescription = {"", "Drop test"}, .TaskAssignedTo = {"", "ENG2"}, .TaskID = {"", "T7"}, .TaskAssignedBy = {"", "ANN"}})
+            Dim Notice As String = File.ReadAllText(Directory.GetFiles(Path.Combine(PMPath, "Outbox"), "*-task.txt").Max)
+            Assert.Contains("To: ENG2@", Notice)
+            Assert.Contains("Due: 3/13/2030", Notice)
         End Sub)
     End Sub
 End Class

@@ -694,7 +694,7 @@ Public Class ProjectWorkspaceTests
         End Try
     End Sub
 
-    ' Rule (Form3.ApproveProject/RejectAndHold): who may approve, hold or reject each tier; approval needs a validation plan and notes.
+    ' Rule (Form3.ApproveProject/RejectAndHold/CompleteAndResume): who may approve, hold, reject or resume each tier; approval needs a validation plan and notes.
     <Fact>
     Public Sub StatusButtonsFollowTheTierRules()
         Dim Numbers() As String = {SubmitProject("Rule tier one", 1), SubmitProject("Rule tier two", 2), SubmitProject("Rule tier three", 3)}
@@ -729,6 +729,21 @@ Public Class ProjectWorkspaceTests
                 Next
             Next
             Assert.All(Numbers, Sub(N) Assert.True(File.Exists(ServerFile("Pending", N))))
+            ' A held project whose tier is kept as proposed (Tier 1 as 4) is resumed under Tier 1's rule.
+            Dim Held As ProjectType = Requests.RequestTestBase.NewProject("Rule held", 30)
+            Held.Tier = 4
+            Held.HoldBy = "ANN"
+            Dim H As String = CStr(Requests.RequestTestBase.Store("Hold", Held))
+            ReloadLists()
+            ShowProject(5, H)
+            UI.Run(Sub()
+                       IsAdmin = False
+                       IsEng = False
+                       F3.TextBox1.Text = "x"
+                       Click(F3.Button8)
+                       SetPermissions()
+                   End Sub)
+            Assert.Contains("Tier 1 project, and it " & Eng & " approval to resume", UI.Messages.Last)
         Finally
             UI.Run(Sub() SetPermissions())
             CloseWorkspace()

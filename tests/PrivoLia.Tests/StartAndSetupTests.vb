@@ -345,12 +345,18 @@ Public Class StartAndSetupTests
 
     ' Setup's user, outside group, room, project type, access list and email/lockout changes go to the
     ' server (UPDATE_SETTINGS) and come back through LoadSettings; with non-users locked out, one is refused.
+    ' The address list's users are imported (Button8).
     <Fact>
     Public Sub SetupChangesTheSharedSettings()
+        Dim Contacts As String = Path.Combine(Environment.GetEnvironmentVariable("PRIVOLIA_OUTBOX"), "contacts.txt"), Imported As New List(Of String)
+        Directory.CreateDirectory(Path.GetDirectoryName(Contacts))
+        File.WriteAllLines(Contacts, {"Zed" & vbTab & "/O=EXAMPLE/CN=ZED", "Al" & vbTab & "/O=EXAMPLE/CN=AL"})
         WithSettings({"PRJC \PUMPS\"},
             Sub()
                 Setup(Sub(F)
                           F.TabControl1.SelectedIndex = 1
+                          F.Button8.PerformClick()
+                          Imported.AddRange(F.ListBox1.Items.Cast(Of String))
                           F.TextBox20.Text = "partners"
                           F.Button29.PerformClick()
                           F.TextBox23.Text = "board room"
@@ -392,6 +398,8 @@ Public Class StartAndSetupTests
                        End Sub)
                 Assert.Contains(UI.Messages, Function(M) M.Contains("You do not have permission"))
             End Sub)
+        File.Delete(Contacts)
+        Assert.Equal({"AL", "ZED"}, Imported)
     End Sub
 
     ' Settings round trip: a role ticked for a user on Setup's user list (ListBox2) is written to the temporary
@@ -482,7 +490,7 @@ Public Class StartAndSetupTests
 
     ' Rule: the send/receive helpers' answers: "False" when neither server takes the call, "" for the server's OK,
     ' other replies unchanged, a note for an empty reply; GetDataGeneral gives Nothing when no server can be reached;
-    ' an uploaded file arrives whole.
+    ' a list reply holds no zero byte; an uploaded file arrives whole.
     <Fact>
     Public Sub SendHelpersReportErrors()
         Dim Silent As New TcpListener(IPAddress.Loopback, 0)
@@ -516,6 +524,7 @@ Public Class StartAndSetupTests
                            CacheServerList = List
                            CacheServerPrimary = Primary
                        End Try
+                       Assert.DoesNotContain(vbNullChar, GetProjectList(PMPath & "\Logon")) ' the list reply ended in a zero
                        For Each Size As Integer In {2, 8193} ' the last byte of such uploads went missing
                            Dim Source As String = Path.Combine(Program.Temp, "upload.bin"), Target As String = DataFile("Upload" & Size & ".bin")
                            File.WriteAllBytes(Source, Enumerable.Range(1, Size).Select(Function(i) CByte(i Mod 251)).ToArray)
@@ -528,8 +537,8 @@ Public Class StartAndSetupTests
         End Try
     End Sub
 
-    ' Form7's poll brings a new project into the cache and drops a deleted one, and picks up the
-    ' administrator's lockout and message; during the lockout a new project is refused.
+    ' Form7's poll brings a new project into the cache, drops a deleted one and files a moved one under its
+    ' new list, an empty one too; it picks up the administrator's lockout and message; during the lockout a new project is refused.
     <Fact>
     Public Sub CachePollFollowsTheServer()
         Dim Number As String = "777"
@@ -560,6 +569,21 @@ Public Class StartAndSetupTests
                        Assert.False(GlobalLockout)
                        Assert.Equal("", BMessage)
                    End Sub)
+            ' A project moved to a list that holds nothing yet lands in it.
+            Dim Held As ProjectType = Item
+            Held.Status = "Hold"
+            Using Stream As New FileStream(Path.Combine(Program.Data, "Hold", "P" & Number & ".DAT"), FileMode.Create)
+                Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(Stream, Held)
+            End Using
+            UI.Run(Sub()
+                       Dim Kept() As ProjectType = HProject
+                       HProject = {}
+                       MyProject.Forms.Form7.CacheProjects()
+                       Dim Landed As Boolean = HProject.Any(Function(P) P.Number = Number)
+                       HProject = Kept
+                       Assert.True(Landed)
+                   End Sub)
+            Assert.Equal("OK", SendCommandText("DELETE_FILE " & Path.Combine(Program.Data, "Hold", "P" & Number & ".DAT")))
             ' A poll that Timer1 starts during a full reload skips it and leaves the next poll and recache free.
             UI.Run(Sub()
                        Dim InLoop As Reflection.FieldInfo = GetType(Form7).GetField("InLoop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
