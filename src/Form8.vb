@@ -369,9 +369,10 @@ Public Class Form8
     End Sub
 
     ''' <summary>
-    ''' Disposes the form once closed, so it cannot be shown again.
+    ''' Disposes the form once closed, so it cannot be shown again. As a dialog (Form3's Button27) it is
+    ''' disposed by its caller instead: Mono never ends a dialog disposed while closing.
     ''' </summary>
     Private Sub Form8_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
-        If Not Modal Then MyBase.Dispose() ' as a dialog it is disposed by its caller; Mono never ends a dialog disposed while closing
+        If Not Modal Then MyBase.Dispose()
     End Sub
 End Class

@@ -667,8 +667,9 @@ Partial Public Module Module1
 
         Do While DayCount < 10
             ' An item counts on the day it starts (a generated one at 8 o'clock) and on each later day it still runs into.
-            Dim GOA As List(Of CalendarItemStructure) = CalendarList.FindAll(Function(CI As CalendarItemStructure) CI.ItemType = CalendarItemType.GeneralOverride AndAlso (CI.StartDate.Date = InDate.Date OrElse (CI.StartDate < InDate.Date AndAlso CI.EndDate > InDate.Date)))
-            Dim GOD As List(Of CalendarItemStructure) = CalendarList.FindAll(Function(CI As CalendarItemStructure) CI.ItemType <> CalendarItemType.GeneralOverride AndAlso (CI.StartDate.Date = InDate.Date OrElse (CI.StartDate < InDate.Date AndAlso CI.EndDate > InDate.Date)))
+            Dim OnDay = Function(CI As CalendarItemStructure) CI.StartDate.Date = InDate.Date OrElse (CI.StartDate < InDate.Date AndAlso CI.EndDate > InDate.Date)
+            Dim GOA As List(Of CalendarItemStructure) = CalendarList.FindAll(Function(CI As CalendarItemStructure) CI.ItemType = CalendarItemType.GeneralOverride AndAlso OnDay(CI))
+            Dim GOD As List(Of CalendarItemStructure) = CalendarList.FindAll(Function(CI As CalendarItemStructure) CI.ItemType <> CalendarItemType.GeneralOverride AndAlso OnDay(CI))
 
             If InDate.DayOfWeek = DayOfWeek.Saturday Or InDate.DayOfWeek = DayOfWeek.Sunday Then
                 'Updated weekend adjustment to still adjust to Friday (or Monday if FutureOnly) if holiday falls on weekend
